@@ -1,0 +1,191 @@
+Imports System.IO
+Imports System.Security
+Imports System.Security.Permissions
+Imports System.Security.AccessControl
+Imports System.Management
+Imports System.Management.Instrumentation
+Imports System.Security.Principal
+
+Public Class ClsFldRight
+
+    Public Shared Sub FileFullPermision(ByVal sFilePath As String, ByVal sUserAccount As String)
+
+        '1. Create "file" object
+        '2. Get AccessControl information from file object
+        '3. Get security info about file object
+        '4. If user permission issue is found, grant Full control to user
+
+        Dim f As New FileSecurity
+        f = IO.File.GetAccessControl(sFilePath)
+        Dim cc As AuthorizationRuleCollection
+        cc = f.GetAccessRules(True, True, GetType(System.Security.Principal.NTAccount))
+
+        Dim sCurrentUser As String
+        For Each a As FileSystemAccessRule In cc
+            sCurrentUser = a.IdentityReference.Value
+            If a.FileSystemRights <> System.Security.AccessControl.FileSystemRights.FullControl Then
+                Dim acl As FileSecurity = IO.File.GetAccessControl(sFilePath)
+                'give full access to the file for this account
+                Dim fsrule As New FileSystemAccessRule(sCurrentUser, System.Security.AccessControl.FileSystemRights.FullControl, System.Security.AccessControl.AccessControlType.Allow)
+                acl.AddAccessRule(fsrule)
+                IO.File.SetAccessControl(sFilePath, acl)
+            End If
+        Next
+
+    End Sub
+
+    Public Shared Sub FullAdministratorFld_Permision(ByVal sDirPath As String, ByVal sUserAccount As String, Optional ByVal RemoveExistingPermissions As Boolean = False)
+        Dim username As String = sDirPath
+        Dim password As String = sUserAccount & "\Administrator"
+        Dim objDirInfo As New DirectoryInfo(username)
+        ' Create a new instance of the DirectorySecurity class
+        Dim objSec As New DirectorySecurity()
+
+        objSec = objDirInfo.GetAccessControl()
+
+        objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
+                                                          FileSystemRights.FullControl, _
+                                                          InheritanceFlags.ObjectInherit, _
+                                                          PropagationFlags.InheritOnly, _
+                                                          AccessControlType.Allow))
+
+        objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
+                                                      FileSystemRights.FullControl, _
+                                                      InheritanceFlags.ContainerInherit, _
+                                                      PropagationFlags.InheritOnly, _
+                                                      AccessControlType.Allow))
+
+        objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
+                                                      FileSystemRights.FullControl, _
+                                                      InheritanceFlags.None, _
+                                                      PropagationFlags.InheritOnly, _
+                                                      AccessControlType.Allow))
+        If RemoveExistingPermissions = True Then
+            objSec.SetAccessRuleProtection(True, False)
+
+        End If
+
+        objDirInfo.SetAccessControl(objSec)
+        objSec = Nothing
+        objDirInfo = Nothing
+    End Sub
+    Public Shared Sub Add_EveryonePermision_Win7(ByVal sDirPath As String)
+        Dim objDirInfo As New DirectoryInfo(sDirPath)
+        Dim objSec = objDirInfo.GetAccessControl()
+
+        objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
+                                                          FileSystemRights.FullControl, _
+                                                          InheritanceFlags.ObjectInherit, _
+                                                          PropagationFlags.InheritOnly, _
+                                                          AccessControlType.Allow))
+
+        objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
+                                                      FileSystemRights.FullControl, _
+                                                      InheritanceFlags.ContainerInherit, _
+                                                      PropagationFlags.InheritOnly, _
+                                                      AccessControlType.Allow))
+
+        objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
+                                                      FileSystemRights.FullControl, _
+                                                      InheritanceFlags.None, _
+                                                      PropagationFlags.InheritOnly, _
+                                                      AccessControlType.Allow))
+
+
+        objDirInfo.SetAccessControl(objSec)
+        objDirInfo = Nothing
+
+
+    End Sub
+
+    Public Shared Sub SharedFolder(ByVal sFldPath As String, ByVal sFldDesc As String, _
+                               ByVal sFldName As String, Optional ByVal sPass As String = Nothing, Optional ByVal MaxAllowed As String = Nothing)
+        ' Obtain in-parameters for the method
+        Dim mc2 As New ManagementClass("win32_share")
+        Dim inParams2 As ManagementBaseObject = mc2.GetMethodParameters("Create")
+        ' Create a value for the in-parameters
+        inParams2("Description") = sFldDesc
+        inParams2("Name") = sFldName
+        inParams2("Path") = sFldPath
+        inParams2("Type") = 0
+        inParams2("MaximumAllowed") = MaxAllowed
+        inParams2("Password") = sPass
+        inParams2("Access") = Nothing
+        ' Execute the method and obtain the return values.
+        Dim outParams2 As ManagementBaseObject = mc2.InvokeMethod("Create", inParams2, Nothing)
+
+    End Sub
+
+    Public Shared Sub SetEveryone_FullControl_Win7(ByVal sDirPath As String, ByVal sfldName As String, ByVal sFldDescription As String)
+        Dim ac As ManagementClass
+
+
+
+        'proper AccessMask (.Net FileSystemRights = WMI AccessMask)
+        'http://msdn.microsoft.com/en-us/library/system.security.accesscontrol.filesystemrights.aspx
+        'http://msdn.microsoft.com/en-us/library/cc246521.aspx
+        Dim Everyone As New NTAccount("Everyone")
+        Dim sid As SecurityIdentifier = DirectCast(Everyone.Translate(GetType(SecurityIdentifier)), SecurityIdentifier)
+        Dim temp As Byte() = New Byte(sid.BinaryLength) {}
+        sid.GetBinaryForm(temp, 0)
+
+        ' Win32_Trustee
+        Dim EveryoneTrustee As ManagementObject = New ManagementClass(New ManagementPath("Win32_Trustee"), Nothing)
+        EveryoneTrustee("Name") = "Everyone"
+        EveryoneTrustee("SID") = temp
+
+        ' Win32_Ace
+        '
+        Dim EveryoneAce As ManagementObject = New ManagementClass(New ManagementPath("Win32_Ace"), Nothing)
+        EveryoneAce("AccessMask") = 2032127
+        ' FileSystemRights.FullControl = 0x001F01FF, 2032127
+        '
+        EveryoneAce("AceFlags") = AceFlags.ContainerInherit Or AceFlags.ObjectInherit
+        EveryoneAce("AceType") = AceType.AccessAllowed
+        EveryoneAce("Trustee") = EveryoneTrustee
+
+
+        'http://msdn.microsoft.com/en-us/library/cc144307(VS.85).aspx
+        ' Win32_SecurityDescriptor
+
+        Dim EveryonesSD As ManagementObject = New ManagementClass(New ManagementPath("Win32_SecurityDescriptor"), Nothing)
+        EveryonesSD("ControlFlags") = 4 ' SE_DACL_PRESENT = 4
+        EveryonesSD("DACL") = New Object() {EveryoneAce}
+
+
+        ac = New ManagementClass("Win32_Share")
+        Dim sEscapedName As String = If(sfldName, String.Empty).Replace("\", "\\").Replace("'", "\'")
+        Dim mo2 As ManagementObject = New ManagementObject(ac.Path.ToString() + ".Name='" + sEscapedName + "'")
+
+
+        mo2.InvokeMethod("SetShareInfo", New Object() {Int32.MaxValue, sFldDescription, EveryonesSD})
+
+
+        If Directory.Exists(sDirPath) Then
+            Dim objDirInfo As New DirectoryInfo(sDirPath)
+            Dim objSec = objDirInfo.GetAccessControl()
+
+            objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
+                                                              FileSystemRights.FullControl, _
+                                                              InheritanceFlags.ObjectInherit, _
+                                                              PropagationFlags.InheritOnly, _
+                                                              AccessControlType.Allow))
+
+            objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
+                                                          FileSystemRights.FullControl, _
+                                                          InheritanceFlags.ContainerInherit, _
+                                                          PropagationFlags.InheritOnly, _
+                                                          AccessControlType.Allow))
+
+            objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
+                                                          FileSystemRights.FullControl, _
+                                                          InheritanceFlags.None, _
+                                                          PropagationFlags.InheritOnly, _
+                                                          AccessControlType.Allow))
+
+
+            objDirInfo.SetAccessControl(objSec)
+        End If
+
+    End Sub
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmEvalutation
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PictTitle1 As System.Windows.Forms.PictureBox
+    Friend WithEvents PnlEvaluate1 As System.Windows.Forms.Panel
+    Friend WithEvents btnOnlineSupport1 As System.Windows.Forms.PictureBox
+    Friend WithEvents lblupdateversion1 As System.Windows.Forms.Label
+    Friend WithEvents txtCDKey1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtCDKey3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtCDKey2 As System.Windows.Forms.TextBox
+    Friend WithEvents PnlEvaluate2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents btnProceed2 As System.Windows.Forms.PictureBox
+    Friend WithEvents txteMail As System.Windows.Forms.TextBox
+    Friend WithEvents txtCountry As System.Windows.Forms.TextBox
+    Friend WithEvents txtDesign As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtPIN As System.Windows.Forms.TextBox
+    Friend WithEvents txtLastName As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txtFrstName As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents TextBox16 As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents btnOnlineSupport2 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictTitle2 As System.Windows.Forms.PictureBox
+    Friend WithEvents lblupdateversion2 As System.Windows.Forms.Label
+    Friend WithEvents PnlEvaluate3 As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents PictureBox10 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox11 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents btnClick2ActivateProduct As System.Windows.Forms.PictureBox
+    Friend WithEvents txtEnterActivationCode As System.Windows.Forms.TextBox
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents PictureBox13 As System.Windows.Forms.PictureBox
+    Friend WithEvents btnClickActivateOnline As System.Windows.Forms.PictureBox
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents btnOnlineSupport3 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictTitle3 As System.Windows.Forms.PictureBox
+    Friend WithEvents lblupdateversion3 As System.Windows.Forms.Label
+    Friend WithEvents PnlEvaluate4 As System.Windows.Forms.Panel
+    Friend WithEvents btnOnlineSupport4 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictTitle4 As System.Windows.Forms.PictureBox
+    Friend WithEvents lblupdateversion4 As System.Windows.Forms.Label
+End Class
