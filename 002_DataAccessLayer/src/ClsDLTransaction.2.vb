@@ -562,7 +562,7 @@ Partial Public Class ClsDLTransaction
     ''' half-applied save.
     ''' </summary>
     Public Function saveTransactionforRevised(ByVal currentuser As String) As Boolean
-        Dim mTra As OleDbTransaction = Nothing
+        Dim mTra As Npgsql.NpgsqlTransaction = Nothing
         Try
             saveTransactionforRevised = False
             Dim ochallan As String = ""

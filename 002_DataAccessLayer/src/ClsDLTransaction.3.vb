@@ -21,7 +21,7 @@ Partial Public Class ClsDLTransaction
 
         Try
             Dim i As Integer
-            Dim conn As System.Data.OleDb.OleDbTransaction = Nothing
+            Dim conn As Npgsql.NpgsqlTransaction = Nothing
             ' Each row is saved on its own through a one-row clone, so earlier rows stay saved if
             ' a later one throws.
             For i = 0 To DTTransaction.Rows.Count - 1

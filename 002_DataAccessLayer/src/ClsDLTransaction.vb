@@ -3,7 +3,6 @@ Imports DataAccessLayer.ClsDLMasters
 Imports System.Data.SqlClient
 Imports GenricClass
 Imports System.Runtime.InteropServices
-Imports Interop.DAO
 Imports System.Web.Script.Serialization
 Imports System.Net.Http
 Imports System.Net.Http.Headers

@@ -530,7 +530,6 @@ namespace POLARZIPLIGHTLib
 
         public void Dispose()
         {
-            this.Finalize();
             GC.SuppressFinalize(this);
         }
     }
@@ -607,6 +606,30 @@ namespace POLARZIPLIGHTLib
         public virtual extern int Extract();
         [DispId(0x7ec), MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern int List();
+        public virtual extern event _IZIPLightEvents_ErrorEventHandler Error;
+        public virtual extern event _IZIPLightEvents_ProcessStartedEventHandler ProcessStarted;
+        public virtual extern event _IZIPLightEvents_ProcessEndedEventHandler ProcessEnded;
+        public virtual extern event _IZIPLightEvents_FileStatusEventHandler FileStatus;
+        public virtual extern event _IZIPLightEvents_FileInfoEventHandler FileInfo;
+    }
+
+    /// <summary>
+    /// The coclass interface. There is no COM here, so New ZIPLight makes the managed stand-in
+    /// (stubs/ZIPLight/ZIPLight.cs) instead of ZIPLightClass.
+    /// </summary>
+    [ComImport, Guid("376F3B90-6939-47DE-82C0-A92F36290A60"), CoClass(typeof(ZIPLightStandIn))]
+    public interface ZIPLight : IZIPLight2, _IZIPLightEvents_Event
+    {
+    }
+
+    [ComVisible(false), ComEventInterface(typeof(_IZIPLightEvents), typeof(_IZIPLightEvents_EventProvider)), TypeLibType(TypeLibTypeFlags.FHidden)]
+    public interface _IZIPLightEvents_Event
+    {
+        event _IZIPLightEvents_ErrorEventHandler Error;
+        event _IZIPLightEvents_ProcessStartedEventHandler ProcessStarted;
+        event _IZIPLightEvents_ProcessEndedEventHandler ProcessEnded;
+        event _IZIPLightEvents_FileStatusEventHandler FileStatus;
+        event _IZIPLightEvents_FileInfoEventHandler FileInfo;
     }
 
     /// <summary>

@@ -16,7 +16,7 @@ Public Class Dig_Sig
 
     Private Sub MakeCertColl()
         'Create certificate collection
-        Dim store As New X509Store("MY", StoreLocation.CurrentUser)
+        Dim store As New X509Store("My", StoreLocation.CurrentUser)
         store.Open(OpenFlags.OpenExistingOnly)
         Dim UserCert As X509Certificate2
         Dim Loopcount As Integer
@@ -27,7 +27,7 @@ Public Class Dig_Sig
         ' other kind. A certificate with no private key, or whose key cannot be read, stays in
         ' both.
         BrowserCertColl = store.Certificates()
-        TokenCertColl = store.Certificates()
+        TokenCertColl = New X509Certificate2Collection(store.Certificates())
 
         Loopcount = 0
         ' After each removal the scan restarts, because RemoveAt shifts later indexes and the For
@@ -158,7 +158,7 @@ Public Class Dig_Sig
             appearance__1.SignDate = DateTime.Now
             ' The signature goes on page 1, and a Nothing field name lets iText pick one.
             appearance__1.SetVisibleSignature(rect, 1, Nothing)
-            appearance__1.SignatureRenderingMode = iTextSharp.text.pdf.PdfSignatureAppearance.RenderingMode.DESCRIPTION
+            appearance__1.Render = iTextSharp.text.pdf.PdfSignatureAppearance.SignatureRender.Description
 
             ' No CRL, OCSP or timestamp is used. A size of 0 lets iText estimate the signature
             ' space.

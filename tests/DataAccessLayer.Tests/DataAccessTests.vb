@@ -1,0 +1,187 @@
+Imports DataAccessLayer
+Imports Npgsql
+Imports Xunit
+
+' Needs the PostgreSQL that database/start-postgres.sh starts. Every test seeds its own rows
+' under a new organisation id, so tests do not see each other's data.
+Public Class DataAccessTests
+    Private ReadOnly Org As String = Guid.NewGuid().ToString()
+    Private ReadOnly Chl As String = Guid.NewGuid().ToString()
+
+    Private Shared Sub Exec(sql As String, ParamArray values() As Object)
+        Using con As New NpgsqlConnection(ClsDLDataManager.ConnectionString)
+            con.Open()
+            Using cmd As New NpgsqlCommand(sql, con)
+                For i = 0 To values.Length - 1
+                    cmd.Parameters.AddWithValue("p" & i, values(i))
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Private Function Count(table As String, Optional extra As String = "") As Integer
+        Return CInt(ClsDLDataManager.GetScalarValue("select count(*) from " & table & " where orgid='" & Org & "'" & extra))
+    End Function
+
+    ' One challan of month 5 (quarter 2) with serial 7 for this organisation.
+    Private Sub SeedChallan(head As String, serial As String, finyear As Integer, form As String)
+        Exec("insert into " & head & " (challanid,Orgid,FinYear,FormCode,challanmonth) values (@p0,@p1,@p2,@p3,5)", Chl, Org, finyear, form)
+        Exec("insert into " & serial & " (ChallnID,Serialnumber) values (@p0,7)", Chl)
+    End Sub
+
+    ' An import grid of one row; column 0 holds the challan serial.
+    Private Function Grid(form As String, section As String, ParamArray pairs() As String) As DataSet
+        Dim t As New DataTable("DeducteeTransactionsRevised")
+        For Each c In ("SerialNo,FormCode,sectionCode,DeducteeID,PaymentAmount,DateTaxDeducted,DateAmountPaid,TDSAmtUser,SurchargeAmtUser,ECAmtUser,SHECAmtUser," &
+                       "TotalAmtUser,TotalTaxDeductedorCollected,ReasonforNonDeduction,TotalValueofPurchase,option1,AmtPaidExeedOneCrore,AmtPaidExeedTwentyLakh," &
+                       "IsNotFiledThreePreceeding,CertificateNo,TDSDTAARate,Natureofremittance,UNIACKNO,CountryMade,IsResident,IsTDSliable27EQ,IsTotalAmountDeposited," &
+                       "IsNewRegime,IsGrossedUp,RecordFlag,DDTypeT,DDNameT,PanNoRv,ChallanSerial,SurCheck4,SurCheck5,Transactionid").Split(","c)
+            t.Columns.Add(c, GetType(String))
+        Next
+        Dim r = t.NewRow()
+        For Each c As DataColumn In t.Columns : r(c) = "0" : Next
+        r("SerialNo") = "7" : r("FormCode") = form : r("sectionCode") = section : r("DeducteeID") = "D1"
+        r("PaymentAmount") = "5000" : r("DateTaxDeducted") = "2024-05-10" : r("DateAmountPaid") = "2024-05-09"
+        r("TDSAmtUser") = "500" : r("SurchargeAmtUser") = "10" : r("ECAmtUser") = "5" : r("SHECAmtUser") = "2"
+        r("TotalAmtUser") = "517" : r("TotalTaxDeductedorCollected") = "517" : r("ReasonforNonDeduction") = "" : r("RecordFlag") = "A"
+        r("DDNameT") = "O'Neil" : r("ChallanSerial") = "1"
+        For i = 0 To pairs.Length - 1 Step 2 : r(pairs(i)) = pairs(i + 1) : Next
+        t.Rows.Add(r)
+        Dim ds As New DataSet
+        ds.Tables.Add(t)
+        Return ds
+    End Function
+
+    Private Function Stored(table As String, column As String) As String
+        Return ClsDLDataManager.GetScalarValue("select " & column & " from " & table & " where orgid='" & Org & "'")
+    End Function
+
+    <Fact>
+    Public Sub D1_LoadsFromTheTableOfTheYear()
+        Dim id = Guid.NewGuid().ToString()
+        Exec("insert into DeducteeTransactions2013 (Transactionid,Orgid,PaymentAmount,SurchargeCheck,DateAmountPaid,Finyear) values (@p0,@p1,1234.5,1,'05-Jan-2024',2023)", id, Org)
+        Dim t As New ClsDLTransaction(id, False, 2023)
+        Assert.Equal(Org, t.Orgid)
+        Assert.Equal(1234.5, t.PaymentAmount)
+        Assert.True(t.SurchargeCheck)
+        Assert.Equal(New Date(2024, 1, 5), t.DateAmountPaid)
+        Assert.Equal("", New ClsDLTransaction(id, False, 2012).Orgid)
+    End Sub
+
+    <Fact>
+    Public Sub D2_D3_NewTransactionIsSavedAndUpdated()
+        Dim t As New ClsDLTransaction(Org, "DED1", False, 0)
+        t.SectionCode = "194C" : t.PaymentAmount = 1000 : t.SurchargeCheck = True : t.DateTaxDeducted = New Date(2024, 4, 1)
+        Assert.True(t.saveTransaction("tester"))
+        Dim back As New ClsDLTransaction(t.transactionid)
+        Assert.Equal("DED1", back.DeducteeID)
+        Assert.Equal("O", back.RecordFlag)
+        Assert.Equal("tester", back.CreatedBy)
+        Assert.Equal(New Date(2024, 4, 1), back.DateTaxDeducted)
+        back.PaymentAmount = 2500
+        Assert.True(back.UpdateTransaction("editor"))
+        Dim again As New ClsDLTransaction(t.transactionid)
+        Assert.Equal(2500.0, again.PaymentAmount)
+        Assert.Equal("editor", again.LastUpdatedBy)
+    End Sub
+
+    <Fact>
+    Public Sub D4_SaveForRevisedMovesRevisedRowsToReplacementChallan()
+        Dim oldC = Guid.NewGuid().ToString(), newC = Guid.NewGuid().ToString()
+        Exec("insert into headentrytaxdeposit (challanid,Orgid,OldChallanID) values (@p0,@p1,@p2)", newC, Org, oldC)
+        Exec("insert into DeducteeTransactions (Transactionid,Orgid,Challanid,FlagRevised) values (@p0,@p1,@p2,1)", Guid.NewGuid().ToString(), Org, oldC)
+        Exec("insert into DeducteeTransactions (Transactionid,Orgid,Challanid,FlagRevised) values (@p0,@p1,@p2,0)", Guid.NewGuid().ToString(), Org, oldC)
+        Dim t As New ClsDLTransaction(Org, "DED1", False, 0)
+        t.Challanid = oldC
+        Assert.True(t.saveTransactionforRevised("tester"))
+        Assert.Equal(3, Count("DeducteeTransactions"))
+        Assert.Equal(1, Count("DeducteeTransactions", " and Challanid='" & newC & "'"))
+    End Sub
+
+    <Fact>
+    Public Sub D5_SaveDataStoresGridRowsWithRecomputedRates()
+        Dim grid = ClsDLDataManager.getTable("select * from DeducteeTransactions where 1=0")
+        grid.Columns("SurchargeCheck").DataType = GetType(String)
+        grid.Columns.Add("DeducteeName") : grid.Columns.Add("DeducteePAN") : grid.Columns.Add("DeducteeCode")
+        grid.TableName = "DeducteeTransactions"
+        Dim r = grid.NewRow()
+        r("Transactionid") = Guid.NewGuid().ToString() : r("Orgid") = Org : r("PaymentAmount") = 5000
+        r("TDSAmtUser") = 500 : r("SurchargeAmtUser") = 25 : r("ECAmtUser") = 0 : r("SHECAmtUser") = 0 : r("TotalAmtUser") = 525
+        r("SurchargeCheck") = "Yes" : r("DeducteeName") = "X"
+        grid.Rows.Add(r)
+        Assert.True(New ClsDLTransaction("none").SaveData(grid, "tester"))
+        Assert.Equal("10", Stored("DeducteeTransactions", "TDSRateUser"))
+        Assert.Equal("0.5", Stored("DeducteeTransactions", "SurchargeRateUser"))
+        Assert.Equal("True", Stored("DeducteeTransactions", "SurchargeCheck"))
+    End Sub
+
+    <Fact>
+    Public Sub D6_ImportFoldsSurchargeIntoTdsBefore2013()
+        SeedChallan("headentrytaxdeposit", "ChallanSerial", 2012, "26Q")
+        Assert.True(ClsDLTransaction.saveTransDataToDB("tester", Org, Grid("26Q", "194C"), "2012", New ProgressBar, "26Q", "2"))
+        Assert.Equal("517", Stored("DeducteeTransactions", "TDSAmtUser"))
+        Assert.Equal("0", Stored("DeducteeTransactions", "SurchargeAmtUser"))
+        Assert.Equal("10.34", Stored("DeducteeTransactions", "TDSRateUser"))
+        Assert.Equal("7", ClsDLDataManager.GetScalarValue("select ChallanSerial from ChallanTranSerial where ChallanID='" & Chl & "'"))
+    End Sub
+
+    <Fact>
+    Public Sub D6_UnknownChallanSerialGivesFalseAndStoresNothing()
+        SeedChallan("headentrytaxdeposit", "ChallanSerial", 2012, "26Q")
+        Assert.False(ClsDLTransaction.saveTransDataToDB("tester", Org, Grid("26Q", "194C", "SerialNo", "99"), "2012", New ProgressBar, "26Q", "2"))
+        Assert.Equal(0, Count("DeducteeTransactions"))
+    End Sub
+
+    <Fact>
+    Public Sub D7_Import2013StoresRowsAndLinks()
+        SeedChallan("headentrytaxdeposit2013", "ChallanSerial", 2015, "26Q")
+        Assert.True(ClsDLTransaction.saveTransDataToDB2013("tester", Org, Grid("26Q", "194C", "CertificateNo", "C'1"), "2015", New ProgressBar, "26Q", "2"))
+        Assert.Equal(2015, CInt(Stored("DeducteeTransactions2013", "Finyear")))
+        Assert.Equal(2, CInt(Stored("DeducteeTransactions2013", "DDQtr")))
+        Assert.Equal("C'1", Stored("DeducteeTransactions2013", "CertificateNo"))
+        Assert.Equal(1, CInt(ClsDLDataManager.GetScalarValue("select count(*) from ChallanTranSerial where ChallanID='" & Chl & "'")))
+    End Sub
+
+    <Fact>
+    Public Sub D8_Import2026Normalises27QFlags()
+        SeedChallan("headentrytaxdeposit2013", "ChallanSerial", 2026, "27Q")
+        Assert.True(ClsDLTransaction.saveTransDataToDB2026("tester", Org, Grid("27Q", "195", "IsGrossedUp", "True", "IsNewRegime", "False"), "2026", New ProgressBar, "27Q", "2"))
+        Assert.Equal("True", Stored("DeducteeTransactions2013", "IsGrossedUp"))
+        Assert.Equal("False", Stored("DeducteeTransactions2013", "IsNewRegime"))
+        Assert.Equal("10", Stored("DeducteeTransactions2013", "SurchargeAmtUser"))
+        Assert.Contains(Stored("DeducteeTransactions2013", "Transactionid"), ClsDLTransaction.ImportedTransactionIds)
+    End Sub
+
+    Private Sub SeedRevised()
+        SeedChallan("headentrytaxdepositRevised", "ChallanSerialRevised", 2015, "26Q")
+        Exec("insert into DeducteeMaster (Orgid,DeducteeId,LastName) values (@p0,'D1','Rao')", Org)
+        Exec("insert into DeducteeTransactionsRevised (Transactionid,Orgid,Challanid,RecordFlag,DD_FVU_dd_sequenceno) values (@p0,@p1,@p2,'O',3)", Guid.NewGuid().ToString(), Org, Chl)
+    End Sub
+
+    <Fact>
+    Public Sub D9_RevisedImportCopiesDeducteeAndNumbersSequence()
+        SeedRevised()
+        Assert.True(ClsDLTransaction.saveImportsTransDataRevisedToDB("tester", Org, Grid("26Q", "194C"), "2015", New ProgressBar, "26Q", "2"))
+        Assert.Equal(1, Count("DeducteeTransactionsRevised", " and RecordFlag='A' and DD_FVU_dd_sequenceno=4"))
+        Assert.Equal("Rao", Stored("DeducteeMasterRevised", "LastName"))
+        Assert.Equal(1, CInt(ClsDLDataManager.GetScalarValue("select count(*) from ChallanTranSerialRevised where ChallanID='" & Chl & "'")))
+    End Sub
+
+    <Fact>
+    Public Sub D10_RevisedImport2013StoresRowMasterAndSequence()
+        SeedRevised()
+        Assert.True(ClsDLTransaction.saveImportsTransDataRevisedToDB2013("tester", Org, Grid("26Q", "194C", "IsTDSliable27EQ", "Yes"), "2015", New ProgressBar, "26Q", "2"))
+        Assert.Equal(1, Count("DeducteeTransactionsRevised", " and RecordFlag='A' and DD_FVU_dd_sequenceno=4 and DDNameT='O''Neil'"))
+        Assert.Equal("Rao", Stored("DeducteeMasterRevised", "LastName"))
+    End Sub
+
+    <Fact>
+    Public Sub FailingStatementInTransactionStoresNothing()
+        Dim ok = ClsDLDataManager.executeTransaction(New String() {
+            "insert into ChallanTranSerial (ChallanID,ChallanSerial,TransactionID) values ('" & Chl & "',1,'a')", Nothing,
+            "insert into NoSuchTable values (1)"})
+        Assert.False(ok)
+        Assert.Equal("0", ClsDLDataManager.GetScalarValue("select count(*) from ChallanTranSerial where ChallanID='" & Chl & "'"))
+    End Sub
+End Class

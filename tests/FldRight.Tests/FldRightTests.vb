@@ -1,0 +1,38 @@
+Imports System.IO
+Imports System.Net.NetworkInformation
+Imports FldRight
+Imports Xunit
+
+Public Class FldRightTests
+
+    ' F1: SysInfoCls reports what this machine reports itself.
+    <Fact>
+    Public Sub F1_SystemInfoAgreesWithThisMachine()
+        Dim info As New ClsSystemInfo.SysInfoCls()
+        Assert.Equal(File.ReadAllText("/proc/sys/kernel/hostname").Trim(), info.ComputerName)
+        Dim memKb = File.ReadAllLines("/proc/meminfo").First(Function(l) l.StartsWith("MemTotal:")).Split(" "c).Where(Function(s) s <> "")(1)
+        Assert.Equal((CDbl(memKb) / 1024).ToString(), info.RAM)
+        Dim macs = NetworkInterface.GetAllNetworkInterfaces().
+            Where(Function(n) n.GetIPProperties().UnicastAddresses.Count > 0).
+            Select(Function(n) n.GetPhysicalAddress().ToString())
+        Assert.Contains(CStr(info.MACAddress), macs)
+        Assert.Contains("model name" & vbTab & ": " & info.ProcessorName, File.ReadAllText("/proc/cpuinfo"))
+    End Sub
+
+    ' F2: SharedFolder creates the share (Win32_Share.Create), recorded by the WMI stand-in.
+    <Fact>
+    Public Sub F2_SharedFolderRecordsTheShare()
+        Dim dir = Path.Combine(Path.GetTempPath(), "FldRightTest" & Guid.NewGuid().ToString("N"))
+        Dim shares = dir & ".tsv"
+        Directory.CreateDirectory(dir)
+        Environment.SetEnvironmentVariable("WMI_SHARES_FILE", shares)
+        Try
+            ClsFldRight.SharedFolder(dir, "Test data", "ETDSDATA")
+            Assert.Equal({"ETDSDATA" & vbTab & dir & vbTab & "Test data" & vbTab & "0" & vbTab & vbTab}, File.ReadAllLines(shares))
+        Finally
+            Environment.SetEnvironmentVariable("WMI_SHARES_FILE", Nothing)
+            Directory.Delete(dir)
+            File.Delete(shares)
+        End Try
+    End Sub
+End Class
