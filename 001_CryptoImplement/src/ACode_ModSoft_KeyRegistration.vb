@@ -191,7 +191,7 @@ Module ACode_ModSoft_KeyRegistration
         KeyActCodeArr = Split(actKey, "-")
 
         ' CRYPTO API FROM 
-        Dim frm1 As New ACode_FrmKeyRegistration_A1
+        Dim frm1 As ACode_FrmKeyRegistration_A1 = frm
 
         With frm1
 
@@ -210,7 +210,7 @@ Module ACode_ModSoft_KeyRegistration
                     .txtSerialCode.Visible = True
                     .txtSerialCode.Text = ""
 
-                    sActK = Space(7)
+                    sActK = Space(19)
                     xtActK = Space(7)
                     xtConfK = Space(7)
                     S1 = Space(7)

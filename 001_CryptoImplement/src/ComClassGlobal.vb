@@ -63,7 +63,7 @@ Public Class ComClassGlobal
         GlobalVar.ConnStr = ConnStr1
         GlobalVar.ProjectTitle = ProjectTitle1
         GlobalVar.ExeName = ExeName1
-        GlobalVar.conn1 = New System.Data.OleDb.OleDbConnection(GlobalVar.ConnStr)
+        GlobalVar.conn1 = New Mono.Data.Sqlite.SqliteConnection(GlobalVar.ConnStr)
 
 
         GlobalVar.pkey = GlobalVar.MasterCDKey
@@ -83,33 +83,33 @@ Public Class ComClassGlobal
         GlobalVar.bRegisteredUser = False
 
 
-        RetVal = CRYPTO.SetGlobals(GlobalVar.pkey, GlobalVar.cf)
+        RetVal = Global.BraneRix.CRYPTO.SetGlobals(GlobalVar.pkey, GlobalVar.cf)
 
         'Set Trial Settings
-        RetVal = CRYPTO.SetTrialSettings(retDays, TrialDays, ModuleID, NoExpirationDays)
+        RetVal = Global.BraneRix.CRYPTO.SetTrialSettings(retDays, TrialDays, ModuleID, NoExpirationDays)
 
-        RetVal = CRYPTO.SetModuleMask(9)
+        RetVal = Global.BraneRix.CRYPTO.SetModuleMask(9)
 
         'Call the Option Form
         Dim frmo As New frmOptionForm
 
         ' The option form can open up to three times in one call, once for each failing check
         ' below.
-        If CRYPTO.LicenseCheck(NoExpirationDays) = 0 Then
+        If Global.BraneRix.CRYPTO.LicenseCheck(NoExpirationDays) = 0 Then
             frmo.ShowDialog()
             bRegisteredUserNew = False
         End If
-        If CRYPTO.IsLicensed(NoExpirationDays) = 0 Then
+        If Global.BraneRix.CRYPTO.IsLicensed(NoExpirationDays) = 0 Then
             frmo.ShowDialog()
             bRegisteredUserNew = False
         End If
         ' bRegisteredUserNew is True only when the activation code check returns 1. Both trial
         ' outcomes still show the option form.
-        If CRYPTO.CheckActivationCode(NoExpirationDays) = 1 Then
+        If Global.BraneRix.CRYPTO.CheckActivationCode(NoExpirationDays) = 1 Then
             GlobalVar.bRegisteredUser = True
             bRegisteredUserNew = True
         Else
-            If CRYPTO.GetDaysLeft() > 0 Then
+            If Global.BraneRix.CRYPTO.GetDaysLeft() > 0 Then
                 GlobalVar.bRegisteredUser = False
                 bRegisteredUserNew = False
                 frmo.ShowDialog()

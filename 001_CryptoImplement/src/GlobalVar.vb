@@ -18,7 +18,7 @@ Module GlobalVar
     Public ProjectTitle As String = ""  'Register Project Name
     Public ExeName As String = ""
     Public FormName As New Form
-    Public conn1 As New OleDb.OleDbConnection
+    Public conn1 As New Mono.Data.Sqlite.SqliteConnection
 
     ''' <summary>
     ''' Kills every process whose name equals ExeName, possibly this one, and only when

@@ -1,8 +1,8 @@
 Public Class frmUserRegistration
 
-    Dim da As New System.Data.OleDb.OleDbDataAdapter
-    Dim cmd As New System.Data.OleDb.OleDbCommand
-    Dim cn As New System.Data.OleDb.OleDbConnection
+    Dim da As New Mono.Data.Sqlite.SqliteDataAdapter
+    Dim cmd As New Mono.Data.Sqlite.SqliteCommand
+    Dim cn As New Mono.Data.Sqlite.SqliteConnection
 
     Dim ds As New DataSet
     ''' <summary>

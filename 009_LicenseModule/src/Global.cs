@@ -5,7 +5,6 @@ namespace LicenseModule
     using System.Text;
     using System.Xml;
     using System.Diagnostics;
-    using LogicNP.CryptoLicensing;
     using System.IO;
     using System.Drawing;
     using System.Management;
@@ -629,7 +628,7 @@ namespace LicenseModule
                 StackTrace trace = new StackTrace(ex, true);
                 StackFrame frame = new StackFrame();
                 trace.GetFrame(2);
-                WriteLog("Error0013 = " + ex.Message.ToString() + " : Methodname = " + frame.GetMethod().Name.ToString() + " : Linenumber = " + frame.GetFileLineNumber().ToString(), "");
+                Trace.WriteLine("Error0013 = " + ex.Message.ToString() + " : Methodname = " + frame.GetMethod().Name.ToString() + " : Linenumber = " + frame.GetFileLineNumber().ToString(), "");
             }
         }
 

@@ -1,5 +1,4 @@
 using System.Windows.Forms;
-using LogicNP.CryptoLicensing;
 using System.Management;
 using Microsoft.Win32;
 using System.Security.Cryptography;

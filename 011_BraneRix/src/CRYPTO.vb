@@ -1,7 +1,7 @@
 Imports ValrelixWebHost
 Imports System.DateTime
 Imports System.Management
-Module CRYPTO
+Public Module CRYPTO
 
 #Region " Serial way Code"
 

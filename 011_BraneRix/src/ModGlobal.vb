@@ -1345,7 +1345,7 @@ Rtn:
     End Function
 
     Public Function IsConnectionAvailable() As Boolean
-        Dim Req As System.Net.WebRequest = System.Net.WebRequest.Create("https://qc.publisher.example/qcupload/fileupload.asmx")
+        Dim Req As System.Net.WebRequest = System.Net.WebRequest.Create(My.Settings.ConnectionCheckUrl)
         Dim Resp As System.Net.WebResponse
 
         Try
@@ -1487,8 +1487,8 @@ Rtn:
         Dim indexDir As New DirectoryInfo(ApplicationDirectoryPath & "\ValrelixIndex\main")
         Dim fsDir = Lucene.Net.Store.FSDirectory.Open(indexDir)
         WriteLog("indexDemoDocs2", Environment.StackTrace)
-        Dim analyzer As New Lucene.Net.Analysis.Snowball.SnowballAnalyzer("English")
-        Dim writer As New Lucene.Net.Index.IndexWriter(fsDir, analyzer, False, New Lucene.Net.Index.IndexWriter.MaxFieldLength(2500000))
+        Dim analyzer As New Lucene.Net.Analysis.Snowball.SnowballAnalyzer(Lucene.Net.Util.LuceneVersion.LUCENE_48, "English")
+        Dim writer As New Lucene.Net.Index.IndexWriter(fsDir, New Lucene.Net.Index.IndexWriterConfig(Lucene.Net.Util.LuceneVersion.LUCENE_48, analyzer) With {.OpenMode = Lucene.Net.Index.OpenMode.APPEND})
         WriteLog("indexDemoDocs3", Environment.StackTrace)
         Try
             WriteLog("indexDemoDocs4", Environment.StackTrace)
@@ -1497,7 +1497,7 @@ Rtn:
             WriteLog("indexDemoDocs5", Environment.StackTrace)
             writer.AddDocument(doc)
             writer.Commit()
-            writer.Close()
+            writer.Dispose()
             WriteLog("indexDemoDocs6", Environment.StackTrace)
         Catch ex As Exception
             WriteLog(ex.Message.ToString, Environment.StackTrace)
@@ -1510,14 +1510,14 @@ Rtn:
             Dim indexDir As New DirectoryInfo(ApplicationDirectoryPath & "\ValrelixIndex\main")
             Dim fsDir = Lucene.Net.Store.FSDirectory.Open(indexDir)
             WriteLog("DeleteDemoRecords2", Environment.StackTrace)
-            Dim analyzer As New Lucene.Net.Analysis.Snowball.SnowballAnalyzer("English")
-            Dim writer As New Lucene.Net.Index.IndexWriter(fsDir, analyzer, False, New Lucene.Net.Index.IndexWriter.MaxFieldLength(2500000))
+            Dim analyzer As New Lucene.Net.Analysis.Snowball.SnowballAnalyzer(Lucene.Net.Util.LuceneVersion.LUCENE_48, "English")
+            Dim writer As New Lucene.Net.Index.IndexWriter(fsDir, New Lucene.Net.Index.IndexWriterConfig(Lucene.Net.Util.LuceneVersion.LUCENE_48, analyzer) With {.OpenMode = Lucene.Net.Index.OpenMode.APPEND})
             Dim wq As New Lucene.Net.Search.WildcardQuery(New Lucene.Net.Index.Term("DocType10", "demo*"))
             WriteLog("DeleteDemoRecords3", Environment.StackTrace)
             writer.DeleteDocuments(wq)
             WriteLog("DeleteDemoRecords4", Environment.StackTrace)
             writer.Commit()
-            writer.Close()
+            writer.Dispose()
             WriteLog("DeleteDemoRecords5", Environment.StackTrace)
         Catch ex As Exception
             WriteLog("DeleteDemoRecords6", Environment.StackTrace)

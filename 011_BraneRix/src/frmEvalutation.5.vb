@@ -375,7 +375,7 @@ txtPIN.TextChanged, txtFrstName.TextChanged, txtMobile.TextChanged, txtState.Tex
             ' Runs before the send, which attaches Activation_Report.rtf from the application
             ' folder.
             UpdateHTMLUserInfo()
-            If blnSendMail_Mapi("support@vendor.example", "Activation Code For " & sApplicationName, strEmail_Body, My.Application.Info.DirectoryPath & "\Activation_Report.rtf") = False Then
+            If blnSendMail_Mapi("support@vendor.example", "Activation Code For " & sApplicationName, strEmail_Body, ModGlobal.ApplicationDirectoryPath & "\UserPrintInfo.htm") = False Then
                 MsgBox(sApplicationName & " cannot send your eMail." & vbNewLine & "Please check your microsoft outlook / outlook express settings.", MsgBoxStyle.Critical, sApplicationName)
             Else
                 MsgBox("eMail has been sent successfully.", MsgBoxStyle.Information, sApplicationName)

@@ -30,7 +30,7 @@ Partial Public Class frmEvalutation
             strcdkey3 = cdKey.Substring(10, 4)
 
 
-            strQuery = "https://www.publisher.example/testCDKeyactivation/getcdkeynew.aspx?"
+            strQuery = My.Settings.ActivationUrl & "?"
             strQuery = strQuery & "cdkey1=" & strcdkey1 & "&cdkey2=" & strcdkey2 & "&cdkey3=" & strcdkey3 & "&srkey1=" & _
             Me.lblSerializationCode1.Text.Trim.Replace("'", "''")
             strQuery = strQuery & "&fname=" & Me.txtFrstName.Text.Trim().Replace("'", "''") & "&lname=" & _
@@ -212,7 +212,7 @@ Partial Public Class frmEvalutation
             Dim intAttempt As Short = 0
             Dim strResult As String
             Dim sNew As String
-            Dim strQuery As String = "https://www.publisher.example/cdkeyonline/submitcduserinfo.aspx?cdinfo="
+            Dim strQuery As String = My.Settings.ActivationDemoUrl & "?cdinfo="
 
             strQuery = strQuery & "&fname=" & Me.txtFrstName.Text.Trim().Replace("'", "''") & "&lname=" & _
              Me.txtLastName.Text.Trim().Replace("'", "''") & "&desg=" & Me.txtDesign.Text.Trim().Replace("'", "''") & _

@@ -132,7 +132,7 @@ Partial Public Class frmEvalutation
                 If ModGlobal.IsConnectionAvailable Then
                     Try
                         Dim request As System.Net.HttpWebRequest
-                        request = System.Net.WebRequest.Create("https://www.publisher.example/breakingnews.ashx")
+                        request = System.Net.WebRequest.Create(My.Settings.NewsUrl)
                         ' The limit is 2000 ms, so a slow server gives an empty result instead of
                         ' holding up the ticker.
                         request.Timeout = 2000
@@ -171,7 +171,7 @@ Partial Public Class frmEvalutation
         Try
             ' Lowercases the URL, so the original case of its path is not kept. Also turns &amp;
             ' back into &.
-            ModGlobal.LoadExternalUrl(ModGlobal.NewsUpdates(ModGlobal.NewsCounter, 1).ToString.ToLower.Replace("&amp;", "&"))
+            ModGlobal.LoadExternalUrl(ModGlobal.NewsUpdates(ModGlobal.NewsCounter - 1, 1).ToString.ToLower.Replace("&amp;", "&"))
         Catch ex As Exception
         End Try
     End Sub

@@ -49,6 +49,38 @@ Namespace My
                 Return CType(Me("BraneRix_com_valrelix_www_CustReg"),String)
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://www.publisher.example/testCDKeyactivation/getcdkeynew.aspx")>  _
+        Public ReadOnly Property ActivationUrl() As String
+            Get
+                Return CType(Me("ActivationUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://www.publisher.example/cdkeyonline/submitcduserinfo.aspx")>  _
+        Public ReadOnly Property ActivationDemoUrl() As String
+            Get
+                Return CType(Me("ActivationDemoUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://www.publisher.example/breakingnews.ashx")>  _
+        Public ReadOnly Property NewsUrl() As String
+            Get
+                Return CType(Me("NewsUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://qc.publisher.example/qcupload/fileupload.asmx")>  _
+        Public ReadOnly Property ConnectionCheckUrl() As String
+            Get
+                Return CType(Me("ConnectionCheckUrl"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 

@@ -1,0 +1,54 @@
+// Stand-in for SAP Crystal Reports for .NET: ReportDocument (CrystalDecisions.CrystalReports.Engine) and
+// CrystalReportViewer (CrystalDecisions.Windows.Forms), with only the members 001 frmUserRegistration uses.
+// The viewer is a plain grid that shows the rows bound to the report; no report layout is rendered.
+using System;
+using System.Data;
+using System.IO;
+using System.Windows.Forms;
+
+namespace CrystalDecisions.CrystalReports.Engine
+{
+    public class ReportDocument
+    {
+        public string FileName { get; private set; }
+        public object DataSource { get; private set; }
+
+        public void Load(string filename)
+        {
+            if (!File.Exists(filename)) throw new FileNotFoundException("Load report failed.", filename);
+            FileName = filename;
+        }
+
+        public void SetDataSource(DataSet dataSet) { DataSource = dataSet; }
+    }
+}
+
+namespace CrystalDecisions.Windows.Forms
+{
+    public class CrystalReportViewer : UserControl
+    {
+        readonly DataGridView grid = new DataGridView { Dock = DockStyle.Fill, ReadOnly = true, AllowUserToAddRows = false };
+        object source;
+
+        public CrystalReportViewer() { Controls.Add(grid); }
+
+        public int ActiveViewIndex { get; set; }
+        public bool DisplayGroupTree { get; set; }
+        public string SelectionFormula { get; set; }
+        public string ViewTimeSelectionFormula { get; set; }
+
+        /// <summary>The bound rows: the first table of the report's data set.</summary>
+        public DataTable Rows { get { return grid.DataSource as DataTable; } }
+
+        public object ReportSource
+        {
+            get { return source; }
+            set
+            {
+                source = value;
+                var ds = (value as CrystalDecisions.CrystalReports.Engine.ReportDocument)?.DataSource as DataSet;
+                grid.DataSource = ds != null && ds.Tables.Count > 0 ? ds.Tables[0] : null;
+            }
+        }
+    }
+}

@@ -1,0 +1,149 @@
+Imports System.IO
+Imports System.Reflection
+Imports BraneRix
+Imports Xunit
+
+' B1, B2, B5, B9, B13 through 011's own code as a host joins it (Activation.DoActivation), under Xvfb.
+' The dialog is modal: a WinForms timer runs each step on the UI thread once the form is shown.
+<Collection("frmEvalutation")>
+Public Class ActivationDialogTests
+    Private Shared failure As Exception
+
+    ' The dialog makes a "C:\Temp" folder in the working directory: keep it out of the source tree.
+    Shared Sub New()
+        Environment.CurrentDirectory = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "BraneRix.Tests")).FullName
+    End Sub
+
+    ' Runs body on the shown form of type T, then (for the main dialog) closes it the way the user's close does.
+    Private Shared Sub WhenShown(Of T As Form)(ByVal body As Action(Of T), Optional ByVal typeName As String = Nothing)
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso (typeName Is Nothing OrElse x.GetType().Name = typeName))
+                                If f Is Nothing Then Return
+                                tm.Stop()
+                                Try
+                                    body(f)
+                                Catch ex As Exception
+                                    failure = ex
+                                End Try
+                                Dim ev = TryCast(f, frmEvalutation)
+                                If ev IsNot Nothing AndAlso ev.Visible Then ev.AskQuit = False : ev.Close()
+                            End Sub
+        tm.Start()
+    End Sub
+
+    ' Answers the next message boxes with OK.
+    Private Shared Sub AnswerMessageBoxes(ByVal count As Integer)
+        WhenShown(Of Form)(Sub(f)
+                               f.DialogResult = DialogResult.OK
+                               If count > 1 Then AnswerMessageBoxes(count - 1)
+                           End Sub, "MessageBoxForm")
+    End Sub
+
+    Private Shared Function OpenDialog(ByVal body As Action(Of frmEvalutation), Optional ByRef registered As Boolean = False) As Boolean
+        failure = Nothing
+        For Each p In {"XML", "images", "oldt.inf", "OleTxOl.tlb"}
+            Dim full = Path.Combine(Application.StartupPath, p)
+            If Directory.Exists(full) Then Directory.Delete(full, True)
+            If File.Exists(full) Then File.Delete(full)
+        Next
+        Activation.CdKeyNo = "8557"
+        Activation.CdControlFile = "DEFAE"
+        Activation.ExpirationDays = 25591
+        Activation.PurchaseUrl = "http://127.0.0.1:8765/bookstore/online-cd.aspx"
+        WhenShown(body)
+        Dim result = New Activation().DoActivation(registered)
+        If failure IsNot Nothing Then Throw New Exception("in the dialog: " & failure.Message, failure)
+        Return result
+    End Function
+
+    Private Shared Sub Raise(ByVal c As Control, ByVal method As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
+    End Sub
+
+    <Fact>
+    Public Sub B1_FreshFolder_EngineRefuses_DialogOpensOnStartPanel_ClosedGivesFalse()
+        Dim registered As Boolean = True
+        Dim result = OpenDialog(Sub(f)
+                                    Assert.True(File.Exists(Path.Combine(Application.StartupPath, "XML", "ProductInformation.xml")))
+                                    Assert.True(File.Exists(Path.Combine(Application.StartupPath, "XML", "UserInformation.xml")))
+                                    Assert.True(f.pnlevaluate0.Visible)
+                                    Assert.False(f.PnlEvaluate1.Visible)
+                                End Sub, registered)
+        Assert.False(result)
+        Assert.False(registered)
+        Assert.Equal(0S, CRYPTO.LicenseCheck(25591))
+        Assert.Equal(0S, CRYPTO.SetActivationCode("1234-5678-9ABC-DEF0-1234-5678"))
+    End Sub
+
+    <Fact>
+    Public Sub B2_StartChoicesShowTheirPanels_ExitAsksWithFrmMsgExit()
+        Dim asked As Boolean
+        OpenDialog(Sub(f)
+                       f.Radio_Act.Checked = True
+                       f.PictureBox17_Click(Nothing, EventArgs.Empty)
+                       Assert.True(f.pnlwebuser.Visible)
+                       f.ShowPenalbyName("pnlevaluate0")
+                       f.Radio_Eva.Checked = True
+                       f.PictureBox17_Click(Nothing, EventArgs.Empty)
+                       Assert.True(f.pnlwebuser.Visible)
+                       ' Exit: Cancel in frmMsgExit keeps the dialog open.
+                       WhenShown(Of frmMsgExit)(Sub(m)
+                                                    asked = True
+                                                    m.DialogResult = DialogResult.Cancel
+                                                End Sub)
+                       Raise(f.PictureBox24, "OnClick", EventArgs.Empty)
+                       Assert.True(asked)
+                       Assert.True(f.Visible)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub B5_TypedAndPastedKeys_InvalidKey_NextShowsThisMachinesSerialCode()
+        OpenDialog(Sub(f)
+                       f.ShowPenalbyName("pnlevaluate1")
+                       ' Typed: three groups of four; a key that does not decode to a product is refused.
+                       f.txtCDKey1.Text = "ABCD" : f.txtCDKey2.Text = "EFGH" : f.txtCDKey3.Text = "JKLM"
+                       Raise(f.txtCDKey3, "OnKeyUp", New KeyEventArgs(Keys.M))
+                       Assert.True(f.Panel6.Visible)
+                       Assert.Equal("Key not valid. Please check key.", f.LblActivating4.Text)
+                       Assert.False(f.PictureBox4.Visible)
+                       ' Pasted: Ctrl+V splits the clipboard key into the three boxes.
+                       f.txtCDKey1.Text = "" : f.txtCDKey2.Text = "" : f.txtCDKey3.Text = ""
+                       Clipboard.SetText("WXYZ-2345-6789")
+                       Raise(f.txtCDKey1, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.V))
+                       Assert.Equal({"WXYZ", "2345", "6789"}, {f.txtCDKey1.Text, f.txtCDKey2.Text, f.txtCDKey3.Text})
+                       ' Next, behind the key check: the serialization code from this machine's licence engine.
+                       cdKey = "WXYZ-2345-6789"
+                       ResetSerialNumber()
+                       Dim engine As String = Space(19)
+                       CRYPTO.GetEncryptedInfo(engine)
+                       Dim code = f.lblSerializationCode1.Text
+                       Assert.Matches("^\w{4}-\w{4}-\w{4}-\w{4}-\w{4}$", code)
+                       Assert.Equal(engine.Substring(0, 4), code(1) & code(3) & code(6) & code(8))
+                       Assert.Equal("WXYZ-2345-6789", f.lblKeyEntered1.Text)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub B9_ResetSerialNumber_ConfirmedShowsSerialCode()
+        OpenDialog(Sub(f)
+                       f.ShowPenalbyName("pnlevaluate3")
+                       f.lblSerializationCode1.Text = ""
+                       AnswerMessageBoxes(2)
+                       Raise(f.PictureBox11, "OnClick", EventArgs.Empty)
+                       Assert.Matches("^\w{4}-\w{4}-\w{4}-\w{4}-\w{4}$", f.lblSerializationCode1.Text)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub B13_MediaNotFound_ShowsInsertMediaMessage()
+        Dim shown As Boolean
+        WhenShown(Of frmMsgShow)(Sub(m)
+                                     shown = m.PictureBox1.Visible AndAlso Not m.PictureBox2.Visible
+                                     m.btnOk.PerformClick()
+                                 End Sub)
+        Assert.Equal("\Files", ShowMediaNotFound("\Files"))
+        Assert.True(shown)
+    End Sub
+End Class
