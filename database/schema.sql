@@ -353,3 +353,6 @@ CREATE TABLE IF NOT EXISTS DeducteeMasterRevised (
 
 -- 007 FrmNewDownloader / Form_LiveUpdateSt1 and 010 Form1 (types as 010 creates it on SQL Server)
 CREATE TABLE IF NOT EXISTS ETdsLiveUpdate (LiveUpdateNo varchar(50), Description varchar(255), DateOfLiveUpdate varchar(50));
+-- The installed update that 010 Form1 seeds when it creates the table on SQL Server (its T-SQL does not run here).
+INSERT INTO ETdsLiveUpdate (LiveUpdateNo, Description, DateOfLiveUpdate)
+  SELECT '2600', 'As on Jan 15, 2025', '15/01/2025' WHERE NOT EXISTS (SELECT 1 FROM ETdsLiveUpdate);

@@ -11,8 +11,12 @@ Public Class Form_LiveUpdateSt1
     Public FullPath As String = ""
 
 
-    Private Declare Sub ReleaseCapture Lib "user32" ()
-    Private Declare Sub SendMessage Lib "user32" Alias "SendMessageA" (ByVal hWnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer)
+    Private Sub ReleaseCapture() ' user32 is not on Mono: managed stand-ins of the two calls
+        Capture = False
+    End Sub
+    Private Sub SendMessage(ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer)
+        WndProc(Message.Create(hWnd, wMsg, New IntPtr(wParam), New IntPtr(lParam)))
+    End Sub
 
 
     ''' <summary>

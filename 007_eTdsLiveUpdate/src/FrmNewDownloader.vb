@@ -9,9 +9,13 @@ Public Class FrmNewDownloader
 #Region "Variable Declaration Part"
     Dim FileSize As Long = 0
     Dim boolNewLiveUpdate As Boolean
-    Private Declare Sub ReleaseCapture Lib "user32" ()
+    Private Sub ReleaseCapture() ' user32 is not on Mono: managed stand-ins of the two calls
+        Panel1.Capture = False
+    End Sub
 
-    Private Declare Sub SendMessage Lib "user32" Alias "SendMessageA" (ByVal hWnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer)
+    Private Sub SendMessage(ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer)
+        WndProc(Message.Create(hWnd, wMsg, New IntPtr(wParam), New IntPtr(lParam)))
+    End Sub
 
     Const WM_NCLBUTTONDOWN = &HA1
     Const HTCAPTION = 2
@@ -153,7 +157,7 @@ Public Class FrmNewDownloader
                     End If
                     ''***** Execute code After downloading all Live updates.
                     Newd = Application.StartupPath
-                    Newd = Mid(Newd, 1, InStr(Newd, ":", 1))
+                    Newd = Mid(Newd, 1, InStr(Newd, ":"))
                     Newd = Newd & "\RenreDorData"
                     If Not Directory.Exists(Newd) Then
                         Directory.CreateDirectory(Newd)
@@ -255,15 +259,15 @@ Public Class FrmNewDownloader
 
                     Dim nodeListMDir As XmlNodeList = doc.SelectNodes("BaseVersion/ProductName/VersionNumber/PerformAction/MakeDirectory/MDir")
                     For Each node As XmlNode In nodeListMDir
-                        If Not (Directory.Exists(Mid(Newd, 1, InStr(Newd, ":", 1)) & node.Attributes("DirectoryPath").Value)) Then
-                            Directory.CreateDirectory(Mid(Newd, 1, InStr(Newd, ":", 1)) & node.Attributes("DirectoryPath").Value)
+                        If Not (Directory.Exists(Mid(Newd, 1, InStr(Newd, ":")) & node.Attributes("DirectoryPath").Value)) Then
+                            Directory.CreateDirectory(Mid(Newd, 1, InStr(Newd, ":")) & node.Attributes("DirectoryPath").Value)
                         End If
                     Next
                     Dim nodeListExeDir As XmlNodeList = doc.SelectNodes("BaseVersion/ProductName/VersionNumber/PerformAction/ExeFile/Exe")
                     For Each node As XmlNode In nodeListExeDir
                         If node.Attributes("SourceDirectory").Value <> "" Then 'For Exe file copy in BIN folder
                             SourcePath = node.Attributes("SourceDirectory").Value
-                            SourcePath = Mid(Newd, 1, InStr(Newd, ":", 1)) & SourcePath
+                            SourcePath = Mid(Newd, 1, InStr(Newd, ":")) & SourcePath
                             Dim DocumentNode As String = ""
                             Dim nodeListDocuments As XmlNodeList = doc.SelectNodes("BaseVersion/ProductName/VersionNumber")
                             For Each itemDoc As XmlNode In nodeListDocuments
@@ -292,7 +296,7 @@ Public Class FrmNewDownloader
 
                         If node.Attributes("SourceDirectory").Value <> "" And node.Attributes("DestinationDirectory").Value <> "" Then
                             SourcePath = node.Attributes("SourceDirectory").Value
-                            SourcePath = Mid(Newd, 1, InStr(Newd, ":", 1)) & SourcePath
+                            SourcePath = Mid(Newd, 1, InStr(Newd, ":")) & SourcePath
                             DestinationPath = node.Attributes("DestinationDirectory").Value
                             Dim strarrysplit() As String = Split(My.Application.Info.DirectoryPath.ToString(), "\bin")
                             DestinationPath = strarrysplit(0) & DestinationPath
@@ -330,11 +334,11 @@ Public Class FrmNewDownloader
                     '-------------------------------------------------------------------------------
                     Dim drArr As DataRow() = WebLvDt.Tables(0).Select("LiveUpdate_No=" & ListView_DTL_LUpdt.Items(k).Text.Substring(7))
                     ' For dbase updation in existing DB only 1 Database
-                    Dim objConnection As New OleDb.OleDbConnection(sConnectionString)
+                    Dim objConnection As New Npgsql.NpgsqlConnection(sConnectionString)
                     Try
                         For i = 0 To WebLvDt.Tables(0).Rows.Count - 1
                             If objConnection.State = ConnectionState.Closed Then objConnection.Open()
-                            Dim objDBCommand As New OleDb.OleDbCommand("INSERT INTO ETdsLiveUpdate(LiveUpdateNo,Description,DateOfLiveUpdate) VALUES(?,?,?)", objConnection)
+                            Dim objDBCommand As New Npgsql.NpgsqlCommand("INSERT INTO ETdsLiveUpdate(LiveUpdateNo,Description,DateOfLiveUpdate) VALUES(@LiveUpdateNo,@Description,@DateOfLiveUpdate)", objConnection)
                             objDBCommand.Parameters.AddWithValue("@LiveUpdateNo", WebLvDt.Tables(0).Rows(i)(1).ToString())
                             objDBCommand.Parameters.AddWithValue("@Description", WebLvDt.Tables(0).Rows(i)(3).ToString())
                             objDBCommand.Parameters.AddWithValue("@DateOfLiveUpdate", WebLvDt.Tables(0).Rows(i)(2).ToString())

@@ -6,7 +6,7 @@ Imports System.Drawing
 Imports System.Xml.Serialization
 Imports Microsoft.Win32
 Imports System.IO.Ports
-Imports System.Data.OleDb
+Imports Npgsql
 Imports System.Threading
 Imports System.Text
 Imports Newtonsoft.Json
@@ -62,7 +62,7 @@ Public Class Form1
     Private rememberInterval As Int64 = 0
 
 
-    Public Const ApisUrl As String = "https://liveapi.vendor.example/offlineproductsbackend/api/v1/offlineProducts/"
+    Public ApisUrl As String = My.Settings.ApisUrl
 
     Private WebDsMessage As New DataSet
 
@@ -873,8 +873,8 @@ Public Class Form1
     Private Function GetCDKEY() As String
         Dim dsCdKey As New DataSet
         Try
-            Dim msCon As New OleDbConnection
-            Dim msCmd As New OleDbCommand
+            Dim msCon As New NpgsqlConnection
+            Dim msCmd As New NpgsqlCommand
             Dim str As String = ""
 
             msCon.ConnectionString = strConnectionString
@@ -1070,11 +1070,11 @@ Public Class Form1
         While True
 
             Dim ds As New DataSet
-            Dim ad As OleDbDataAdapter
+            Dim ad As NpgsqlDataAdapter
             Try
-                Dim con As New OleDbConnection
+                Dim con As New NpgsqlConnection
                 con.ConnectionString = strConnectionString
-                ad = New OleDbDataAdapter("Select Max(LiveUpdateNo) From eTDSLiveUpdate", con)
+                ad = New NpgsqlDataAdapter("Select Max(LiveUpdateNo) From eTDSLiveUpdate", con)
                 ad.Fill(ds, "LiveUpdate")
                 RetryCheckCounter = 0
                 Return ds
@@ -1117,15 +1117,15 @@ Public Class Form1
     ''' </summary>
     Public Function ExecuteQuery(ByVal strQry) As String
         Try
-            Dim msCon As New OleDbConnection
-            Dim msCmd As New OleDbCommand
+            Dim msCon As New NpgsqlConnection
+            Dim msCmd As New NpgsqlCommand
             Dim retVal As Object
 
 
             msCon.ConnectionString = strConnectionString
             If msCon.State = ConnectionState.Closed Then msCon.Open()
 
-            msCmd = New OleDbCommand(strQry, msCon)
+            msCmd = New NpgsqlCommand(strQry, msCon)
             retVal = msCmd.ExecuteScalar()
             Return retVal
 

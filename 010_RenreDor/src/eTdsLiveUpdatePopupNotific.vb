@@ -94,6 +94,6 @@ Public Class JsonData
     Public sDate As String
     Public HyperLink As String
     Public CDCode As String
-    Private CdTitle As String
-    Private IsDeleted As String
+    Public CdTitle As String
+    Public IsDeleted As String
 End Class

@@ -67,6 +67,14 @@ Namespace My
         End Property
         
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://liveapi.vendor.example/offlineproductsbackend/api/v1/offlineProducts/")>  _
+        Public ReadOnly Property ApisUrl() As String
+            Get
+                Return CType(Me("ApisUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("https://liveupdate.example/LiveUpdate_WebService/Service.asmx")>  _
         Public ReadOnly Property eTDSPopup_GetList_Service() As String
