@@ -100,8 +100,8 @@ Public Class ScrollText
             ' Before Loadtext runs, the two initial entries hold no Label. The empty Catch lets an
             ' early FontChanged pass.
             Try
-                TextToScroll(i).Label.Height = (Me.Font.Height * iHeight)
-                TextToScroll(i).Label.Top = Panel.Height + (i * (Me.Font.Height * iHeight))
+                TextToScroll(i).Label.Height = (Me.Font.Height * iHeight) + 2
+                TextToScroll(i).Label.Top = Panel.Height + (i * ((Me.Font.Height * iHeight) + 2))
             Catch ex As Exception
             End Try
         Next
@@ -190,7 +190,6 @@ Public Class ScrollText
         ' Lines is a structure, so each item is a copy, but Label is a reference and the changes
         ' apply to the real label.
         For Each myLabel As Lines In TextToScroll
-            Application.DoEvents()
             ' Label i shows piece i, reread every tick. Trim drops the leftover LF. Text set later
             ' must have at least as many pieces as there are labels.
             myLabel.Label.Text = _Text.Split(vbCrLf)(Line).ToString.Trim
@@ -207,7 +206,6 @@ Public Class ScrollText
             Else
                 myLabel.Label.Top = Panel.Height
             End If
-            Application.DoEvents()
             myLabel.Label.TextAlign = _TextAlign
             myLabel.Label.AutoSize = _AutoSize
             myLabel.Label.BackColor = Me.BackColor

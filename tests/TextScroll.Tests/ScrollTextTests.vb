@@ -15,8 +15,23 @@ Public Class ScrollTextTests
         Return ctl.Controls(0).Controls.OfType(Of Label)().ToList()
     End Function
 
+    ' The host runs on its own thread, so a message loop that never ends fails the test instead of hanging it.
     <Fact>
-    Public Sub HostedScrollText_ScrollsTheLines_PausesOnHover_AndCloses()
+    Public Sub HostedScrollText_DrawsAndScrollsTheLines_PausesOnHover_AndTheRunEndsOnClose()
+        Dim failure As Exception = Nothing
+        Dim ui As New Threading.Thread(Sub()
+                                           Try
+                                               RunHost()
+                                           Catch ex As Exception
+                                               failure = ex
+                                           End Try
+                                       End Sub) With {.IsBackground = True}
+        ui.Start()
+        Assert.True(ui.Join(10000), "Application.Run of the host ends when its form closes")
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    Private Shared Sub RunHost()
         Dim host As New Form With {.Width = 400, .Height = 200}
         Dim ticker As New ScrollText With {.Dock = DockStyle.Fill}
         host.Controls.Add(ticker)
@@ -29,6 +44,11 @@ Public Class ScrollTextTests
         Dim shown = Labels(ticker).Where(Function(l) l.Text <> "").ToList()
         Assert.Contains(shown, Function(l) l.Text = "second line")
         Dim label As Label = shown.First(Function(l) l.Text = "second line")
+        ' The line's text is drawn: some pixels differ from the label's background.
+        Dim shot As New Bitmap(label.Width, label.Height)
+        label.DrawToBitmap(shot, New Rectangle(Point.Empty, label.Size))
+        Assert.NotEmpty(From x In Enumerable.Range(0, shot.Width), y In Enumerable.Range(0, shot.Height)
+                        Where shot.GetPixel(x, y).ToArgb() <> label.BackColor.ToArgb())
         Dim top As Integer = label.Top
         Pump(200)
         Assert.True(label.Top < top, "the line moves up")
@@ -44,7 +64,13 @@ Public Class ScrollTextTests
         Pump(200)
         Assert.NotEqual(top, label.Top)
 
-        host.Close()
+        ' A close request that arrives while the ticker moves its lines, as the window's close box sends it.
+        Dim asked As Boolean = False
+        AddHandler label.LocationChanged, Sub()
+                                              If Not asked Then host.BeginInvoke(New MethodInvoker(AddressOf host.Close))
+                                              asked = True
+                                          End Sub
+        Application.Run(host)
         Assert.True(host.IsDisposed)
     End Sub
 End Class
