@@ -1,3 +1,3 @@
-' Written from the callers (002 ClsDLTransaction.3-7): they only create a Section and never use it.
+' A tax section; the import code creates one per row and reads no member of it.
 Public Class Section
 End Class

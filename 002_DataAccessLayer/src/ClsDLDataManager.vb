@@ -3,13 +3,11 @@ Imports Npgsql
 Imports NpgsqlTypes
 
 ''' <summary>
-''' Data access for ClsDLTransaction on PostgreSQL (Npgsql), in place of the product's SQL Server
-''' data manager, which no part defines. Members and forms are taken from their callers.
-''' The connection string is the appSettings value "ETdsConnectionString" of the host's config
-''' file, or the shared default below.
+''' Data access for ClsDLTransaction on PostgreSQL (Npgsql). The connection string is the
+''' appSettings value "ETdsConnectionString" of the host's config file, or the default below.
 ''' </summary>
 Public Class ClsDLDataManager
-    Public Shared DefaultConnectionString As String = "Host=127.0.0.1;Port=5432;Database=etds;Username=postgres;Password=postgres"
+    Private Const DefaultConnectionString As String = "Host=127.0.0.1;Port=5432;Database=etds;Username=postgres;Password=postgres"
 
     Public Shared ReadOnly Property ConnectionString As String
         Get
@@ -49,7 +47,6 @@ Public Class ClsDLDataManager
     End Sub
 
     Public Shared Function executequery(ByVal sql As String, ByVal tr As NpgsqlTransaction) As Integer
-        If tr Is Nothing Then Return executequery(sql, True)
         Using cmd As New NpgsqlCommand(sql, tr.Connection, tr)
             Return cmd.ExecuteNonQuery()
         End Using
@@ -89,7 +86,6 @@ Public Class ClsDLDataManager
     ''' <summary>Inserts every row of dt into dt.TableName, stamping the created/updated columns.</summary>
     Public Shared Function SaveObject(ByVal dt As DataTable, ByVal currentuser As String, ByVal mode As Integer, ByVal tr As NpgsqlTransaction, ByVal extra As String) As Boolean
         For Each row As DataRow In dt.Rows
-            If row.RowState = DataRowState.Deleted Then Continue For
             Stamp(dt, row, currentuser, True)
             Dim names As New List(Of String), marks As New List(Of String)
             Dim cmd As New NpgsqlCommand()
@@ -107,7 +103,6 @@ Public Class ClsDLDataManager
 
     ''' <summary>UPDATE dt.TableName SET every column but keyColumn WHERE whereSql, from Rows(0).</summary>
     Public Shared Function UpdateObject(ByVal dt As DataTable, ByVal currentuser As String, ByVal whereSql As String, ByVal keyColumn As String, ByVal tr As NpgsqlTransaction, ByVal mode As Integer, ByVal extra As String) As Boolean
-        If dt.Rows.Count = 0 Then Return False
         Dim row As DataRow = dt.Rows(0)
         Stamp(dt, row, currentuser, False)
         Dim sets As New List(Of String)

@@ -563,6 +563,7 @@ Partial Public Class ClsDLTransaction
     ''' </summary>
     Public Function saveTransactionforRevised(ByVal currentuser As String) As Boolean
         Dim mTra As Npgsql.NpgsqlTransaction = Nothing
+        Dim con As Npgsql.NpgsqlConnection = Nothing
         Try
             saveTransactionforRevised = False
             Dim ochallan As String = ""
@@ -572,6 +573,7 @@ Partial Public Class ClsDLTransaction
             ' committed data only.
             ochallan = ClsDLDataManager.GetScalarValue("Select Challanid from headentrytaxdeposit  where OldChallanID='" & Replace(Me.Challanid, "'", "''") & "'")
             ClsDLDataManager.attachTransaction(mTra)
+            con = mTra.Connection
             ' The entry is saved first, inside the transaction. The reassignment below runs only
             ' if this save succeeds, so entries are never moved for a save that failed.
             saveTransactionforRevised = ClsDLDataManager.SaveObject(Me.gTableTran, currentuser, 0, mTra, "")
@@ -595,6 +597,9 @@ Partial Public Class ClsDLTransaction
             saveTransactionforRevised = False
             mTra.Rollback()
             Return False
+        Finally
+            ' The connection that attachTransaction opened goes back to the pool once the transaction has ended.
+            If con IsNot Nothing Then con.Close()
         End Try
     End Function
 End Class

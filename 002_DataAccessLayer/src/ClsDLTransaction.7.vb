@@ -118,6 +118,7 @@ Partial Public Class ClsDLTransaction
             End Try
 
             For i = 0 To DTDeductee.Tables(0).Rows.Count - 1
+                If Not DTDeductee.Tables(0).Rows(i).RowState = DataRowState.Deleted Then
                 '' 23 August 2021 work start
                 If System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNotFiledThreePreceeding")) = "" Then
                     DTDeductee.Tables(0).Rows(i)("IsNotFiledThreePreceeding") = "No"
@@ -131,8 +132,6 @@ Partial Public Class ClsDLTransaction
                 If Convert.ToString(DTDeductee.Tables(0).Rows(i)("SurCheck5")) = "" Then
                     DTDeductee.Tables(0).Rows(i)("SurCheck5") = "False"
                 End If
-
-                If Not DTDeductee.Tables(0).Rows(i).RowState = DataRowState.Deleted Then
 
                     formcode_ = DTDeductee.Tables(0).Rows(i)("FormCode").ToString
 

@@ -18,7 +18,7 @@ static class Program
         fields.Rows.Add("Amount paid", "PaymentAmount", "N");
         fields.Rows.Add("Date paid (dd-MMM-yyyy)", "DateAmountPaid", "D");
 
-        var form = new Form { Text = "Selection query example", Width = 880, Height = 150 };
+        var form = new Form { Text = "Selection query example", Width = 1000, Height = 150 };
         var query = new GenerateSelectionQuery { Left = 5, Top = 5 };
         var button = new Button { Text = "Generate query", Left = 15, Top = 80, Width = 150 };
         button.Click += (s, e) => MessageBox.Show("WHERE " + query.GenerateQuery(), form.Text);

@@ -86,16 +86,19 @@ Public Class DataAccessTests
         Assert.Equal("editor", again.LastUpdatedBy)
     End Sub
 
+    ' The test project's App.config allows 3 pooled connections: each save must give its own back.
     <Fact>
     Public Sub D4_SaveForRevisedMovesRevisedRowsToReplacementChallan()
         Dim oldC = Guid.NewGuid().ToString(), newC = Guid.NewGuid().ToString()
         Exec("insert into headentrytaxdeposit (challanid,Orgid,OldChallanID) values (@p0,@p1,@p2)", newC, Org, oldC)
         Exec("insert into DeducteeTransactions (Transactionid,Orgid,Challanid,FlagRevised) values (@p0,@p1,@p2,1)", Guid.NewGuid().ToString(), Org, oldC)
         Exec("insert into DeducteeTransactions (Transactionid,Orgid,Challanid,FlagRevised) values (@p0,@p1,@p2,0)", Guid.NewGuid().ToString(), Org, oldC)
-        Dim t As New ClsDLTransaction(Org, "DED1", False, 0)
-        t.Challanid = oldC
-        Assert.True(t.saveTransactionforRevised("tester"))
-        Assert.Equal(3, Count("DeducteeTransactions"))
+        For i = 1 To 5
+            Dim t As New ClsDLTransaction(Org, "DED1", False, 0)
+            t.Challanid = oldC
+            Assert.True(t.saveTransactionforRevised("tester"))
+        Next
+        Assert.Equal(7, Count("DeducteeTransactions"))
         Assert.Equal(1, Count("DeducteeTransactions", " and Challanid='" & newC & "'"))
     End Sub
 
@@ -171,7 +174,11 @@ Public Class DataAccessTests
     <Fact>
     Public Sub D10_RevisedImport2013StoresRowMasterAndSequence()
         SeedRevised()
-        Assert.True(ClsDLTransaction.saveImportsTransDataRevisedToDB2013("tester", Org, Grid("26Q", "194C", "IsTDSliable27EQ", "Yes"), "2015", New ProgressBar, "26Q", "2"))
+        ' A grid row the user deleted is left out; the good row is stored.
+        Dim ds = Grid("26Q", "194C", "IsTDSliable27EQ", "Yes")
+        Dim gone = ds.Tables(0).Rows.Add(ds.Tables(0).Rows(0).ItemArray)
+        ds.AcceptChanges() : gone.Delete()
+        Assert.True(ClsDLTransaction.saveImportsTransDataRevisedToDB2013("tester", Org, ds, "2015", New ProgressBar, "26Q", "2"))
         Assert.Equal(1, Count("DeducteeTransactionsRevised", " and RecordFlag='A' and DD_FVU_dd_sequenceno=4 and DDNameT='O''Neil'"))
         Assert.Equal("Rao", Stored("DeducteeMasterRevised", "LastName"))
     End Sub

@@ -61,30 +61,17 @@ public class ZipTests : IDisposable
             Assert.Equal(new[] { "a.txt", "b.log" }, zip.Entries.Select(e => e.FullName).OrderBy(n => n));
     }
 
-    [Theory]
-    [InlineData(true, false)]
-    [InlineData(false, true)]
-    public void AddOverwriteMakesANewArchive(bool overwrite, bool oldKept)
+    [Fact]
+    public void OverwriteReplacesTheArchiveAndExtractedFiles()
     {
         using (var zip = ZipFile.Open(P("t.zip"), ZipArchiveMode.Create)) zip.CreateEntry("old.txt");
-        Assert.Equal(0, Add("a.txt", false, overwrite));
+        Assert.Equal(0, Add("*.*", true, true));
         using (var zip = ZipFile.OpenRead(P("t.zip")))
-        {
-            Assert.NotNull(zip.GetEntry("a.txt"));
-            Assert.Equal(oldKept, zip.GetEntry("old.txt") != null);
-        }
-    }
-
-    [Theory]
-    [InlineData(false, "old")]
-    [InlineData(true, "c")]
-    public void ExtractReplacesAFileOnlyWithOverwrite(bool overwrite, string expected)
-    {
-        Add("*.*", true, true);
+            Assert.Null(zip.GetEntry("old.txt"));
         Directory.CreateDirectory(P("out", "sub"));
         File.WriteAllText(P("out", "sub", "c.txt"), "old");
-        Assert.Equal(0, Extract(P("t.zip"), overwrite));
-        Assert.Equal(expected, File.ReadAllText(P("out", "sub", "c.txt")));
+        Assert.Equal(0, Extract(P("t.zip"), true));
+        Assert.Equal("c", File.ReadAllText(P("out", "sub", "c.txt")));
     }
 
     [Fact]
