@@ -58,7 +58,7 @@ Public Class ClsFldRight
         objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
                                                       FileSystemRights.FullControl, _
                                                       InheritanceFlags.None, _
-                                                      PropagationFlags.InheritOnly, _
+                                                      PropagationFlags.None, _
                                                       AccessControlType.Allow))
         If RemoveExistingPermissions = True Then
             objSec.SetAccessRuleProtection(True, False)
@@ -88,7 +88,7 @@ Public Class ClsFldRight
         objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
                                                       FileSystemRights.FullControl, _
                                                       InheritanceFlags.None, _
-                                                      PropagationFlags.InheritOnly, _
+                                                      PropagationFlags.None, _
                                                       AccessControlType.Allow))
 
 
@@ -180,7 +180,7 @@ Public Class ClsFldRight
             objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
                                                           FileSystemRights.FullControl, _
                                                           InheritanceFlags.None, _
-                                                          PropagationFlags.InheritOnly, _
+                                                          PropagationFlags.None, _
                                                           AccessControlType.Allow))
 
 

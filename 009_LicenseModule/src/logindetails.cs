@@ -7,7 +7,7 @@ namespace LicenseModule
         /// <summary>
         /// The list may be null when the payload lacks it.
         /// </summary>
-        public List<logindetail> logindetails { get; set; }
+        public List<logindetails> logindetails { get; set; }
     }
     public class logindetails
     {

@@ -83,7 +83,6 @@ namespace System.Management
             set { Props[propertyName] = value; }
         }
 
-        public object GetPropertyValue(string propertyName) { return this[propertyName]; }
         public void Dispose() { }
     }
 

@@ -41,38 +41,32 @@ namespace System.Management
                 case "win32_computersystem": return new List<ManagementObject> { ComputerSystem() };
                 case "win32_processor": return Processors();
                 case "win32_baseboard":
-                    return new List<ManagementObject> { Make("Win32_BaseBoard", "Name", "Base Board", "Tag", "Base Board",
-                        "SerialNumber", Read("/sys/class/dmi/id/board_serial") ?? "", "Product", Read("/sys/class/dmi/id/board_name") ?? "",
-                        "Manufacturer", Read("/sys/class/dmi/id/board_vendor") ?? "") };
+                    return new List<ManagementObject> { Make("Win32_BaseBoard", "Name", "Base Board",
+                        "SerialNumber", Read("/sys/class/dmi/id/board_serial") ?? "") };
                 case "win32_logicaldisk": return new List<ManagementObject> { LogicalDiskC() };
                 case "win32_networkadapterconfiguration": return Adapters();
                 default: throw new ManagementException("Invalid class");
             }
         }
 
-        static string[] RootMount()
+        // The device of the root file system. mountinfo: "id parent maj:min root mountpoint options ... - fstype source superoptions"
+        static string RootDevice()
         {
-            // mountinfo: "id parent maj:min root mountpoint options ... - fstype source superoptions"
             foreach (var line in File.ReadAllLines("/proc/self/mountinfo"))
             {
                 var f = line.Split(' ');
-                if (f.Length > 4 && f[4] == "/")
-                {
-                    var rest = line.Substring(line.IndexOf(" - ") + 3).Split(' ');
-                    return new[] { rest[0], rest[1] };
-                }
+                if (f.Length > 4 && f[4] == "/") return line.Substring(line.IndexOf(" - ") + 3).Split(' ')[1];
             }
-            return new[] { "", "" };
+            return "";
         }
 
         static ManagementObject OperatingSystem()
         {
             var release = (Read("/etc/os-release") ?? "").Split('\n').FirstOrDefault(l => l.StartsWith("PRETTY_NAME="));
             var caption = release == null ? "Linux" : release.Substring(12).Trim('"');
-            return Make("Win32_OperatingSystem", "Caption", caption, "Name", caption + "|/|" + RootMount()[1],
+            return Make("Win32_OperatingSystem", "Name", caption + "|/|" + RootDevice(),
                 "Version", Read("/proc/sys/kernel/osrelease") ?? Environment.OSVersion.Version.ToString(),
-                "CSName", Environment.MachineName, "WindowsDirectory", "/", "SystemDirectory", "/usr/bin",
-                "OSArchitecture", Environment.Is64BitOperatingSystem ? "64-bit" : "32-bit");
+                "CSName", Environment.MachineName, "WindowsDirectory", "/", "OSArchitecture", Environment.Is64BitOperatingSystem ? "64-bit" : "32-bit");
         }
 
         static ManagementObject ComputerSystem()
@@ -83,8 +77,7 @@ namespace System.Management
             var type = arch == "x86_64" ? "x64-based PC" : arch == "aarch64" ? "ARM64-based PC" : "X86-based PC";
             return Make("Win32_ComputerSystem", "Name", Environment.MachineName,
                 "Manufacturer", Read("/sys/class/dmi/id/sys_vendor") ?? "", "Model", Read("/sys/class/dmi/id/product_name") ?? "",
-                "SystemType", type, "TotalPhysicalMemory", kb * 1024,
-                "NumberOfLogicalProcessors", (uint)Environment.ProcessorCount);
+                "SystemType", type, "TotalPhysicalMemory", kb * 1024);
         }
 
         // One instance per physical package. ProcessorId as Windows reports it: CPUID(1) EDX feature bits
@@ -118,10 +111,8 @@ namespace System.Management
                     for (int b = 0; b < 32; b++) if (EdxFlags[b] != "" && flags.Contains(EdxFlags[b])) edx |= 1u << b;
                     id = edx.ToString("X8") + eax.ToString("X8");
                 }
-                string name, vendor;
-                list.Add(Make("Win32_Processor", "DeviceID", "CPU" + list.Count, "ProcessorId", id,
-                    "Name", d.TryGetValue("model name", out name) ? name : "",
-                    "Manufacturer", d.TryGetValue("vendor_id", out vendor) ? vendor : ""));
+                string name;
+                list.Add(Make("Win32_Processor", "ProcessorId", id, "Name", d.TryGetValue("model name", out name) ? name : ""));
             }
             return list;
         }
@@ -130,11 +121,10 @@ namespace System.Management
         // the superblock when the device can be read, else the first 8 hex digits of /etc/machine-id.
         static ManagementObject LogicalDiskC()
         {
-            var root = RootMount();
             string serial = null;
             try
             {
-                using (var fs = File.OpenRead(root[1]))
+                using (var fs = File.OpenRead(RootDevice()))
                 {
                     var sb = new byte[1024];
                     fs.Seek(1024, SeekOrigin.Begin);
@@ -144,28 +134,22 @@ namespace System.Management
             }
             catch (Exception) { }
             if (serial == null) serial = (Read("/etc/machine-id") ?? "00000000").Substring(0, 8).ToUpperInvariant();
-            var drive = new DriveInfo("/");
-            return Make("Win32_LogicalDisk", "DeviceID", "C:", "VolumeSerialNumber", serial, "FileSystem", root[0],
-                "Size", (ulong)drive.TotalSize, "FreeSpace", (ulong)drive.TotalFreeSpace);
+            return Make("Win32_LogicalDisk", "DeviceID", "C:", "VolumeSerialNumber", serial);
         }
 
         // One instance per network interface except loopback, in ifindex order. MacAddress as WMI writes it
         // ("02:FC:00:00:00:01", null without one); IPEnabled when the interface has an IP address.
         static List<ManagementObject> Adapters()
         {
-            var ips = NetworkInterface.GetAllNetworkInterfaces().ToDictionary(n => n.Name,
-                n => n.GetIPProperties().UnicastAddresses.Select(a => a.Address.ToString()).ToArray());
+            var withIp = new HashSet<string>(NetworkInterface.GetAllNetworkInterfaces()
+                .Where(n => n.GetIPProperties().UnicastAddresses.Count > 0).Select(n => n.Name));
             var list = new List<ManagementObject>();
             foreach (var dir in Directory.GetDirectories("/sys/class/net").OrderBy(d => int.Parse(Read(d + "/ifindex") ?? "0")))
             {
                 if (Read(dir + "/type") == "772") continue;
-                var name = Path.GetFileName(dir);
                 var mac = (Read(dir + "/address") ?? "").ToUpperInvariant();
-                string[] addr;
-                ips.TryGetValue(name, out addr);
-                list.Add(Make("Win32_NetworkAdapterConfiguration", "Index", uint.Parse(Read(dir + "/ifindex") ?? "0"),
-                    "Description", name, "MACAddress", mac.Length == 17 && mac != "00:00:00:00:00:00" ? mac : null,
-                    "IPEnabled", addr != null && addr.Length > 0, "IPAddress", addr != null && addr.Length > 0 ? addr : null));
+                list.Add(Make("Win32_NetworkAdapterConfiguration", "MACAddress", mac.Length == 17 && mac != "00:00:00:00:00:00" ? mac : null,
+                    "IPEnabled", withIp.Contains(Path.GetFileName(dir))));
             }
             return list;
         }
