@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 Imports System.Data
-Imports OleDb = Mono.Data.Sqlite
+Imports Mono.Data.Sqlite
 Public Class ACode_FrmUserRegistration
     Inherits System.Windows.Forms.Form
 
@@ -167,7 +167,7 @@ Public Class ACode_FrmUserRegistration
 
         Try
 
-            Dim sqlCmd As New OleDb.SqliteCommand
+            Dim sqlCmd As New SqliteCommand
             Dim DS As New DataSet
 
             ' conn1 is shared. It is opened only if closed and closed right after the read, so
@@ -175,7 +175,7 @@ Public Class ACode_FrmUserRegistration
             If conn1.State = ConnectionState.Closed Then
                 conn1.Open()
             End If
-            Dim AdapterObj As OleDb.SqliteDataAdapter = New OleDb.SqliteDataAdapter("SELECT *  FROM UserRegistrationInfo", conn1)
+            Dim AdapterObj As SqliteDataAdapter = New SqliteDataAdapter("SELECT *  FROM UserRegistrationInfo", conn1)
             AdapterObj.Fill(DS)
             conn1.Close()
 
@@ -241,7 +241,7 @@ Public Class ACode_FrmUserRegistration
         If conn1.State = ConnectionState.Closed Then
             conn1.Open()
         End If
-        Dim sqlCmd As New OleDb.SqliteCommand
+        Dim sqlCmd As New SqliteCommand
 
         With sqlCmd
             .Connection = conn1
@@ -278,7 +278,7 @@ Public Class ACode_FrmUserRegistration
             If conn1.State = ConnectionState.Closed Then
                 conn1.Open()
             End If
-            Dim AdapterObj As OleDb.SqliteDataAdapter = New OleDb.SqliteDataAdapter("SELECT *  FROM UserRegistrationInfo", conn1)
+            Dim AdapterObj As SqliteDataAdapter = New SqliteDataAdapter("SELECT *  FROM UserRegistrationInfo", conn1)
             AdapterObj.Fill(DS)
 
             If DS.Tables(0).Rows.Count > 0 Then

@@ -217,7 +217,7 @@ Module ACode_ModSoft_KeyRegistration
                     S2 = Space(7)
                     S3 = Space(7)
 
-                    ' The buffer has a fixed length of 7 before the call. A return other than 13
+                    ' The buffer has a fixed length of 19 before the call. A return other than 13
                     ' shows a message but the code still displays whatever is in the buffer.
                     If CRYPTO.GetEncryptedInfo(sActK) <> 13 Then
                         MsgBox("Error in EncryptedInfo", MsgBoxStyle.Critical, ProjectTitle)

@@ -1,7 +1,7 @@
 ''' <summary>
-''' Written from its callers (ComClassGlobal.StartForm): shows each form on its own STA thread with its own
-''' message loop, so a host (or Sub Main) goes on while the form stays open. ShowForm adds a form to that loop;
-''' MessageLoopExit is raised when the last of its forms has closed and the loop has ended.
+''' Shows each form on its own STA thread with its own message loop, so a host (or Sub Main) goes on while the
+''' form stays open. ShowForm adds a form to that loop; MessageLoopExit is raised when the last of its forms has
+''' closed and the loop has ended.
 ''' </summary>
 Public Class FormManager
     Public Event MessageLoopExit()

@@ -375,8 +375,10 @@ Module Mod_StartUp
 
         GlobalVar.DBConnection.Properties("Jet OLEDB:Database Password").Value = "<DATABASE_PASSWORD>"
         GlobalVar.DBConnection.Open()
-        GlobalVar.ConnStr = "Data Source=" & IO.Path.Combine(My.Application.Info.DirectoryPath, "datasql", "etds.mdb") : GlobalVar.conn1 = New Mono.Data.Sqlite.SqliteConnection(GlobalVar.ConnStr)
-        GlobalVar.MasterCDKey = Configuration.ConfigurationManager.AppSettings("MasterCDKey") : GlobalVar.pkey = GlobalVar.MasterCDKey
+        GlobalVar.ConnStr = "Data Source=" & IO.Path.Combine(My.Application.Info.DirectoryPath, "datasql", "etds.mdb")
+        GlobalVar.conn1 = New Mono.Data.Sqlite.SqliteConnection(GlobalVar.ConnStr)
+        GlobalVar.MasterCDKey = Configuration.ConfigurationManager.AppSettings("MasterCDKey")
+        GlobalVar.pkey = GlobalVar.MasterCDKey
 
         dbFileFlag = False
 

@@ -10,13 +10,11 @@ namespace CrystalDecisions.CrystalReports.Engine
 {
     public class ReportDocument
     {
-        public string FileName { get; private set; }
         public object DataSource { get; private set; }
 
         public void Load(string filename)
         {
             if (!File.Exists(filename)) throw new FileNotFoundException("Load report failed.", filename);
-            FileName = filename;
         }
 
         public void SetDataSource(DataSet dataSet) { DataSource = dataSet; }
@@ -36,9 +34,6 @@ namespace CrystalDecisions.Windows.Forms
         public bool DisplayGroupTree { get; set; }
         public string SelectionFormula { get; set; }
         public string ViewTimeSelectionFormula { get; set; }
-
-        /// <summary>The bound rows: the first table of the report's data set.</summary>
-        public DataTable Rows { get { return grid.DataSource as DataTable; } }
 
         public object ReportSource
         {
