@@ -1,5 +1,5 @@
 Imports System.Xml
-' The rest of ModGlobal: the helpers that the form files call and no file defined, written from their callers.
+' The rest of ModGlobal: reading and writing the attributes of XML\UserInformation.xml and XML\ProductInformation.xml.
 ' GetInfoNodeOtherInfoXML and UpdateUserOtherXML come from 009's LicenseModule.Global (project-level import).
 Partial Module ModGlobal
 

@@ -372,8 +372,7 @@ txtPIN.TextChanged, txtFrstName.TextChanged, txtMobile.TextChanged, txtState.Tex
             If MsgBox("Activation code will be send on '" & txteMail.Text & "'.", MsgBoxStyle.OkCancel, sApplicationName) = MsgBoxResult.Cancel Then Exit Sub
             Cursor.Current = Cursors.WaitCursor
             strEmail_Body = "Dear Sir/Madam," & vbNewLine & vbNewLine & "Please give activation code according to attached document." & vbNewLine & vbNewLine & "Thanking You" & vbNewLine & txtFrstName.Text.Trim & " " & txtLastName.Text.Trim
-            ' Runs before the send, which attaches Activation_Report.rtf from the application
-            ' folder.
+            ' Runs before the send, which attaches UserPrintInfo.htm from the application folder.
             UpdateHTMLUserInfo()
             If blnSendMail_Mapi("support@vendor.example", "Activation Code For " & sApplicationName, strEmail_Body, ModGlobal.ApplicationDirectoryPath & "\UserPrintInfo.htm") = False Then
                 MsgBox(sApplicationName & " cannot send your eMail." & vbNewLine & "Please check your microsoft outlook / outlook express settings.", MsgBoxStyle.Critical, sApplicationName)

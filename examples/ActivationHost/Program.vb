@@ -1,6 +1,6 @@
 ' Example host of 011 BraneRix: does the host program's part only. It sets the Activation properties a host sets,
 ' opens the licence / activation dialog with DoActivation and prints the result.
-' Start: MONO_IOMAP=all xvfb-run -a mono examples/ActivationHost/bin/Debug/net48/ActivationHost.exe [CD key]
+' Start: MONO_IOMAP=all xvfb-run -a mono examples/ActivationHost/bin/Debug/net48/ActivationHost.exe [product number, default 8557]
 Module Program
     Sub Main(ByVal args As String())
         Application.EnableVisualStyles()

@@ -1,7 +1,7 @@
 // Stand-in for Microsoft Outlook's automation object "Outlook.Application" (COM, Windows only), with only the
 // members the product calls (ModGlobal.blnSendMail_Mapi): GetNamespace("MAPI").Logon(), CreateItem(0) and the mail
 // item's To, Subject, Body, Attachments.Add, Send. Send writes the message and a copy of each attachment to a new
-// folder in the outbox: %OUTLOOK_OUTBOX% if set, else the folder "Outbox" beside the program.
+// folder in the outbox, the folder "Outbox" beside the program.
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -28,9 +28,7 @@ namespace Outlook
 
         public void Send()
         {
-            string outbox = Environment.GetEnvironmentVariable("OUTLOOK_OUTBOX");
-            if (string.IsNullOrEmpty(outbox)) outbox = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Outbox");
-            string dir = Path.Combine(outbox, DateTime.Now.ToString("yyyyMMdd-HHmmss-fff") + "-" + Guid.NewGuid().ToString("N").Substring(0, 6));
+            string dir = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Outbox", DateTime.Now.ToString("yyyyMMdd-HHmmss-fff") + "-" + Guid.NewGuid().ToString("N").Substring(0, 6));
             Directory.CreateDirectory(dir);
             var lines = new List<string> { "To: " + To, "Subject: " + Subject };
             foreach (string a in Attachments.Files) lines.Add("Attachment: " + Path.GetFileName(a));

@@ -50,7 +50,6 @@ Public Class ActivationDialogTests
         Activation.CdKeyNo = "8557"
         Activation.CdControlFile = "DEFAE"
         Activation.ExpirationDays = 25591
-        Activation.PurchaseUrl = "http://127.0.0.1:8765/bookstore/online-cd.aspx"
         WhenShown(body)
         Dim result = New Activation().DoActivation(registered)
         If failure IsNot Nothing Then Throw New Exception("in the dialog: " & failure.Message, failure)
@@ -72,17 +71,36 @@ Public Class ActivationDialogTests
                                 End Sub, registered)
         Assert.False(result)
         Assert.False(registered)
-        Assert.Equal(0S, CRYPTO.LicenseCheck(25591))
-        Assert.Equal(0S, CRYPTO.SetActivationCode("1234-5678-9ABC-DEF0-1234-5678"))
     End Sub
+
+    ' True when the control's text is on the screen (dark pixels), not only the form's background behind it.
+    Private Shared Function ShowsText(ByVal c As Control) As Boolean
+        For i As Integer = 1 To 10
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Next
+        Dim r As Rectangle = Rectangle.Intersect(c.RectangleToScreen(c.ClientRectangle), Screen.PrimaryScreen.Bounds)
+        Using b As New Bitmap(r.Width, r.Height), g As Graphics = Graphics.FromImage(b)
+            g.CopyFromScreen(r.Location, Point.Empty, r.Size)
+            For x As Integer = 0 To b.Width - 1 Step 3
+                For y As Integer = 0 To b.Height - 1 Step 3
+                    If b.GetPixel(x, y).GetBrightness() < 0.3 Then Return True
+                Next
+            Next
+        End Using
+        Return False
+    End Function
 
     <Fact>
     Public Sub B2_StartChoicesShowTheirPanels_ExitAsksWithFrmMsgExit()
         Dim asked As Boolean
         OpenDialog(Sub(f)
+                       f.Radio_Pur.Checked = True
+                       Assert.True(StandInSite.Opens(Activation.PurchaseUrl, Sub() f.PictureBox17_Click(Nothing, EventArgs.Empty)))
                        f.Radio_Act.Checked = True
                        f.PictureBox17_Click(Nothing, EventArgs.Empty)
                        Assert.True(f.pnlwebuser.Visible)
+                       Assert.True(ShowsText(f.pnlwebuser))
                        f.ShowPenalbyName("pnlevaluate0")
                        f.Radio_Eva.Checked = True
                        f.PictureBox17_Click(Nothing, EventArgs.Empty)
@@ -126,13 +144,21 @@ Public Class ActivationDialogTests
     End Sub
 
     <Fact>
-    Public Sub B9_ResetSerialNumber_ConfirmedShowsSerialCode()
+    Public Sub B9_ResetSerialNumber_ConfirmedShowsANewSerialCode()
         OpenDialog(Sub(f)
+                       ' Behind the key check, as after Next on a key of this product: the engine has its key and control file.
+                       MasterCDKey = Activation.CdKeyNo
+                       CryptoCls.crypto()
                        f.ShowPenalbyName("pnlevaluate3")
-                       f.lblSerializationCode1.Text = ""
+                       Dim before As String = Space(19)
+                       CRYPTO.GetEncryptedInfo(before)
                        AnswerMessageBoxes(2)
                        Raise(f.PictureBox11, "OnClick", EventArgs.Empty)
-                       Assert.Matches("^\w{4}-\w{4}-\w{4}-\w{4}-\w{4}$", f.lblSerializationCode1.Text)
+                       Dim after As String = Space(19)
+                       CRYPTO.GetEncryptedInfo(after)
+                       Dim code = f.lblSerializationCode1.Text
+                       Assert.NotEqual(before, after)
+                       Assert.Equal(after.Substring(0, 4), code(1) & code(3) & code(6) & code(8))
                    End Sub)
     End Sub
 

@@ -5,15 +5,14 @@ Imports System.Xml
 Imports BraneRix
 Imports Xunit
 
-' Jobs B3, B4, B6, B7, B8, B10, B11 of 011 against the stand-ins: the stand-in server (stubs/StandInServer, on 8765,
-' started here when CI has not started it), the cryp2007 licence engine stand-in and the Outlook stand-in.
-<Collection("frmEvalutation")>
-Public Class StandInJobsTests
-    Const Site As String = "http://127.0.0.1:8765/"
-    Shared ReadOnly Messages As New List(Of String)
-    Shared watcher As Timer
-
-    Shared ReadOnly Root As String
+' Before the first test of 011: the stand-in server runs (stubs/StandInServer on 8765, started here when CI has not
+' started it) and 011's URL settings point at it.
+<CollectionDefinition("frmEvalutation")>
+Public Class StandInSite
+    Implements ICollectionFixture(Of StandInSite)
+    Public Const Site As String = "http://127.0.0.1:8765/"
+    Public Shared ReadOnly Root As String
+    Shared ReadOnly Links As String = Path.Combine(Path.GetTempPath(), "BraneRix.Tests", "links")
 
     Shared Sub New()
         Dim d As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
@@ -34,7 +33,34 @@ Public Class StandInJobsTests
         s("NewsUrl") = Site & "breakingnews.ashx"
         s("ConnectionCheckUrl") = Site & "qcupload/fileupload.asmx"
         ModGlobal.CheckUserAuth.Url = Site & "WSCustomerReg/custreg.asmx"
+        Activation.PurchaseUrl = Site & "bookstore/online-cd.aspx"
+        Environment.SetEnvironmentVariable("PATH", Links & ":" & Environment.GetEnvironmentVariable("PATH"))
     End Sub
+
+    ' True when action hands link to Process.Start. Under Mono, Process.Start runs a URL as a program when a file of
+    ' that name lies on PATH: one is put there for link, and it leaves a mark when it runs.
+    Public Shared Function Opens(ByVal link As String, ByVal action As Action) As Boolean
+        Dim program As String = Path.Combine(Links, link)
+        Directory.CreateDirectory(Path.GetDirectoryName(program))
+        File.WriteAllText(program, "#!/bin/sh" & vbLf & "touch """ & program & ".opened""" & vbLf)
+        Process.Start("chmod", "+x """ & program & """").WaitForExit()
+        File.Delete(program & ".opened")
+        action()
+        For i As Integer = 1 To 50
+            If File.Exists(program & ".opened") Then Return True
+            Threading.Thread.Sleep(100)
+        Next
+        Return False
+    End Function
+End Class
+
+' Jobs B3, B4, B6, B7, B8, B10, B11 of 011 against the stand-ins: the stand-in server, the cryp2007 licence engine
+' stand-in and the Outlook stand-in.
+<Collection("frmEvalutation")>
+Public Class StandInJobsTests
+    Const Site As String = StandInSite.Site
+    Shared ReadOnly Messages As New List(Of String)
+    Shared watcher As Timer
 
     ' The dialog as Activation.DoActivation prepares it. Message boxes are answered (OK) and their text kept.
     Private Shared Function NewForm() As frmEvalutation
@@ -108,7 +134,7 @@ Public Class StandInJobsTests
         Dim d As New com.valrelix.www.UserDetails With {.EmailID = mail, .FirstName = "Ravi", .LastName = "Nair", .City = "Kochi", .DOB = "07/14/1985"}
         Assert.True(ModGlobal.CheckUserAuth.Register(d) > 0)
         Dim users As New XmlDocument
-        users.Load(Path.Combine(Root, "stubs/StandInServer/data/users.xml"))
+        users.Load(Path.Combine(StandInSite.Root, "stubs/StandInServer/data/users.xml"))
         Dim password As String = CType(users.SelectSingleNode("//user[@EmailID='" & mail & "']"), XmlElement).GetAttribute("Password")
         Dim f As frmEvalutation = NewForm()
         f.Radio_extngAcc.Checked = True
@@ -208,11 +234,8 @@ Public Class StandInJobsTests
             f.lblNews.Text = ""
             nextNews.Invoke(f, Nothing)
         Next
-        Assert.Equal(ModGlobal.NewsUpdates(2, 0), f.lblNews.Text)
-        ' A click on the last headline opens its link. There is no browser here, so Process.Start fails into the
-        ' program's message (the next headline's link, which does not exist, would fail silently).
-        Click(f.lblNews)
-        Assert.Contains("You are not able to take activation-code Online" & vbLf & "Please try alternate method or contact to Valrelix", Messages)
+        Assert.Equal("Revised rates for payments to contractors", f.lblNews.Text.Trim())
+        Assert.True(StandInSite.Opens(Site & "news/contractor-rates.htm", Sub() Click(f.lblNews)))
     End Sub
 
     <Fact>

@@ -67,7 +67,6 @@ Public Class DigSigTests
         ' Mono's X509Store.Add keeps no private key: certmgr imports the certificate and its key.
         Dim cert As New X509Certificate2(Pfx, "secret")
         Certmgr("-add -c -p secret My """ & Pfx & """")
-        Certmgr("-importKey -p secret My """ & Pfx & """")
         Try
             Dim signer As New Dig_Sig()
             Dim index As Integer = -1
