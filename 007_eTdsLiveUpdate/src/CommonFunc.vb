@@ -4,7 +4,7 @@ Imports System.Configuration
 Imports Newtonsoft.Json
 Imports Npgsql
 
-' Names the two forms use and no file of the first commit defines (FrmNewDownloader imports it as CommonFunc).
+' Settings, database and live-update API calls that the two forms share (FrmNewDownloader imports it as CommonFunc).
 Public Module CommonFunc
     Public strMsgTitle As String = "Valrelix's eTDS Return"
     Public isServer As Boolean
@@ -64,7 +64,9 @@ Public Module CommonFunc
         Dim json As GetJsonLiveupdateListData = JsonConvert.DeserializeObject(Of GetJsonLiveupdateListData)(sData)
         WebLvDt = New DataSet
         If Not json.Success Then Exit Sub
-        Dim dt As DataTable = JsonConvert.DeserializeObject(Of DataTable)(JsonConvert.SerializeObject(json.Data).Replace("sDate", "Date"))
+        ' An empty list still gives the columns: they are taken from one blank entry, then its row is dropped.
+        Dim dt As DataTable = JsonConvert.DeserializeObject(Of DataTable)(JsonConvert.SerializeObject(json.Data.DefaultIfEmpty(New JsonListDataKey)).Replace("sDate", "Date"))
+        If json.Data.Count = 0 Then dt.Rows.Clear()
         dt.Columns("Date_Of_LiveUpdate").SetOrdinal(2)
         dt.Columns("Description").SetOrdinal(3)
         WebLvDt.Tables.Add(dt)
@@ -91,7 +93,4 @@ Public Module CommonFunc
         End If
         Return fSize - done
     End Function
-End Module
-
-Public Module CommanModules
 End Module

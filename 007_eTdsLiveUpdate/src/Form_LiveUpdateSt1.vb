@@ -11,7 +11,8 @@ Public Class Form_LiveUpdateSt1
     Public FullPath As String = ""
 
 
-    Private Sub ReleaseCapture() ' user32 is not on Mono: managed stand-ins of the two calls
+    ' user32 is not on Mono: managed stand-ins of the two calls
+    Private Sub ReleaseCapture()
         Capture = False
     End Sub
     Private Sub SendMessage(ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer)

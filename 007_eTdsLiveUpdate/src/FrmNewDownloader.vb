@@ -9,7 +9,8 @@ Public Class FrmNewDownloader
 #Region "Variable Declaration Part"
     Dim FileSize As Long = 0
     Dim boolNewLiveUpdate As Boolean
-    Private Sub ReleaseCapture() ' user32 is not on Mono: managed stand-ins of the two calls
+    ' user32 is not on Mono: managed stand-ins of the two calls
+    Private Sub ReleaseCapture()
         Panel1.Capture = False
     End Sub
 
@@ -111,7 +112,7 @@ Public Class FrmNewDownloader
         '***************
         BtnDownload.Enabled = False
 
-        Dim P() As Process = System.Diagnostics.Process.GetProcesses
+        Dim P() As Process = System.Diagnostics.Process.GetProcessesByName("eTDS2012")
         Dim I As Integer
         Try
             For I = 0 To P.Length - 1
@@ -313,7 +314,7 @@ Public Class FrmNewDownloader
                                 File.Copy(SourcePath, DestinationPath)
                             Else
                                 Dim strDeletefileArr() As String = Split(DestinationPath.ToLower, "debug\")
-                                Dim strDeletefile As String = strDeletefileArr(1)
+                                Dim strDeletefile As String = strDeletefileArr(UBound(strDeletefileArr))
                                 If strDeletefile = "polarziplight.dll" Then
                                 Else
                                     Dim filenfo As New FileInfo(DestinationPath)

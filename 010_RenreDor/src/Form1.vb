@@ -427,6 +427,8 @@ Public Class Form1
     ''' </summary>
     Private Sub ComboBox_Hours_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox_Hours.SelectionChangeCommitted
         setInterval(0)
+        ' Mono raises SelectedIndexChanged before this event, so the pick is applied again here.
+        ComboBox_Hours_SelectedIndexChanged(sender, e)
     End Sub
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
@@ -438,8 +440,8 @@ Public Class Form1
 
         Try
             ' The shrink moves down 1 px and loses 1 px of height per 100 ms tick. Once the top
-            ' passes the working-area bottom, the next show is postponed by the remembered minutes
-            ' and the content is cleared.
+            ' passes the working-area bottom or a shown popup falls under 3 px, the next show is postponed
+            ' by the remembered minutes and the content is cleared.
             If ReverseMode = True Then
                 Timer1.Interval = 100
                 LinkLabel_Remind.Visible = False
@@ -449,7 +451,7 @@ Public Class Form1
                 Me.DesktopLocation() = New Point(Me.x, s)
                 Me.Height = Me.Height - 1
 
-                If s > Me.iBtm Then
+                If s > Me.iBtm Or (Me.Height < 3 And Me.b) Then
                     setInterval(rememberInterval)
                     Me.Timer1.Enabled = True
                     ReverseMode = False
@@ -857,7 +859,7 @@ Public Class Form1
 
         Dim StartInfoBrowser As New ProcessStartInfo
         Dim BrowserProcess As New Process
-        StartInfoBrowser.FileName = My.Application.Info.DirectoryPath & "\eTdsLiveUpdate.exe"
+        StartInfoBrowser.FileName = Path.Combine(My.Application.Info.DirectoryPath, "eTdsLiveUpdate.exe")
         BrowserProcess = Process.Start(StartInfoBrowser)
         Me.Timer1.Enabled = True
         Me.Width = 0

@@ -111,8 +111,6 @@ class StandInServer
                 body = packages[Path.GetFileName(req.Url.AbsolutePath)];
                 type = "application/zip";
             }
-            else if (path.StartsWith("/news/"))
-                body = Text("<html><body>" + SecurityElement.Escape(path) + "</body></html>");
             else
             {
                 status = 404;

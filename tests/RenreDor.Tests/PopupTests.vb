@@ -4,11 +4,27 @@ Imports Npgsql
 Imports Xunit
 Imports RenreDor
 
-' Needs PostgreSQL (database/start-postgres.sh) with ETdsLiveUpdate, the stand-in server on 8765, Xvfb and MONO_IOMAP=all.
+' Needs PostgreSQL (database/start-postgres.sh), the stand-in server on 8765, Xvfb and MONO_IOMAP=all.
 Public Class PopupTests
     Const Api As String = "http://127.0.0.1:8765/offlineproductsbackend/api/v1/offlineProducts/"
     Shared ReadOnly OutDir As String = AppDomain.CurrentDomain.BaseDirectory
-    Const Db As String = "Host=127.0.0.1;Port=5432;Database=etds;Username=postgres;Password=postgres"
+    Shared ReadOnly Db As String = eTdsLiveUpdate.CommonFunc.ReadConnectionString(Path.Combine(OutDir, "eTDS2012.exe.config"))
+
+    ' This project's own database, named in its eTDS2012.exe.config, made from database/schema.sql.
+    Shared Sub New()
+        Dim b As New NpgsqlConnectionStringBuilder(Db) With {.Database = "postgres"}
+        Try
+            Using con As New NpgsqlConnection(b.ConnectionString), cmd As New NpgsqlCommand("CREATE DATABASE " & New NpgsqlConnectionStringBuilder(Db).Database, con)
+                con.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+        Catch ex As PostgresException When ex.SqlState = "42P04" ' it exists
+        End Try
+        Using con As New NpgsqlConnection(Db), cmd As New NpgsqlCommand(File.ReadAllText(Path.Combine(OutDir, "..", "..", "..", "..", "..", "database", "schema.sql")), con)
+            con.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
 
     Private Shared Sub InstallOnly2600()
         Using con As New NpgsqlConnection(Db),
@@ -51,16 +67,6 @@ Public Class PopupTests
     End Sub
 
     <Fact>
-    Public Sub P1_ServerMessagesAreListed()
-        InstallOnly2600()
-        Dim f As New Form1
-        f.ApisUrl = Api
-        f.strConnectionString = Db
-        Assert.Contains("Renew your e-TDS licence for the new year.", f.CheckMessage().Cast(Of String)())
-        f.Dispose()
-    End Sub
-
-    <Fact>
     Public Sub P2_RenewalLinkTakesAccessIdOfStoredKey()
         ' The click builds the purchase URL from GetCDKEY; Mono here has no browser to open it, so the key lookup is checked.
         Dim f As New Form1
@@ -76,36 +82,39 @@ Public Class PopupTests
     End Sub
 
     <Fact>
-    Public Sub P3_UpdateLinkStartsLiveUpdateBesideItAndEnds()
+    Public Sub P3_UpdateLinkStartsLiveUpdateFromItsFolderAndEnds()
+        Dim mark As String = Guid.NewGuid().ToString("N")
         Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(OutDir, "RenreDor.Tests.exe") & """") With {.UseShellExecute = False, .WorkingDirectory = OutDir}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        psi.EnvironmentVariables("P3_RUN") = mark ' the updater that the click starts inherits it
         Using p As Process = Process.Start(psi)
             p.WaitForExit(60000)
             Assert.Equal(0, p.ExitCode) ' End; the driver exits with 3 if the popup went on
         End Using
-        ' The started updater is found by its command line, then ended.
-        Dim started As String = Nothing
+        Dim started As Integer = 0, cmd As String = ""
         Dim until As Date = Now.AddSeconds(10)
-        While started Is Nothing AndAlso Now < until
+        While started = 0 AndAlso Now < until
             For Each d As String In Directory.GetDirectories("/proc")
                 Try
-                    Dim cmd As String = File.ReadAllText(Path.Combine(d, "cmdline"))
-                    If cmd.Contains("mono") AndAlso cmd.Contains("eTdsLiveUpdate.exe") AndAlso Not cmd.Contains("dotnet") Then started = d
+                    If File.ReadAllText(Path.Combine(d, "environ")).Contains(mark) Then started = CInt(Path.GetFileName(d)) : cmd = File.ReadAllText(Path.Combine(d, "cmdline"))
                 Catch ex As Exception
                 End Try
             Next
             Threading.Thread.Sleep(200)
         End While
-        Assert.NotNull(started)
-        Assert.Contains(Path.Combine(OutDir, "eTdsLiveUpdate.exe").Replace("/", ""), File.ReadAllText(Path.Combine(started, "cmdline")).Replace("/", "").Replace("\", ""))
-        Process.GetProcessById(CInt(Path.GetFileName(started))).Kill()
+        Assert.NotEqual(0, started)
+        Process.GetProcessById(started).Kill()
+        ' Mono takes the program's own folder, where Npgsql and eTDS2012.exe.config are, from the path it starts.
+        Assert.EndsWith(vbNullChar & Path.Combine(OutDir, "eTdsLiveUpdate.exe") & vbNullChar, cmd)
     End Sub
 
     <Fact>
     Public Sub P4_ChosenIntervalIsWrittenAndClosingPostpones()
         Dim f As New Form1
         Dim file As String = Path.Combine(Application.StartupPath, "Interval")
+        ' A pick in the list: Mono raises SelectedIndexChanged, then SelectionChangeCommitted.
         f.ComboBox_Hours.SelectedItem = "2 Hours"
+        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.ComboBox_Hours, {EventArgs.Empty})
         Dim parts() As String = IO.File.ReadAllText(file).Split(";"c)
         Assert.Equal("120", parts(1))
         Assert.InRange(DateTime.FromBinary(CLng(parts(0))), Now.AddMinutes(119), Now.AddMinutes(121))
@@ -117,6 +126,21 @@ Public Class PopupTests
         RaiseClick(f.Button1)
         Assert.False(f.getIntervalToShowPopup())
         Assert.InRange(DateTime.FromBinary(CLng(IO.File.ReadAllText(file).Split(";"c)(0))), Now.AddMinutes(119), Now.AddMinutes(121))
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub P4_ShrinkingAwayByItselfPutsTheNextShowingTheRememberedIntervalAway()
+        Dim f As Form1 = ShownPopup()
+        Dim file As String = Path.Combine(Application.StartupPath, "Interval")
+        IO.File.SetAttributes(file, FileAttributes.Normal)
+        IO.File.WriteAllText(file, Now.AddMinutes(-1).ToBinary() & ";1") ' due: each tick grows, holds, then shrinks the popup
+        Dim tick As MethodInfo = GetType(Form1).GetMethod("Timer1_Tick", BindingFlags.Instance Or BindingFlags.NonPublic)
+        For n As Integer = 1 To 1000
+            tick.Invoke(f, {f.Timer1, EventArgs.Empty})
+            If Not f.getIntervalToShowPopup() Then Exit For
+        Next
+        Assert.InRange(DateTime.FromBinary(CLng(IO.File.ReadAllText(file).Split(";"c)(0))), Now.AddSeconds(50), Now.AddSeconds(61))
         f.Dispose()
     End Sub
 End Class

@@ -15,7 +15,7 @@ Public Module Driver
                                     For Each it As ListViewItem In d.ListView_DTL_LUpdt.Items
                                         Console.WriteLine("ITEM: " & it.Text & " | " & it.SubItems(1).Text)
                                     Next
-                                    d.BtnDownload.PerformClick()
+                                    If d.ListView_DTL_LUpdt.Items.Count = 0 Then d.Close() Else d.BtnDownload.PerformClick()
                                 End Sub
             f = d
         Else

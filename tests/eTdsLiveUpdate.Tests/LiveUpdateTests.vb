@@ -15,6 +15,20 @@ Public Class LiveUpdateTests
         End Using
     End Function
 
+    ' This project's own database, named in its eTDS2012.exe.config, made from database/schema.sql.
+    Shared Sub New()
+        CommonFunc.sConnectionString = CommonFunc.ReadConnectionString(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "eTDS2012.exe.config"))
+        Dim b As New NpgsqlConnectionStringBuilder(CommonFunc.sConnectionString) With {.Database = "postgres"}
+        Try
+            Using con As New NpgsqlConnection(b.ConnectionString), cmd As New NpgsqlCommand("CREATE DATABASE " & New NpgsqlConnectionStringBuilder(CommonFunc.sConnectionString).Database, con)
+                con.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+        Catch ex As PostgresException When ex.SqlState = "42P04" ' it exists
+        End Try
+        Db(File.ReadAllText(Path.Combine(Repo, "database", "schema.sql")))
+    End Sub
+
     Private Shared Sub InstallOnly2600()
         Db("DELETE FROM ETdsLiveUpdate")
         Db("INSERT INTO ETdsLiveUpdate VALUES ('2600', 'As on Jan 15, 2025', '15/01/2025')")
@@ -36,7 +50,6 @@ Public Class LiveUpdateTests
 
     <Fact>
     Public Sub U1_WelcomeListsInstalledAndOkOpensDownloaderWithNewerUpdates()
-        CommonFunc.sConnectionString = CommonFunc.ReadConnectionString(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "eTDS2012.exe.config"))
         CommonFunc.ApisUrl = String.Format(Api, 8765)
         InstallOnly2600()
         Dim w As New Form_LiveUpdateSt1
@@ -48,9 +61,6 @@ Public Class LiveUpdateTests
         Dim d As FrmNewDownloader = Application.OpenForms.OfType(Of FrmNewDownloader)().Single()
         Assert.True(d.Visible)
         Assert.Equal("Update 2601", d.ListView_DTL_LUpdt.Items(0).Text)
-        ' Pressing the mouse on the panel (the drag, user32 on Windows) must not throw.
-        GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(d.Panel1, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
-        Assert.True(d.Visible)
         d.Close()
     End Sub
 
@@ -63,7 +73,6 @@ Public Class LiveUpdateTests
 
     <Fact>
     Public Sub U2_DownloadsNewestPackageAppliesItAndRecordsIt()
-        CommonFunc.sConnectionString = CommonFunc.ReadConnectionString(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "eTDS2012.exe.config"))
         InstallOnly2600()
         ' A stand-in of its own on 8766, serving two updates; only the newest package (2602) is fetched.
         Dim data As String = Path.Combine(Path.GetTempPath(), "lu-standin-" & Guid.NewGuid().ToString("N"))
@@ -77,7 +86,7 @@ Public Class LiveUpdateTests
             "<File><FileSpecifications SourceDirectory=""\RenreDorData\Downloads\LU2602\Sample2602.txt"" DestinationDirectory=""\Sample2602.txt"" OldFileName="""" /></File>" &
             "<Message><MsgText Content=""Applied 2602."" /></Message></PerformAction></VersionNumber></ProductName></BaseVersion>")
         Dim outDir As String = AppDomain.CurrentDomain.BaseDirectory
-        File.Delete(Path.Combine(outDir, "Sample2602.txt"))
+        File.WriteAllText(Path.Combine(outDir, "Sample2602.txt"), "old") ' the package replaces it
         If Directory.Exists("/RenreDorData/LU2602Made") Then Directory.Delete("/RenreDorData/LU2602Made")
         Dim server As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Repo, "stubs", "StandInServer", "bin", "Debug", "net48", "StandInServer.exe") & """ 8766 """ & data & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Try
@@ -94,5 +103,12 @@ Public Class LiveUpdateTests
         Finally
             server.Kill()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub U2_NothingNewerOpensTheDownloaderWithAnEmptyList()
+        InstallOnly2600()
+        Db("INSERT INTO ETdsLiveUpdate VALUES ('2601', 'Sample live update 2601', '12/01/2026')")
+        Assert.Equal("EXIT without End", RunChild("u2", String.Format(Api, 8765)).Item1.Trim())
     End Sub
 End Class

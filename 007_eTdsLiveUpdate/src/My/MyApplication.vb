@@ -1,5 +1,5 @@
 Namespace My
-    ' The start the project lacked: Form_LiveUpdateSt1 first; Ok opens the downloader and closes it.
+    ' Starts with Form_LiveUpdateSt1; Ok opens the downloader and closes it.
     Partial Friend Class MyApplication
         <Global.System.Diagnostics.DebuggerStepThrough()>
         Public Sub New()

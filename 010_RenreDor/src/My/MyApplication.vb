@@ -1,5 +1,5 @@
 Namespace My
-    ' The start the project lacked: Form1 is the main form.
+    ' Form1 is the main form.
     Partial Friend Class MyApplication
         <Global.System.Diagnostics.DebuggerStepThrough()>
         Public Sub New()
