@@ -12,10 +12,11 @@ Public Module ModCommon
         Return 0
     End Function
 
-    ' A date in one of the application's formats as the SQL text writes it (dd-MMM-yyyy); other text is returned as given.
+    ' A date in one of the application's formats, or in the current culture, as the SQL text writes it (dd-MMM-yyyy);
+    ' other text is returned as given.
     Public Function ConvertDateForSQL(ByVal sDate As String) As String
         Dim d As DateTime
-        If DateTime.TryParseExact(sDate.Trim(), DateFormat.AppFormats, CultureInfo.InvariantCulture, DateTimeStyles.None, d) Then
+        If DateTime.TryParseExact(sDate.Trim(), DateFormat.AppFormats, CultureInfo.InvariantCulture, DateTimeStyles.None, d) OrElse DateTime.TryParse(sDate, d) Then
             Return d.ToString("dd-MMM-yyyy", CultureInfo.InvariantCulture)
         End If
         Return sDate

@@ -174,12 +174,25 @@ Public Class DataAccessTests
     <Fact>
     Public Sub D10_RevisedImport2013StoresRowMasterAndSequence()
         SeedRevised()
-        ' A grid row the user deleted is left out; the good row is stored.
-        Dim ds = Grid("26Q", "194C", "IsTDSliable27EQ", "Yes")
-        Dim gone = ds.Tables(0).Rows.Add(ds.Tables(0).Rows(0).ItemArray)
+        ' A grid row the user deleted is left out; the good row is stored. The date cells are typed DateTime
+        ' and the culture is day-first, so their text is the culture's.
+        Dim t = Grid("26Q", "194C", "IsTDSliable27EQ", "Yes").Tables(0)
+        Dim dated = t.Clone()
+        dated.Columns("DateTaxDeducted").DataType = GetType(Date) : dated.Columns("DateAmountPaid").DataType = GetType(Date)
+        Dim r = dated.Rows.Add(t.Rows(0).ItemArray)
+        r("DateTaxDeducted") = New Date(2022, 8, 5) : r("DateAmountPaid") = New Date(2022, 8, 25)
+        Dim gone = dated.Rows.Add(r.ItemArray)
+        Dim ds As New DataSet : ds.Tables.Add(dated)
         ds.AcceptChanges() : gone.Delete()
-        Assert.True(ClsDLTransaction.saveImportsTransDataRevisedToDB2013("tester", Org, ds, "2015", New ProgressBar, "26Q", "2"))
-        Assert.Equal(1, Count("DeducteeTransactionsRevised", " and RecordFlag='A' and DD_FVU_dd_sequenceno=4 and DDNameT='O''Neil'"))
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
+        Try
+            Assert.True(ClsDLTransaction.saveImportsTransDataRevisedToDB2013("tester", Org, ds, "2015", New ProgressBar, "26Q", "2"))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.Equal(1, Count("DeducteeTransactionsRevised", " and RecordFlag='A' and DD_FVU_dd_sequenceno=4 and DDNameT='O''Neil'" &
+                              " and DateTaxDeducted='2022-08-05' and DateAmountPaid='2022-08-25'"))
         Assert.Equal("Rao", Stored("DeducteeMasterRevised", "LastName"))
     End Sub
 
