@@ -32,11 +32,11 @@ Partial Public Class frmEvalutation
         Try
             ' Quotes are stripped before CDate. A value that does not parse as a date throws,
             ' which is swallowed, so the box keeps its previous text.
-            txtAnniver.Text = CDate(GetInfoNodeOtherInfoXML(strUserInformationPath, "//UserRegistrationInfo", "Anniversary").ToString().Replace("""", ""))
+            txtAnniver.Value = CDate(GetInfoNodeOtherInfoXML(strUserInformationPath, "//UserRegistrationInfo", "Anniversary").ToString().Replace("""", ""))
         Catch ex As Exception
         End Try
         Try
-            txtBirthDay.Text = CDate(GetInfoNodeOtherInfoXML(strUserInformationPath, "//UserRegistrationInfo", "BirthDate").ToString().Replace("""", ""))
+            txtBirthDay.Value = CDate(GetInfoNodeOtherInfoXML(strUserInformationPath, "//UserRegistrationInfo", "BirthDate").ToString().Replace("""", ""))
         Catch ex As Exception
         End Try
         txtOrg.Text = GetInfoNodeOtherInfoXML(strUserInformationPath, "//UserRegistrationInfo", "CompanyName")

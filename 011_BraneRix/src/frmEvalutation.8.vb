@@ -110,7 +110,7 @@ Partial Public Class frmEvalutation
                         ' are the year. "7/14/1985" gives year 1985, month 7, day 14. A bad format
                         ' throws into the empty Catch, which also skips the anniversary date.
                         dob = New DateTime(BirthDate.Substring(BirthDate.LastIndexOf("/") + 1, 4), BirthDate.Substring(0, BirthDate.IndexOf("/")), BirthDate.Substring(BirthDate.IndexOf("/") + 1, (BirthDate.LastIndexOf("/") - (BirthDate.IndexOf("/") + 1))))
-                        txtBirthDay.Text = dob
+                        txtBirthDay.Value = dob
                     End If
 2:                  BirthDate = dsActData.Tables(0).Rows(0)("AnniversaryDate").ToString
                     If BirthDate.ToString.Trim = "" Then
@@ -120,7 +120,7 @@ Partial Public Class frmEvalutation
                         GoTo 3
                     Else
                         dob = New DateTime(BirthDate.Substring(BirthDate.LastIndexOf("/") + 1, 4), BirthDate.Substring(0, BirthDate.IndexOf("/")), BirthDate.Substring(BirthDate.IndexOf("/") + 1, (BirthDate.LastIndexOf("/") - (BirthDate.IndexOf("/") + 1))))
-                        txtAnniver.Text = dob
+                        txtAnniver.Value = dob
                     End If
                 Catch ex As Exception
                 End Try

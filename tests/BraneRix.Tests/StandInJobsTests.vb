@@ -148,6 +148,7 @@ Public Class StandInJobsTests
         Assert.Equal(mail, f.txteMail.Text)
         Assert.Equal("Ravi", f.txtFrstName.Text)
         Assert.Equal("Kochi", f.txtCity.Text)
+        Assert.Equal(New Date(1985, 7, 14), f.txtBirthDay.Value.Date)
     End Sub
 
     <Fact>
