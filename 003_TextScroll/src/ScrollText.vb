@@ -36,8 +36,11 @@ Public Class ScrollText
         ' Filling the control replaces the panel's designer location and size, so the panel
         ' follows the control's size.
         Panel.Dock = DockStyle.Fill
-        _Text = "" & vbCrLf & "TDS/TCS correction statement to be prepared using consolidated TDS/" & vbCrLf & "TCS file only:" & vbCrLf & "" & vbCrLf & "As directed by DIT (Systems), deductor/ collector are advised to prepare " & vbCrLf & "correction TDS/TCS statements using consolidated TDS/TCS file only,provided" & vbCrLf & "by TIN.  Consolidated TDS/TCS file is provided to registered TANs. For detailed" & vbCrLf & "procedure for registration of TAN and procuring consolidated TDS/TCS file"
-        _Text = _Text & vbCrLf & "" & vbCrLf & "Form No. 16A now generated from Tax Information Network (TIN). Mandatory" & vbCrLf & "for Companies and Banks to issue Form 16A from TIN to their deductees for" & vbCrLf & "deductions made from April 1, 2011 (F.Y. 2011-12). (Help eTutorial Form 16.)" & vbCrLf & ""
+        ' The fixed news text shows only where no text was set before the control loaded.
+        If _Text = "" Then
+            _Text = "" & vbCrLf & "TDS/TCS correction statement to be prepared using consolidated TDS/" & vbCrLf & "TCS file only:" & vbCrLf & "" & vbCrLf & "As directed by DIT (Systems), deductor/ collector are advised to prepare " & vbCrLf & "correction TDS/TCS statements using consolidated TDS/TCS file only,provided" & vbCrLf & "by TIN.  Consolidated TDS/TCS file is provided to registered TANs. For detailed" & vbCrLf & "procedure for registration of TAN and procuring consolidated TDS/TCS file"
+            _Text = _Text & vbCrLf & "" & vbCrLf & "Form No. 16A now generated from Tax Information Network (TIN). Mandatory" & vbCrLf & "for Companies and Banks to issue Form 16A from TIN to their deductees for" & vbCrLf & "deductions made from April 1, 2011 (F.Y. 2011-12). (Help eTutorial Form 16.)" & vbCrLf & ""
+        End If
         Loadtext()
 
         tmrScroll.Interval = _Delay
@@ -51,6 +54,10 @@ Public Class ScrollText
 
     Private Sub Loadtext()
         Dim LoadLine As Byte
+        ' Labels of an earlier load leave the panel, with their handlers.
+        For Each old As Lines In TextToScroll
+            If old.Label IsNot Nothing Then old.Label.Dispose()
+        Next
         ' A String passed to Split converts to its first Char, CR, so every piece after the first
         ' keeps a leading LF.
         If MaxLines > UBound(_Text.Split(vbCrLf)) Then
@@ -120,11 +127,12 @@ Public Class ScrollText
     <Description("Gets/Sets the speed of the scrolling text")> _
     Public Property SetDelay() As String
         Set(ByVal Value As String)
+            Dim running As Boolean = tmrScroll.Enabled
             tmrScroll.Enabled = False
             ' Interval takes the new value at the end of the next Tick. A non-numeric string
-            ' throws on conversion.
+            ' throws on conversion. The timer keeps the state it had: Load starts it.
             _Delay = Value
-            tmrScroll.Enabled = True
+            tmrScroll.Enabled = running
         End Set
         Get
             Return _Delay
@@ -190,10 +198,10 @@ Public Class ScrollText
         ' Lines is a structure, so each item is a copy, but Label is a reference and the changes
         ' apply to the real label.
         For Each myLabel As Lines In TextToScroll
-            ' Label i shows piece i, reread every tick. Trim drops the leftover LF. Text set later
-            ' must have at least as many pieces as there are labels.
+            ' Label i shows piece i, reread every tick. Trim drops the leftover LF. With more labels
+            ' than pieces, the labels after the last piece start again at the first.
             myLabel.Label.Text = _Text.Split(vbCrLf)(Line).ToString.Trim
-            If Line > UBound(_Text.Split(vbCrLf)) Then
+            If Line >= UBound(_Text.Split(vbCrLf)) Then
                 Line = 0
             Else
                 Line += 1
@@ -247,10 +255,12 @@ Public Class ScrollText
     End Sub
 
     Private Sub ScrollText_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+        Dim running As Boolean = tmrScroll.Enabled
         tmrScroll.Enabled = False
-        ' Only the limit changes here. The label count follows on the next Loadtext.
+        ' Only the limit changes here. The label count follows on the next Loadtext. The timer
+        ' keeps the state it had: before Load there are no labels for it to move.
         MaxLines = CByte((Me.Height / 15) + 2)
-        tmrScroll.Enabled = True
+        tmrScroll.Enabled = running
     End Sub
 
     Private Sub Panel_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel.Paint

@@ -73,4 +73,47 @@ Public Class ScrollTextTests
         Application.Run(host)
         Assert.True(host.IsDisposed)
     End Sub
+
+    ' Text set before Load is the text shown; fewer pieces than labels wrap round; a second scroll() replaces the labels.
+    <Fact>
+    Public Sub TextSetBeforeLoad_IsShown_FewerPiecesWrap_AndScrollReplacesTheLabels()
+        Dim failures As New List(Of Exception)
+        Dim onError As Threading.ThreadExceptionEventHandler = Sub(s, e) failures.Add(e.Exception)
+        AddHandler Application.ThreadException, onError
+        Dim host As New Form With {.Width = 400, .Height = 200}
+        Try
+            Dim ticker As New ScrollText With {.Dock = DockStyle.Fill, .SetText = "first line" & vbCrLf & "second line"}
+            host.Controls.Add(ticker)
+            host.Show()
+            Pump(200)
+            Assert.Contains(Labels(ticker), Function(l) l.Text = "second line")
+            Assert.DoesNotContain(Labels(ticker), Function(l) l.Text.StartsWith("TDS/TCS"))
+
+            ticker.SetText = "one"
+            Pump(200)
+            Assert.Empty(failures)
+            Assert.All(Labels(ticker), Sub(l) Assert.Equal("one", l.Text))
+
+            ticker.scroll()
+            Assert.Single(Labels(ticker))
+        Finally
+            RemoveHandler Application.ThreadException, onError
+            host.Close()
+        End Try
+    End Sub
+
+    ' A control sized before it loads (a hidden tab page) has no labels yet: its timer waits for Load.
+    <Fact>
+    Public Sub ControlSizedBeforeLoad_DoesNotTick()
+        Dim failures As New List(Of Exception)
+        Dim onError As Threading.ThreadExceptionEventHandler = Sub(s, e) failures.Add(e.Exception)
+        AddHandler Application.ThreadException, onError
+        Try
+            Dim ticker As New ScrollText With {.Size = New Size(300, 100), .SetDelay = "10"}
+            Pump(200)
+            Assert.Empty(failures)
+        Finally
+            RemoveHandler Application.ThreadException, onError
+        End Try
+    End Sub
 End Class
