@@ -128,6 +128,8 @@ Public Class Dig_Sig
         End If
 
 
+        Dim reader As PdfReader = Nothing
+        Dim fout As FileStream = Nothing
         Try
             'Load certificate chain
             Dim BccX509CertParser As Org.BouncyCastle.X509.X509CertificateParser = New Org.BouncyCastle.X509.X509CertificateParser()
@@ -144,9 +146,10 @@ Public Class Dig_Sig
 
             'Create the signature appearance
             Dim rect As iTextSharp.text.Rectangle
-            Dim reader As New PdfReader(InpFile)
-            Dim fout As New FileStream(OutFile, FileMode.Create)
-            Dim stamper As PdfStamper = PdfStamper.CreateSignature(reader, fout, "\"c)
+            reader = New PdfReader(InpFile)
+            fout = New FileStream(OutFile, FileMode.Create)
+            ' A null version character keeps the input's PDF version.
+            Dim stamper As PdfStamper = PdfStamper.CreateSignature(reader, fout, ControlChars.NullChar)
             Dim appearance__1 As PdfSignatureAppearance = stamper.SignatureAppearance
             ' The four assignments below replace every constructor value.
             rect = New iTextSharp.text.Rectangle(50, 50, 85, 80)
@@ -166,7 +169,9 @@ Public Class Dig_Sig
 
             Return True
         Catch ex As Exception
-
+            ' The output file and the input document are released.
+            If fout IsNot Nothing Then fout.Close()
+            If reader IsNot Nothing Then reader.Close()
             StrErrMsg = ex.Message
             Return False
         End Try

@@ -21,7 +21,7 @@ Public Class DigSigTests
         Dim file As String = Path.Combine(Dir, "in.pdf")
         Dim doc As New Document()
         Using fs As New FileStream(file, FileMode.Create)
-            PdfWriter.GetInstance(doc, fs)
+            PdfWriter.GetInstance(doc, fs).PdfVersion = PdfWriter.VERSION_1_7
             doc.Open()
             doc.Add(New Paragraph("Form 16A"))
             doc.Close()
@@ -42,8 +42,11 @@ Public Class DigSigTests
     Public Sub SignPdf_WithPfx_WritesAVerifiableSignature()
         Dim msg As String = ""
         Dim output As String = Path.Combine(Dir, "out.pdf")
-        Assert.True(New Dig_Sig().SignPdf(MakePdf(), output, False, msg, , True, Pfx, "secret"), msg)
+        Dim input As String = MakePdf()
+        Assert.True(New Dig_Sig().SignPdf(input, output, False, msg, , True, Pfx, "secret"), msg)
         AssertSignedBy(output, "Test Signer")
+        ' The signed file keeps the input's header version.
+        Assert.Equal(File.ReadAllLines(input)(0), File.ReadAllLines(output)(0))
     End Sub
 
     <Fact>
