@@ -550,7 +550,7 @@ namespace LicenseModule
                 StackFrame frame = new StackFrame();
                 StackFrame frame2 = trace.GetFrame(2);
                 string[] textArray1 = new string[] { "Error0013 = ", exception2.Message.ToString(), " : Methodname = ", frame.GetMethod().Name.ToString(), " : Linenumber = ", frame.GetFileLineNumber().ToString() };
-                WriteLog(string.Concat(textArray1), "");
+                Trace.WriteLine(string.Concat(textArray1), "");
             }
         }
 
