@@ -25,8 +25,8 @@ Public Class ClsFldRight
             sCurrentUser = a.IdentityReference.Value
             If a.FileSystemRights <> System.Security.AccessControl.FileSystemRights.FullControl Then
                 Dim acl As FileSecurity = IO.File.GetAccessControl(sFilePath)
-                'give full access to the file for this account
-                Dim fsrule As New FileSystemAccessRule(sCurrentUser, System.Security.AccessControl.FileSystemRights.FullControl, System.Security.AccessControl.AccessControlType.Allow)
+                'give full access to the file for the given user account
+                Dim fsrule As New FileSystemAccessRule(sUserAccount, System.Security.AccessControl.FileSystemRights.FullControl, System.Security.AccessControl.AccessControlType.Allow)
                 acl.AddAccessRule(fsrule)
                 IO.File.SetAccessControl(sFilePath, acl)
             End If
@@ -43,19 +43,19 @@ Public Class ClsFldRight
 
         objSec = objDirInfo.GetAccessControl()
 
-        objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
+        objSec.AddAccessRule(New FileSystemAccessRule(New SecurityIdentifier(WellKnownSidType.WorldSid, Nothing), _
                                                           FileSystemRights.FullControl, _
                                                           InheritanceFlags.ObjectInherit, _
                                                           PropagationFlags.InheritOnly, _
                                                           AccessControlType.Allow))
 
-        objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
+        objSec.AddAccessRule(New FileSystemAccessRule(New SecurityIdentifier(WellKnownSidType.WorldSid, Nothing), _
                                                       FileSystemRights.FullControl, _
                                                       InheritanceFlags.ContainerInherit, _
                                                       PropagationFlags.InheritOnly, _
                                                       AccessControlType.Allow))
 
-        objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
+        objSec.AddAccessRule(New FileSystemAccessRule(New SecurityIdentifier(WellKnownSidType.WorldSid, Nothing), _
                                                       FileSystemRights.FullControl, _
                                                       InheritanceFlags.None, _
                                                       PropagationFlags.None, _
@@ -73,19 +73,19 @@ Public Class ClsFldRight
         Dim objDirInfo As New DirectoryInfo(sDirPath)
         Dim objSec = objDirInfo.GetAccessControl()
 
-        objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
+        objSec.AddAccessRule(New FileSystemAccessRule(New SecurityIdentifier(WellKnownSidType.WorldSid, Nothing), _
                                                           FileSystemRights.FullControl, _
                                                           InheritanceFlags.ObjectInherit, _
                                                           PropagationFlags.InheritOnly, _
                                                           AccessControlType.Allow))
 
-        objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
+        objSec.AddAccessRule(New FileSystemAccessRule(New SecurityIdentifier(WellKnownSidType.WorldSid, Nothing), _
                                                       FileSystemRights.FullControl, _
                                                       InheritanceFlags.ContainerInherit, _
                                                       PropagationFlags.InheritOnly, _
                                                       AccessControlType.Allow))
 
-        objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
+        objSec.AddAccessRule(New FileSystemAccessRule(New SecurityIdentifier(WellKnownSidType.WorldSid, Nothing), _
                                                       FileSystemRights.FullControl, _
                                                       InheritanceFlags.None, _
                                                       PropagationFlags.None, _
@@ -113,6 +113,7 @@ Public Class ClsFldRight
         inParams2("Access") = Nothing
         ' Execute the method and obtain the return values.
         Dim outParams2 As ManagementBaseObject = mc2.InvokeMethod("Create", inParams2, Nothing)
+        If CInt(outParams2("ReturnValue")) <> 0 Then Throw New ManagementException("Win32_Share.Create returned " & outParams2("ReturnValue").ToString())
 
     End Sub
 
@@ -124,9 +125,8 @@ Public Class ClsFldRight
         'proper AccessMask (.Net FileSystemRights = WMI AccessMask)
         'http://msdn.microsoft.com/en-us/library/system.security.accesscontrol.filesystemrights.aspx
         'http://msdn.microsoft.com/en-us/library/cc246521.aspx
-        Dim Everyone As New NTAccount("Everyone")
-        Dim sid As SecurityIdentifier = DirectCast(Everyone.Translate(GetType(SecurityIdentifier)), SecurityIdentifier)
-        Dim temp As Byte() = New Byte(sid.BinaryLength) {}
+        Dim sid As New SecurityIdentifier(WellKnownSidType.WorldSid, Nothing)
+        Dim temp As Byte() = New Byte(sid.BinaryLength - 1) {}
         sid.GetBinaryForm(temp, 0)
 
         ' Win32_Trustee
@@ -158,26 +158,27 @@ Public Class ClsFldRight
         Dim mo2 As ManagementObject = New ManagementObject(ac.Path.ToString() + ".Name='" + sEscapedName + "'")
 
 
-        mo2.InvokeMethod("SetShareInfo", New Object() {Int32.MaxValue, sFldDescription, EveryonesSD})
+        Dim oReturn As Object = mo2.InvokeMethod("SetShareInfo", New Object() {Int32.MaxValue, sFldDescription, EveryonesSD})
+        If CInt(oReturn) <> 0 Then Throw New ManagementException("Win32_Share.SetShareInfo returned " & oReturn.ToString())
 
 
         If Directory.Exists(sDirPath) Then
             Dim objDirInfo As New DirectoryInfo(sDirPath)
             Dim objSec = objDirInfo.GetAccessControl()
 
-            objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
+            objSec.AddAccessRule(New FileSystemAccessRule(sid, _
                                                               FileSystemRights.FullControl, _
                                                               InheritanceFlags.ObjectInherit, _
                                                               PropagationFlags.InheritOnly, _
                                                               AccessControlType.Allow))
 
-            objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
+            objSec.AddAccessRule(New FileSystemAccessRule(sid, _
                                                           FileSystemRights.FullControl, _
                                                           InheritanceFlags.ContainerInherit, _
                                                           PropagationFlags.InheritOnly, _
                                                           AccessControlType.Allow))
 
-            objSec.AddAccessRule(New FileSystemAccessRule("Everyone", _
+            objSec.AddAccessRule(New FileSystemAccessRule(sid, _
                                                           FileSystemRights.FullControl, _
                                                           InheritanceFlags.None, _
                                                           PropagationFlags.None, _

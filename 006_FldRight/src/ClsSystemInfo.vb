@@ -56,7 +56,7 @@ Public Class ClsSystemInfo
             'Söker igenom Processor Information
             For Each objMB In objProID.Get()
 
-                sProcessorId = objMB("processorId").ToString
+                sProcessorId = Convert.ToString(objMB("processorId"))
                 sProcessorName = objMB("name").ToString
 
 
@@ -65,7 +65,7 @@ Public Class ClsSystemInfo
             'Söker igenom Motherboard Information
             For Each objMgmt In objMotherboard.Get()
 
-                sMotherBoardID = objMgmt("SerialNumber").ToString
+                sMotherBoardID = Convert.ToString(objMgmt("SerialNumber"))
                 sMotherBoardName = objMgmt("name").ToString
 
 

@@ -35,4 +35,24 @@ Public Class FldRightTests
             File.Delete(shares)
         End Try
     End Sub
+
+    ' F3: Win32_Share answers that are not 0 (a name already shared, a name not shared) raise a ManagementException.
+    <Fact>
+    Public Sub F3_RefusedShareCallsRaiseAnError()
+        Dim dir = Path.Combine(Path.GetTempPath(), "FldRightTest" & Guid.NewGuid().ToString("N"))
+        Dim shares = dir & ".tsv"
+        Directory.CreateDirectory(dir)
+        Environment.SetEnvironmentVariable("WMI_SHARES_FILE", shares)
+        Try
+            ClsFldRight.SharedFolder(dir, "Test data", "ETDSDATA")
+            Assert.Throws(Of System.Management.ManagementException)(Sub() ClsFldRight.SharedFolder(dir, "Test data", "ETDSDATA"))
+            ClsFldRight.SetEveryone_FullControl_Win7(dir & "-unused", "ETDSDATA", "Shared data")
+            Assert.EndsWith(vbTab & "Shared data" & vbTab & "0" & vbTab & Int32.MaxValue & vbTab & "Everyone:2032127;", File.ReadAllLines(shares).Single())
+            Assert.Throws(Of System.Management.ManagementException)(Sub() ClsFldRight.SetEveryone_FullControl_Win7(dir & "-unused", "NOSHARE", "Shared data"))
+        Finally
+            Environment.SetEnvironmentVariable("WMI_SHARES_FILE", Nothing)
+            Directory.Delete(dir)
+            File.Delete(shares)
+        End Try
+    End Sub
 End Class
