@@ -429,10 +429,9 @@ err_handel:
 
     Public Function NullToNum(ByRef vVar) As Object
         On Error GoTo ErrHandle
-        ' Or does not short-circuit, so the comparison with "" also runs for DBNull. Any error it
-        ' raises goes to the handler, which still returns 0. Other values are returned unchanged,
-        ' not converted to a number.
-        If IsDBNull(vVar) Or vVar = "" Then
+        ' DBNull, Nothing and an empty string give 0. Other values are returned unchanged, not
+        ' converted to a number.
+        If IsDBNull(vVar) OrElse CStr(vVar) = "" Then
             NullToNum = 0
             Exit Function
         Else

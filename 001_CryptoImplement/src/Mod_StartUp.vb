@@ -113,6 +113,7 @@ Module Mod_StartUp
         Dim VALC(25) As Boolean
         Static Top1, int1 As Short
         If Etype = 1 Then 'For Searching Keywords of Expression
+            ReDim STRAC(Math.Max(25, 2 * Len(Expression) + 1))
             For I = 0 To 25
                 STRAC(I) = ""
                 VALC(I) = False
@@ -135,7 +136,7 @@ Module Mod_StartUp
 
             ' Operands go on even slots and operators on odd slots. A space or "+" stores "+"
             ' (AND), and "|" or "-" stores "-" (OR). Example: "tax | return deduction" becomes
-            ' tax, -, return, +, deduction. STRAC has 26 slots, so at most 13 terms fit.
+            ' tax, -, return, +, deduction. STRAC is sized to two slots for each character of the expression.
             For I = 1 To Len(ExpStr)
                 If Mid(ExpStr, I, 1) = " " Or Mid(ExpStr, I, 1) = "+" Then
                     STRAC(Top1 + 1) = "+"
@@ -162,8 +163,9 @@ Module Mod_StartUp
                 ExpValue = False
                 Exit Function
             End If
-            ' Leading operators are shifted out so that slot 0 holds an operand.
-            While STRAC(0) = "+" Or STRAC(0) = "-"
+            ' A leading operator leaves slot 0 empty. The empty slot and the operators after it are
+            ' shifted out so that slot 0 holds an operand.
+            While STRAC(0) = "" Or STRAC(0) = "+" Or STRAC(0) = "-"
                 For int1 = 1 To Top1
                     STRAC(int1 - 1) = STRAC(int1)
                 Next int1
@@ -172,6 +174,7 @@ Module Mod_StartUp
             Return True
 
         Else
+            ReDim VALC(Math.Max(25, Top1))
             For I = 0 To 25 'Value Condition Setting
                 VALC(I) = False
             Next I
@@ -238,6 +241,7 @@ Module Mod_StartUp
         Static Top1, int1 As Short
 
         If Etype = 1 Then 'For Searching Keywords of Expression
+            ReDim STRAC(Math.Max(25, 2 * Len(Expression) + 1))
             For I = 0 To 25
                 STRAC(I) = ""
                 VALC(I) = False
@@ -280,7 +284,7 @@ Module Mod_StartUp
                 ExpValue2 = False
                 Exit Function
             End If
-            While STRAC(0) = "+" Or STRAC(0) = "-"
+            While STRAC(0) = "" Or STRAC(0) = "+" Or STRAC(0) = "-"
                 For int1 = 1 To Top1
                     STRAC(int1 - 1) = STRAC(int1)
                 Next int1
@@ -289,6 +293,7 @@ Module Mod_StartUp
             Return True
 
         Else
+            ReDim VALC(Math.Max(25, Top1))
             For I = 0 To 25 'Value Condition Setting
                 VALC(I) = False
             Next I

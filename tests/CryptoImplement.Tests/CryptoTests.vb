@@ -156,4 +156,9 @@ Public Class CryptoTests
             Threading.Thread.Sleep(300)
         Next
     End Sub
+
+    <Fact> Sub C8_NullToNumReturnsANumberUnchangedAndZeroForNull()
+        Assert.Equal(Of Object)(5, NullToNum(5))
+        Assert.Equal(Of Object)(0, NullToNum(DBNull.Value))
+    End Sub
 End Class
