@@ -32,9 +32,10 @@ Public Class ClsDLDataManager
         Return dt
     End Function
 
-    ''' <summary>First column of the first row as text; "" for no row or NULL.</summary>
-    Public Shared Function GetScalarValue(ByVal sql As String) As String
-        Using con = OpenConnection(), cmd As New NpgsqlCommand(sql, con)
+    ''' <summary>First column of the first row as text; "" for no row or NULL. The markers @p0, @p1, ... take the values in order.</summary>
+    Public Shared Function GetScalarValue(ByVal sql As String, ByVal ParamArray values() As Object) As String
+        Using con = OpenConnection(), cmd As NpgsqlCommand = NewCommand(sql, values)
+            cmd.Connection = con
             Dim o As Object = cmd.ExecuteScalar()
             If o Is Nothing OrElse IsDBNull(o) Then Return ""
             Return Convert.ToString(o)
@@ -52,24 +53,44 @@ Public Class ClsDLDataManager
         End Using
     End Function
 
-    Public Shared Function executequery(ByVal sql As String, ByVal flag As Boolean) As Integer
-        Using con = OpenConnection(), cmd As New NpgsqlCommand(sql, con)
+    ''' <summary>Runs sql on a connection of its own; the markers @p0, @p1, ... take the values in order.</summary>
+    Public Shared Function executequery(ByVal sql As String, ByVal flag As Boolean, ByVal ParamArray values() As Object) As Integer
+        Using con = OpenConnection(), cmd As NpgsqlCommand = NewCommand(sql, values)
+            cmd.Connection = con
             Return cmd.ExecuteNonQuery()
         End Using
     End Function
 
-    Public Shared Function executeTransaction(ByVal sqls As String()) As Boolean
+    ''' <summary>A statement for executeTransaction whose markers @p0, @p1, ... take the values in order.</summary>
+    Public Shared Function NewCommand(ByVal sql As String, ByVal ParamArray values() As Object) As NpgsqlCommand
+        Dim cmd As New NpgsqlCommand(sql)
+        For Each v As Object In values
+            ' Nothing goes in as "", as it does when joined into SQL text.
+            AddParameter(cmd, If(v, ""))
+        Next
+        Return cmd
+    End Function
+
+    Public Shared Function executeTransaction(ByVal sqls As Object()) As Boolean
         Return executeTransaction(New ArrayList(sqls))
     End Function
 
-    ''' <summary>Runs every statement (Nothing entries skipped) in one transaction; True on commit.</summary>
+    ''' <summary>Runs the statements of both arrays in one transaction; True on commit.</summary>
+    Public Shared Function executeTransaction(ByVal sqls As Object(), ByVal more As Object()) As Boolean
+        Dim all As New ArrayList(sqls)
+        all.AddRange(more)
+        Return executeTransaction(all)
+    End Function
+
+    ''' <summary>Runs every statement, SQL text or a NewCommand (Nothing entries skipped), in one transaction; True on commit.</summary>
     Public Shared Function executeTransaction(ByVal sqls As ArrayList) As Boolean
         Using con = OpenConnection()
             Dim tr = con.BeginTransaction()
             Try
                 For Each s As Object In sqls
                     If s Is Nothing OrElse Convert.ToString(s) = "" Then Continue For
-                    Using cmd As New NpgsqlCommand(Convert.ToString(s), con, tr)
+                    Using cmd As NpgsqlCommand = If(TypeOf s Is NpgsqlCommand, DirectCast(s, NpgsqlCommand), New NpgsqlCommand(Convert.ToString(s)))
+                        cmd.Connection = con : cmd.Transaction = tr
                         cmd.ExecuteNonQuery()
                     End Using
                 Next

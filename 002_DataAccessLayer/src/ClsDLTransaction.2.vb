@@ -595,7 +595,8 @@ Partial Public Class ClsDLTransaction
             mTra.Commit()
         Catch ex As Exception
             saveTransactionforRevised = False
-            mTra.Rollback()
+            ' The lookup and attachTransaction run before mTra is set; when they fail there is nothing to roll back.
+            If mTra IsNot Nothing Then mTra.Rollback()
             Return False
         Finally
             ' The connection that attachTransaction opened goes back to the pool once the transaction has ended.

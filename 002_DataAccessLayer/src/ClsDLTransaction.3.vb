@@ -172,12 +172,15 @@ Partial Public Class ClsDLTransaction
 
 
                                     ' For sections 92A and 92B in 2009 and 2010, surcharge is
-                                    ' added into TDS and saved as zero. The notice appears once
+                                    ' added into TDS and saved as zero, in the row too, so saving
+                                    ' the rows again adds it only once. The notice appears once
                                     ' per call and only for 2009.
                                     DTDeductee.Tables(0).Rows(i)("TDSAmtUser") = CDbl(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) + CDbl(DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser"))
+                                    DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser") = 0
                                     SurchargeAmtUser = 0
 
-                                Case "2007", "2008"
+                                Case Else
+                                    ' Other years keep the surcharge as given.
                                     SurchargeAmtUser = DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser")
                             End Select
 
@@ -192,8 +195,8 @@ Partial Public Class ClsDLTransaction
                             SHECAmtUser = DTDeductee.Tables(0).Rows(i)("SHECAmtUser")
 
                         Case Else
-                            Select Case sFinyear
-                                Case "2009", "2010", "2011", "2012"
+                            Select Case Val(sFinyear)
+                                Case Is >= 2009
                                     If SHECheck1 = False Then
                                         If sFinyear = "2009" Then
                                             ShowMessage("The total Amount of EC + SHEC + Surcharge will be shifted to TDS", MessageBoxButtons.OK, Sprodname, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
@@ -203,11 +206,15 @@ Partial Public Class ClsDLTransaction
                                     End If
 
                                     If formcode <> "27Q" And formcode <> "27EQ" Then
-                                        ' For forms other than 27Q and 27EQ in these years,
+                                        ' For forms other than 27Q and 27EQ from 2009,
                                         ' surcharge, EC and SHEC are folded into TDS and saved as
-                                        ' zero. For example, TDS 1000, surcharge 100, EC 20 and
-                                        ' SHEC 10 become TDS 1130 with the other three at 0.
+                                        ' zero, in the row too. For example, TDS 1000, surcharge
+                                        ' 100, EC 20 and SHEC 10 become TDS 1130 with the other
+                                        ' three at 0.
                                         DTDeductee.Tables(0).Rows(i)("TDSAmtUser") = CDbl(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) + CDbl(DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser")) + CDbl(DTDeductee.Tables(0).Rows(i)("ECAmtUser")) + CDbl(DTDeductee.Tables(0).Rows(i)("SHECAmtUser"))
+                                        DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser") = 0
+                                        DTDeductee.Tables(0).Rows(i)("ECAmtUser") = 0
+                                        DTDeductee.Tables(0).Rows(i)("SHECAmtUser") = 0
                                         SurchargeAmtUser = 0
                                         ECAmtUser = 0
                                         SHECAmtUser = 0
@@ -220,7 +227,7 @@ Partial Public Class ClsDLTransaction
 
                                     End If
 
-                                Case "2007", "2008"
+                                Case Else
                                     SurchargeAmtUser = DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser")
                                     ECAmtUser = DTDeductee.Tables(0).Rows(i)("ECAmtUser")
                                     SHECAmtUser = DTDeductee.Tables(0).Rows(i)("SHECAmtUser")
@@ -300,16 +307,14 @@ Partial Public Class ClsDLTransaction
             clsloggerDAL.Clslogger.LogInfo("Saving Strart point  " & Now)
 
 
-            ' The ChallanTranSerial links run only after the DeducteeTransactions batch reports
-            ' success, and res stays False when either batch fails.
-            If (ClsDLDataManager.executeTransaction(str)) Then
-                If (ClsDLDataManager.executeTransaction(Str1)) Then
+            ' The DeducteeTransactions rows and their ChallanTranSerial links are saved in one
+            ' transaction, so both are stored or neither, and res stays False when it fails.
+            If (ClsDLDataManager.executeTransaction(str, Str1)) Then
 
-                    clsloggerDAL.Clslogger.LogInfo("Saving End point  " & Now)
-                    res = True
-                Else
-                    res = False
-                End If
+                clsloggerDAL.Clslogger.LogInfo("Saving End point  " & Now)
+                res = True
+            Else
+                res = False
             End If
         Catch ex As Exception
             clsloggerDAL.getErrorMsg(ex)

@@ -86,11 +86,13 @@ Partial Public Class ClsDLTransaction
 
                             End If
 
+                            ' The surcharge moved into TDS is cleared in the row too, so saving the rows again adds it only once.
                             DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser") = CDbl(DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser")) + CDbl(DTDeductee.Tables(0).Rows(i).Item("SurchargeAmtUser"))
+                            DTDeductee.Tables(0).Rows(i).Item("SurchargeAmtUser") = 0
 
                             objsur = 0
                             GoTo skp
-                        Case "2007", "2008"
+                        Case Else
                             objsur = CDbl(DTDeductee.Tables(0).Rows(i).Item("SurchargeAmtUser"))
 skp:
                     End Select
@@ -115,7 +117,11 @@ skp:
                                 End If
 
                                 If sForm <> "27Q" And sForm <> "27EQ" Then
+                                    ' The amounts folded into TDS are cleared in the row too, so saving the rows again adds them only once.
                                     DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser") = CDbl(DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser")) + CDbl(DTDeductee.Tables(0).Rows(i).Item("SurchargeAmtUser")) + CDbl(DTDeductee.Tables(0).Rows(i).Item("ECAmtUser")) + CDbl(DTDeductee.Tables(0).Rows(i).Item("SHECAmtUser"))
+                                    DTDeductee.Tables(0).Rows(i).Item("SurchargeAmtUser") = 0
+                                    DTDeductee.Tables(0).Rows(i).Item("ECAmtUser") = 0
+                                    DTDeductee.Tables(0).Rows(i).Item("SHECAmtUser") = 0
                                     objsur = 0
                                     objedu = 0
                                     objshe = 0
@@ -216,6 +222,8 @@ skp:
                     Try
                         ClsDLDataManager.executequery(sSql, True)
                     Catch ex1 As Exception
+                        ' Rows without their deductee master would point at nothing, so the import stops before any row is saved.
+                        Throw
                     End Try
 
                 End If
@@ -229,48 +237,46 @@ xx:
 
             clsloggerDAL.Clslogger.LogInfo("End point  " & Now())
             clsloggerDAL.Clslogger.LogInfo("Saving Strart point  " & Now())
-            If ClsDLDataManager.executeTransaction(strQuery) Then
-
-                If ClsDLDataManager.executeTransaction(strReturnQuery) Then
-                    clsloggerDAL.Clslogger.LogInfo("Saving End point  " & Now())
-                    Dim tbchallan As New DataTable
-                    Dim tbtran As New DataTable
-                    'Update Sequence Numbers here
-                    Dim strchallan As String = " Select Distinct ChallanId from DeducteeTransactionsRevised where Orgid='" & iOrgID.ToString & "' and Finyear = " & CInt(sFinyear) & " and formcode = '" & formcode1 & "' and RecordFlag='A' "
-                    strchallan &= " and DDQtr=" & CInt(quarter) & " " 'Added quarter condition
-                    tbchallan = ClsDLDataManager.getTable(strchallan, True, False)
-                    If tbchallan.Rows.Count > 0 Then
-                        Dim ArrayListposting As New ArrayList
-                        Dim IntI1, IntI2 As Integer
-                        Dim StrUpdate As String
-                        Dim seq As Integer = 0
-                        For IntI1 = 0 To tbchallan.Rows.Count - 1
-                            seq = 0
-                            seq = CInt(ClsDLDataManager.GetScalarValue("Select ISNULL(MAX(DD_FVU_dd_sequenceno),0) from DeducteeTransactionsRevised where  RecordFlag <> 'A' And Orgid='" & iOrgID & "' and Challanid='" & tbchallan.Rows(IntI1).Item(0).ToString & "' "))
-                            Dim strTrantable As String = "Select * from DeducteeTransactionsRevised where orgid='" & iOrgID & "' and finyear=" & sFinyear & " and Challanid='" & tbchallan.Rows(IntI1).Item(0).ToString & "' and formcode='" & formcode1 & "' and RecordFlag='A' "
-                            tbtran = ClsDLDataManager.getTable(strTrantable, True, False)
-                            If tbtran.Rows.Count > 0 Then
-                                For IntI2 = 0 To tbtran.Rows.Count - 1
-                                    seq = seq + 1
-                                    StrUpdate = "Update DeducteeTransactionsRevised Set DD_FVU_dd_sequenceno = " & seq & " "
-                                    StrUpdate &= " where Orgid='" & iOrgID.ToString & "' and Challanid='" & tbchallan.Rows(IntI1).Item(0).ToString & "' "
-                                    StrUpdate &= " and Finyear = " & CInt(sFinyear) & " and formcode = '" & formcode1 & "' "
-                                    StrUpdate &= " and Transactionid='" & Convert.ToString(tbtran.Rows(IntI2).Item("Transactionid")) & "'"
-                                    ArrayListposting.Add(StrUpdate)
-                                Next
-                            End If
-                        Next
-                        ClsDLDataManager.executeTransaction(ArrayListposting)
-                    End If
-                    tbtran.Dispose()
-
-                    tbchallan.Dispose()
-
-                    result = True
-                Else
-                    result = False
-
+            ' The rows and their ChallanTranSerialRevised links are saved in one transaction.
+            If ClsDLDataManager.executeTransaction(strQuery, strReturnQuery) Then
+                clsloggerDAL.Clslogger.LogInfo("Saving End point  " & Now())
+                Dim tbchallan As New DataTable
+                Dim tbtran As New DataTable
+                'Update Sequence Numbers here
+                Dim strchallan As String = " Select Distinct ChallanId from DeducteeTransactionsRevised where Orgid='" & iOrgID.ToString & "' and Finyear = " & CInt(sFinyear) & " and formcode = '" & formcode1 & "' and RecordFlag='A' "
+                strchallan &= " and DDQtr=" & CInt(quarter) & " " 'Added quarter condition
+                tbchallan = ClsDLDataManager.getTable(strchallan, True, False)
+                If tbchallan.Rows.Count > 0 Then
+                    Dim ArrayListposting As New ArrayList
+                    Dim IntI1, IntI2 As Integer
+                    Dim StrUpdate As String
+                    Dim seq As Integer = 0
+                    For IntI1 = 0 To tbchallan.Rows.Count - 1
+                        seq = 0
+                        seq = CInt(ClsDLDataManager.GetScalarValue("Select ISNULL(MAX(DD_FVU_dd_sequenceno),0) from DeducteeTransactionsRevised where  RecordFlag <> 'A' And Orgid='" & iOrgID & "' and Challanid='" & tbchallan.Rows(IntI1).Item(0).ToString & "' "))
+                        Dim strTrantable As String = "Select * from DeducteeTransactionsRevised where orgid='" & iOrgID & "' and finyear=" & sFinyear & " and Challanid='" & tbchallan.Rows(IntI1).Item(0).ToString & "' and formcode='" & formcode1 & "' and RecordFlag='A' "
+                        tbtran = ClsDLDataManager.getTable(strTrantable, True, False)
+                        If tbtran.Rows.Count > 0 Then
+                            For IntI2 = 0 To tbtran.Rows.Count - 1
+                                seq = seq + 1
+                                StrUpdate = "Update DeducteeTransactionsRevised Set DD_FVU_dd_sequenceno = " & seq & " "
+                                StrUpdate &= " where Orgid='" & iOrgID.ToString & "' and Challanid='" & tbchallan.Rows(IntI1).Item(0).ToString & "' "
+                                StrUpdate &= " and Finyear = " & CInt(sFinyear) & " and formcode = '" & formcode1 & "' "
+                                StrUpdate &= " and Transactionid='" & Convert.ToString(tbtran.Rows(IntI2).Item("Transactionid")) & "'"
+                                ArrayListposting.Add(StrUpdate)
+                            Next
+                        End If
+                    Next
+                    If Not ClsDLDataManager.executeTransaction(ArrayListposting) Then Return False
                 End If
+                tbtran.Dispose()
+
+                tbchallan.Dispose()
+
+                result = True
+            Else
+                result = False
+
             End If
 
         Catch ex As Exception

@@ -11,7 +11,7 @@ Partial Public Class ClsDLTransaction
         Dim TransactionId As String = ""
         Dim SectionCode As String
 
-        Dim sql(DTDeductee.Tables(0).Rows.Count) As String
+        Dim sql(DTDeductee.Tables(0).Rows.Count) As Object
         Dim sql1(DTDeductee.Tables(0).Rows.Count) As String
         Dim sqlcount As Integer = 0
 
@@ -87,6 +87,10 @@ Partial Public Class ClsDLTransaction
                         Case Else
                             Select Case CInt(sFinyear)
                                 Case Is >= 2019
+                                    ' From 2019 nothing is folded into TDS, and each row keeps its own surcharge and cess.
+                                    SurchargeAmtUser = Val(Convert.ToString(DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser")))
+                                    ECAmtUser = Val(Convert.ToString(DTDeductee.Tables(0).Rows(i)("ECAmtUser")))
+                                    SHECAmtUser = Val(Convert.ToString(DTDeductee.Tables(0).Rows(i)("SHECAmtUser")))
                                     If (FormCode = "27Q" Or FormCode = "26Q") And (SectionCode = "94N" Or SectionCode = "4NC" Or SectionCode = "4NF" Or SectionCode = "9FT") Then
                                         DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore") = CDbl(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore"))
                                         DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh") = CDbl(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh"))
@@ -101,7 +105,11 @@ Partial Public Class ClsDLTransaction
                                     End If
 
                                     If FormCode <> "27Q" And FormCode <> "27EQ" Then
+                                        ' The amounts folded into TDS are cleared in the row too, so saving the rows again adds them only once.
                                         DTDeductee.Tables(0).Rows(i)("TDSAmtUser") = CDbl(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) + CDbl(DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser")) + CDbl(DTDeductee.Tables(0).Rows(i)("ECAmtUser")) + CDbl(DTDeductee.Tables(0).Rows(i)("SHECAmtUser"))
+                                        DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser") = 0
+                                        DTDeductee.Tables(0).Rows(i)("ECAmtUser") = 0
+                                        DTDeductee.Tables(0).Rows(i)("SHECAmtUser") = 0
                                         SurchargeAmtUser = 0
                                         ECAmtUser = 0
                                         SHECAmtUser = 0
@@ -158,7 +166,10 @@ Partial Public Class ClsDLTransaction
                         is1present = ""
                     End If
 
-
+                    ' Rows of other sections store no 2019 amounts and no non-filing flag.
+                    AmtPaidExeedOneCrore = 0
+                    AmtPaidExeedTwentyLakh = 0
+                    IsNotFiledThreePreceeding = ""
                     If (FormCode = "27Q" Or FormCode = "26Q") And (SectionCode = "94N" Or SectionCode = "4NC" Or SectionCode = "4NF" Or SectionCode = "9FT") And CInt(sFinyear) >= 2019 Then
                         AmtPaidExeedOneCrore = Convert.ToDouble(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore"))
                     End If
@@ -173,6 +184,8 @@ Partial Public Class ClsDLTransaction
 
                     End If
 
+                    taxDeductible206C = 0
+                    taxcollectible206C = 0
                     If CInt(sFinyear) >= 2021 Then
                         If FormCode = "27EQ" And SectionCode = "R" Then
                             taxDeductible206C = 1
@@ -232,7 +245,7 @@ Partial Public Class ClsDLTransaction
                     If FormCode = "27Q" Then
                         sql(sqlcount) = "Insert into DeducteeTransactions2013 (OrgID, challanid, Transactionid, DeducteeId, " & _
                      "SectionCode,Finyear,PaymentAmount,DateTaxDeducted,DateAmountPaid,SurchargeCheck,TDSRateUser,SurchargeRateUser,ECRateUser,SHECRateUser,TDSAmtUser,SurchargeAmtUser,ECAmtUser,SHECAmtUser,TotalAmtUser,FormCode,TotalTaxDeductedorCollected,TotalTaxdeposited,ReasonforNonDeduction,TotalValueofPurchase,Option1,CreatedBy,LastUpdatedBy,Reliefreturn,CertificateNo,TDSDTAARate,Natureofremittance,UNIACKNO,CountryMade,DDQtr,AmtPaidExeedOneCrore,AmtPaidExeedTwentyLakh,IsNotFiledThreePreceeding,IsTotalAmountDeposited, IsNewRegime, IsGrossedUp) values "
-                        sql(sqlcount) += " ('" & OrgId & "','" & ChallanidNew & "','" & TransactionId & "','" & DeducteeId & "','" & SectionCode & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted")), "dd-MMM-yyyy") & "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateAmountPaid")), "dd-MMM-yyyy") & "'," & SurchargeChek & "," & TDSRateuserNew & "," & surchargerateusernew & "," & ECRateUserNew & "," & SHECRateUserNew & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmtUser & "," & ECAmtUser & "," & SHECAmtUser & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",'" & formcode1 & "'," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,'" & Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")) & "' ," & TotalValueofPurchase & " ,'" & is1present & "','" & currentuser & "', '" & currentuser & "', " & Transseril & ",'" & Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")) & "','" & Convert.ToString(DTDeductee.Tables(0).Rows(i)("TDSDTAARate")) & "','" & Convert.ToString(DTDeductee.Tables(0).Rows(i)("Natureofremittance")) & "','" & Convert.ToString(DTDeductee.Tables(0).Rows(i)("UNIACKNO")) & "','" & Convert.ToString(DTDeductee.Tables(0).Rows(i)("CountryMade")) & "'," & CInt(quarter) & "," & AmtPaidExeedOneCrore & "," & AmtPaidExeedTwentyLakh & ",'" & IsNotFiledThreePreceeding & "', '" & Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsTotalAmountDeposited")) & "', '" & Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNewRegime")) & "', '" & Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsGrossedUp")) & "' )"
+                        sql(sqlcount) = ClsDLDataManager.NewCommand(sql(sqlcount) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeChek & "," & TDSRateuserNew & "," & surchargerateusernew & "," & ECRateUserNew & "," & SHECRateUserNew & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmtUser & "," & ECAmtUser & "," & SHECAmtUser & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & TotalValueofPurchase & " ,@p9,@p10, @p10, " & Transseril & ",@p11,@p12,@p13,@p14,@p15," & CInt(quarter) & "," & AmtPaidExeedOneCrore & "," & AmtPaidExeedTwentyLakh & ",@p16, @p17, @p18, @p19 )", OrgId, ChallanidNew, TransactionId, DeducteeId, SectionCode, Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted")), "dd-MMM-yyyy"), Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateAmountPaid")), "dd-MMM-yyyy"), formcode1, Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), is1present, currentuser, Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("TDSDTAARate")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("Natureofremittance")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("UNIACKNO")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("CountryMade")), IsNotFiledThreePreceeding, Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsTotalAmountDeposited")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNewRegime")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsGrossedUp")))
                     Else
 
 
@@ -256,13 +269,13 @@ Partial Public Class ClsDLTransaction
                         If CInt(sFinyear) >= 2026 And (FormCode = "27EQ" Or FormCode = "27Q") Then
                             sql(sqlcount) = "Insert into DeducteeTransactions2013 (OrgID, challanid, Transactionid, DeducteeId, " & _
                          "SectionCode,Finyear,PaymentAmount,DateTaxDeducted,DateAmountPaid,SurchargeCheck,TDSRateUser,SurchargeRateUser,ECRateUser,SHECRateUser,TDSAmtUser,SurchargeAmtUser,ECAmtUser,SHECAmtUser,TotalAmtUser,FormCode,TotalTaxDeductedorCollected,TotalTaxdeposited,ReasonforNonDeduction,TotalValueofPurchase,Option1,CreatedBy,LastUpdatedBy,Reliefreturn,CertificateNo,DDQtr,FlagType,AmtPaidExeedOneCrore, AmtPaidExeedTwentyLakh,IsNotFiledThreePreceeding,IsTDSliable27EQ,TaxCollectible206C, TaxDeductible206C,IsTotalAmountDeposited, IsNewRegime, IsGrossedUp) values "
-                            sql(sqlcount) += " ('" & OrgId & "','" & ChallanidNew & "','" & TransactionId & "','" & DeducteeId & "','" & SectionCode & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted")), "dd-MMM-yyyy") & "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateAmountPaid")), "dd-MMM-yyyy") & "'," & SurchargeChek & "," & TDSRateuserNew & "," & surchargerateusernew & "," & ECRateUserNew & "," & SHECRateUserNew & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmtUser & "," & ECAmtUser & "," & SHECAmtUser & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",'" & formcode1 & "'," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,'" & Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")) & "' ," & TotalValueofPurchase & " ,'" & is1present & "','" & currentuser & "', '" & currentuser & "', " & Transseril & ",'" & Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")) & "' ," & CInt(quarter) & "," & IsResident & "," & AmtPaidExeedOneCrore & "," & AmtPaidExeedTwentyLakh & ",'" & IsNotFiledThreePreceeding & "', " & Convert.ToInt32(IsTDSliable27EQ) & ", " & taxDeductible206C & ", " & taxcollectible206C & ", '" & Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsTotalAmountDeposited")) & "', '" & Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNewRegime")) & "', '" & Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsGrossedUp")) & "' )"
+                            sql(sqlcount) = ClsDLDataManager.NewCommand(sql(sqlcount) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeChek & "," & TDSRateuserNew & "," & surchargerateusernew & "," & ECRateUserNew & "," & SHECRateUserNew & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmtUser & "," & ECAmtUser & "," & SHECAmtUser & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & TotalValueofPurchase & " ,@p9,@p10, @p10, " & Transseril & ",@p11 ," & CInt(quarter) & "," & IsResident & "," & AmtPaidExeedOneCrore & "," & AmtPaidExeedTwentyLakh & ",@p12, " & Convert.ToInt32(IsTDSliable27EQ) & ", " & taxDeductible206C & ", " & taxcollectible206C & ", @p13, @p14, @p15 )", OrgId, ChallanidNew, TransactionId, DeducteeId, SectionCode, Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted")), "dd-MMM-yyyy"), Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateAmountPaid")), "dd-MMM-yyyy"), formcode1, Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), is1present, currentuser, Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), IsNotFiledThreePreceeding, Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsTotalAmountDeposited")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNewRegime")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsGrossedUp")))
 
                         Else
 
                             sql(sqlcount) = "Insert into DeducteeTransactions2013 (OrgID, challanid, Transactionid, DeducteeId, " & _
                             "SectionCode,Finyear,PaymentAmount,DateTaxDeducted,DateAmountPaid,SurchargeCheck,TDSRateUser,SurchargeRateUser,ECRateUser,SHECRateUser,TDSAmtUser,SurchargeAmtUser,ECAmtUser,SHECAmtUser,TotalAmtUser,FormCode,TotalTaxDeductedorCollected,TotalTaxdeposited,ReasonforNonDeduction,TotalValueofPurchase,Option1,CreatedBy,LastUpdatedBy,Reliefreturn,CertificateNo,DDQtr,FlagType,AmtPaidExeedOneCrore, AmtPaidExeedTwentyLakh,IsNotFiledThreePreceeding,IsTDSliable27EQ,TaxCollectible206C, TaxDeductible206C,IsTotalAmountDeposited) values "
-                            sql(sqlcount) += " ('" & OrgId & "','" & ChallanidNew & "','" & TransactionId & "','" & DeducteeId & "','" & SectionCode & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted")), "dd-MMM-yyyy") & "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateAmountPaid")), "dd-MMM-yyyy") & "'," & SurchargeChek & "," & TDSRateuserNew & "," & surchargerateusernew & "," & ECRateUserNew & "," & SHECRateUserNew & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmtUser & "," & ECAmtUser & "," & SHECAmtUser & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",'" & formcode1 & "'," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,'" & Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")) & "' ," & TotalValueofPurchase & " ,'" & is1present & "','" & currentuser & "', '" & currentuser & "', " & Transseril & ",'" & Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")) & "' ," & CInt(quarter) & "," & IsResident & "," & AmtPaidExeedOneCrore & "," & AmtPaidExeedTwentyLakh & ",'" & IsNotFiledThreePreceeding & "', " & Convert.ToInt32(IsTDSliable27EQ) & ", " & taxDeductible206C & ", " & taxcollectible206C & ", '" & Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsTotalAmountDeposited")) & "' )"
+                            sql(sqlcount) = ClsDLDataManager.NewCommand(sql(sqlcount) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeChek & "," & TDSRateuserNew & "," & surchargerateusernew & "," & ECRateUserNew & "," & SHECRateUserNew & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmtUser & "," & ECAmtUser & "," & SHECAmtUser & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & TotalValueofPurchase & " ,@p9,@p10, @p10, " & Transseril & ",@p11 ," & CInt(quarter) & "," & IsResident & "," & AmtPaidExeedOneCrore & "," & AmtPaidExeedTwentyLakh & ",@p12, " & Convert.ToInt32(IsTDSliable27EQ) & ", " & taxDeductible206C & ", " & taxcollectible206C & ", @p13 )", OrgId, ChallanidNew, TransactionId, DeducteeId, SectionCode, Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted")), "dd-MMM-yyyy"), Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateAmountPaid")), "dd-MMM-yyyy"), formcode1, Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), is1present, currentuser, Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), IsNotFiledThreePreceeding, Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsTotalAmountDeposited")))
 
                         End If
                     End If
@@ -270,9 +283,8 @@ Partial Public Class ClsDLTransaction
                     sql1(sqlcount) = "Insert into ChallanTranSerial (ChallanID,ChallanSerial,TransactionID) values"
                     sql1(sqlcount) += "('" & ChallanidNew & "'," & CInt(Val(DTDeductee.Tables(0).Rows(i)(0))) & ",'" & TransactionId & "')"
                     sqlcount = sqlcount + 1
+                    ImportedTransactionIds = ImportedTransactionIds & "'" & TransactionId & "',"
                 End If
-
-                ImportedTransactionIds = ImportedTransactionIds & "'" & TransactionId & "',"
 
                 pbr.Value = i
 
@@ -282,14 +294,10 @@ Partial Public Class ClsDLTransaction
             clsloggerDAL.Clslogger.LogInfo("Saving Strart point  " & Now())
 
 
-            If ClsDLDataManager.executeTransaction(sql) Then
-                If ClsDLDataManager.executeTransaction(sql1) Then
-                    clsloggerDAL.Clslogger.LogInfo("Saving End point  " & Now())
-                    isSucess = True
-                Else
-                    ImportedTransactionIds = ""
-                    isSucess = False
-                End If
+            ' The rows and their ChallanTranSerial links are saved in one transaction.
+            If ClsDLDataManager.executeTransaction(sql, sql1) Then
+                clsloggerDAL.Clslogger.LogInfo("Saving End point  " & Now())
+                isSucess = True
             Else
                 ImportedTransactionIds = ""
             End If

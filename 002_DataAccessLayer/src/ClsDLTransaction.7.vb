@@ -19,7 +19,7 @@ Partial Public Class ClsDLTransaction
         Dim q As String
         Dim T As String
         Dim R As String
-        Dim sqry(DTDeductee.Tables(0).Rows.Count) As String
+        Dim sqry(DTDeductee.Tables(0).Rows.Count) As Object
         Dim challanrtrnqry(DTDeductee.Tables(0).Rows.Count) As String
         Dim challanreturnrtrnqry As String
         Dim cnt As Integer = 0
@@ -153,7 +153,8 @@ Partial Public Class ClsDLTransaction
                                 ECAmt = IIf(String.IsNullOrEmpty(DTDeductee.Tables(0).Rows(i)("ECAmtUser").ToString), 0, DTDeductee.Tables(0).Rows(i)("ECAmtUser"))
                                 SHECAmt = IIf(String.IsNullOrEmpty(DTDeductee.Tables(0).Rows(i)("SHECAmtUser").ToString), 0, DTDeductee.Tables(0).Rows(i)("SHECAmtUser"))
                             Catch ex As Exception
-
+                                ' An amount that is no number stores none of the three.
+                                SurchargeAmt = 0 : ECAmt = 0 : SHECAmt = 0
                             End Try
 
                         Case "195"
@@ -163,12 +164,17 @@ Partial Public Class ClsDLTransaction
                                 ECAmt = IIf(String.IsNullOrEmpty(DTDeductee.Tables(0).Rows(i)("ECAmtUser").ToString), 0, DTDeductee.Tables(0).Rows(i)("ECAmtUser"))
                                 SHECAmt = IIf(String.IsNullOrEmpty(DTDeductee.Tables(0).Rows(i)("SHECAmtUser").ToString), 0, DTDeductee.Tables(0).Rows(i)("SHECAmtUser"))
                             Catch ex As Exception
-
+                                ' An amount that is no number stores none of the three.
+                                SurchargeAmt = 0 : ECAmt = 0 : SHECAmt = 0
                             End Try
 
                         Case Else
                             Select Case CInt(sFinyear)
                                 Case Is >= 2019
+                                    ' From 2019 nothing is folded into TDS, and each row keeps its own surcharge and cess.
+                                    SurchargeAmt = Val(System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser")))
+                                    ECAmt = Val(System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ECAmtUser")))
+                                    SHECAmt = Val(System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("SHECAmtUser")))
 
                                     If (((formcode_ = "27Q") Or (formcode_ = "26Q"))) Then
 
@@ -191,7 +197,11 @@ Partial Public Class ClsDLTransaction
                                     If formcode_ = "27Q" Or formcode_ = "27EQ" Then
                                         'TDS Related process no change
                                     Else
+                                        ' The amounts folded into TDS are cleared in the row too, so saving the rows again adds them only once.
                                         DTDeductee.Tables(0).Rows(i)("TDSAmtUser") = CDbl(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) + CDbl(DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser")) + CDbl(DTDeductee.Tables(0).Rows(i)("ECAmtUser")) + CDbl(DTDeductee.Tables(0).Rows(i)("SHECAmtUser"))
+                                        DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser") = 0
+                                        DTDeductee.Tables(0).Rows(i)("ECAmtUser") = 0
+                                        DTDeductee.Tables(0).Rows(i)("SHECAmtUser") = 0
                                         SurchargeAmt = 0
                                         ECAmt = 0
                                         SHECAmt = 0
@@ -277,9 +287,9 @@ Partial Public Class ClsDLTransaction
                                 DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh") = "0"
                             End If
 
-                            sqry(cnt) += " ('" & k & "','" & ChqueDDNo & "','" & R & "','" & q & "','" & secA & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",'" & ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString) & "','" & ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString) & "'," & SurchargeCheck & "," & tdsssh & "," & secsc & "," & secssh & "," & secshe & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",'" & formcode1 & "'," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,'" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")) & "' ," & ValueofPurchase & " ,'" & T & "','" & currentuser & "', '" & currentuser & "', " & intTranIDMaxCount & ",'" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")) & "','" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("TDSDTAARate")) & "','" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("Natureofremittance")) & "','" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("UNIACKNO")) & "','" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CountryMade")) & "'," & CInt(quarter) & ", '" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")) & "','" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")) & "','" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")) & "','" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")) & "'," & tdsssh & " , " & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")) & " , " & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore")) & " , " & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh")) & " , '" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNotFiledThreePreceeding")) & "' , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck4")) & " , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck5")) & " )"
+                            sqry(cnt) = ClsDLDataManager.NewCommand(sqry(cnt) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeCheck & "," & tdsssh & "," & secsc & "," & secssh & "," & secshe & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & ValueofPurchase & " ,@p9,@p10, @p10, " & intTranIDMaxCount & ",@p11,@p12,@p13,@p14,@p15," & CInt(quarter) & ", @p16,@p17,@p18,@p19," & tdsssh & " , @p20 , @p21 , @p22 , @p23 , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck4")) & " , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck5")) & " )", k, ChqueDDNo, R, q, secA, ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString), ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString), formcode1, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), T, currentuser, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("TDSDTAARate")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("Natureofremittance")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("UNIACKNO")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CountryMade")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNotFiledThreePreceeding")))
                         Else
-                            sqry(cnt) += " ('" & k & "','" & ChqueDDNo & "','" & R & "','" & q & "','" & secA & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",'" & ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString) & "','" & ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString) & "'," & SurchargeCheck & "," & tdsssh & "," & secsc & "," & secssh & "," & secshe & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",'" & formcode1 & "'," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,'" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")) & "' ," & ValueofPurchase & " ,'" & T & "','" & currentuser & "', '" & currentuser & "', " & intTranIDMaxCount & ",'" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")) & "','" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("TDSDTAARate")) & "','" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("Natureofremittance")) & "','" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("UNIACKNO")) & "','" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CountryMade")) & "'," & CInt(quarter) & ", '" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")) & "','" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")) & "','" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")) & "','" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")) & "'," & tdsssh & " , " & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")) & " , 0 , 0 , 0 , 0 , 0 )"
+                            sqry(cnt) = ClsDLDataManager.NewCommand(sqry(cnt) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeCheck & "," & tdsssh & "," & secsc & "," & secssh & "," & secshe & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & ValueofPurchase & " ,@p9,@p10, @p10, " & intTranIDMaxCount & ",@p11,@p12,@p13,@p14,@p15," & CInt(quarter) & ", @p16,@p17,@p18,@p19," & tdsssh & " , @p20 , 0 , 0 , 0 , 0 , 0 )", k, ChqueDDNo, R, q, secA, ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString), ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString), formcode1, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), T, currentuser, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("TDSDTAARate")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("Natureofremittance")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("UNIACKNO")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CountryMade")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")))
                         End If
 
                     Else
@@ -301,9 +311,9 @@ Partial Public Class ClsDLTransaction
                                 DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh") = "0"
                             End If
 
-                            sqry(cnt) += " ('" & k & "','" & ChqueDDNo & "','" & R & "','" & q & "','" & secA & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",'" & ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString) & "','" & ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString) & "'," & SurchargeCheck & "," & tdsssh & "," & secsc & "," & secssh & "," & secshe & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",'" & formcode1 & "'," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,'" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")) & "' ," & ValueofPurchase & " ,'" & T & "','" & currentuser & "', '" & currentuser & "', " & intTranIDMaxCount & ",'" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")) & "' ," & CInt(quarter) & " ,'" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")) & "' ,'" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")) & "','" & ReplaceSpecialCharacter(System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT"))) & "','" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")) & "'," & tdsssh & ", " & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")) & ", " & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore")) & ", " & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh")) & " , '" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNotFiledThreePreceeding")) & "' , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck4")) & " , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck5")) & " , " & IsTDSliable27EQ * 1 & " )"
+                            sqry(cnt) = ClsDLDataManager.NewCommand(sqry(cnt) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeCheck & "," & tdsssh & "," & secsc & "," & secssh & "," & secshe & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & ValueofPurchase & " ,@p9,@p10, @p10, " & intTranIDMaxCount & ",@p11 ," & CInt(quarter) & " ,@p12 ,@p13,@p14,@p15," & tdsssh & ", @p16, @p17, @p18 , @p19 , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck4")) & " , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck5")) & " , " & IsTDSliable27EQ * 1 & " )", k, ChqueDDNo, R, q, secA, ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString), ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString), formcode1, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), T, currentuser, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNotFiledThreePreceeding")))
                         Else
-                            sqry(cnt) += " ('" & k & "','" & ChqueDDNo & "','" & R & "','" & q & "','" & secA & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",'" & ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString) & "','" & ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString) & "'," & SurchargeCheck & "," & tdsssh & "," & secsc & "," & secssh & "," & secshe & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",'" & formcode1 & "'," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,'" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")) & "' ," & ValueofPurchase & " ,'" & T & "','" & currentuser & "', '" & currentuser & "', " & intTranIDMaxCount & ",'" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")) & "' ," & CInt(quarter) & " ,'" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")) & "' ,'" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")) & "','" & ReplaceSpecialCharacter(System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT"))) & "','" & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")) & "'," & tdsssh & ", " & System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")) & " , 0 , 0 , 0 , 0 , 0 , " & IsTDSliable27EQ * 1 & " )"
+                            sqry(cnt) = ClsDLDataManager.NewCommand(sqry(cnt) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeCheck & "," & tdsssh & "," & secsc & "," & secssh & "," & secshe & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & ValueofPurchase & " ,@p9,@p10, @p10, " & intTranIDMaxCount & ",@p11 ," & CInt(quarter) & " ,@p12 ,@p13,@p14,@p15," & tdsssh & ", @p16 , 0 , 0 , 0 , 0 , 0 , " & IsTDSliable27EQ * 1 & " )", k, ChqueDDNo, R, q, secA, ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString), ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString), formcode1, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), T, currentuser, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")))
 
                         End If
 
@@ -315,9 +325,9 @@ Partial Public Class ClsDLTransaction
                     cnt = cnt + 1
 
                     Dim strsql2 As String = ""
-                    strsql2 = "Select Count(*) from DeducteeMasterRevised where orgid='" & k & "' "
-                    strsql2 += " and DeducteeID='" & q.ToString() & "' and Quarter=" & CInt(quarter) & " "
-                    Dim Dt2cnt As Integer = Val(ClsDLDataManager.GetScalarValue(strsql2))
+                    strsql2 = "Select Count(*) from DeducteeMasterRevised where orgid=@p0 "
+                    strsql2 += " and DeducteeID=@p1 and Quarter=" & CInt(quarter) & " "
+                    Dim Dt2cnt As Integer = Val(ClsDLDataManager.GetScalarValue(strsql2, k, q))
                     strsql2 = ""
                     If Dt2cnt <= 0 Then
 
@@ -329,15 +339,16 @@ Partial Public Class ClsDLTransaction
                         strsql2 += " Select Orgid,DeducteeId,DeducteeCode,LastName,FirstName,MiddleName,"
                         strsql2 += " FlatNo,Premises,Road,Area,City,State,PinCode,Pan,DateofJoining,RetirementDate,"
                         strsql2 += " DateofBirth,Gender,FatherName,EmailId,Designation,Occupation,Recpttype,"
-                        strsql2 += " '" + currentuser.ToString() + "' as CreatedBy , '01/01/1900' as CreatedOn,"
-                        strsql2 += " '" + currentuser.ToString() + "' as LastUpdatedBy , '01/01/1900' as LastUpdatedOn,"
+                        strsql2 += " @p0 as CreatedBy , '01/01/1900' as CreatedOn,"
+                        strsql2 += " @p0 as LastUpdatedBy , '01/01/1900' as LastUpdatedOn,"
                         strsql2 += " RecState,DeducteeType,'O' as RecordFlag ," & CInt(quarter) & " as Quarter "
-                        strsql2 += " from DeducteeMaster where orgid='" & k & "' "
-                        strsql2 += " and DeducteeID='" & q.ToString() & "' "
+                        strsql2 += " from DeducteeMaster where orgid=@p1 "
+                        strsql2 += " and DeducteeID=@p2 "
                         Try
-                            ClsDLDataManager.executequery(strsql2, True)
+                            ClsDLDataManager.executequery(strsql2, True, currentuser.ToString(), k, q)
                         Catch ex As Exception
-
+                            ' Rows without their deductee master would point at nothing, so the import stops before any row is saved.
+                            Throw
                         End Try
                     End If
 
@@ -352,52 +363,51 @@ Partial Public Class ClsDLTransaction
             clsloggerDAL.Clslogger.LogInfo("Saving Strart point  " & Now)
 
 
-            If ClsDLDataManager.executeTransaction(sqry) = True Then
-                If ClsDLDataManager.executeTransaction(challanrtrnqry) = True Then
-                    clsloggerDAL.Clslogger.LogInfo("Saving End point  " & Now)
+            ' The rows and their ChallanTranSerialRevised links are saved in one transaction.
+            If ClsDLDataManager.executeTransaction(sqry, challanrtrnqry) = True Then
+                clsloggerDAL.Clslogger.LogInfo("Saving End point  " & Now)
 
 
-                    Dim DTHeadentry As New DataTable
-                    Dim DTTran As New DataTable
+                Dim DTHeadentry As New DataTable
+                Dim DTTran As New DataTable
 
-                    Dim challancol As ArrayList
-                    challanreturnrtrnqry = " Select Distinct ChallanId from DeducteeTransactionsRevised where Orgid='" & k.ToString() & "' and Finyear = " & CInt(sFinyear) & " and formcode = '" & formcode1 & "' and RecordFlag='A'  and DDQtr=" & CInt(quarter) & " "
+                Dim challancol As ArrayList
+                challanreturnrtrnqry = " Select Distinct ChallanId from DeducteeTransactionsRevised where Orgid='" & k.ToString() & "' and Finyear = " & CInt(sFinyear) & " and formcode = '" & formcode1 & "' and RecordFlag='A'  and DDQtr=" & CInt(quarter) & " "
 
-                    DTHeadentry = ClsDLDataManager.getTable(challanreturnrtrnqry, True, False)
-                    If DTHeadentry.Rows.Count > 0 Then
-                        challancol = New ArrayList
-                        For challancount As Integer = 0 To DTHeadentry.Rows.Count - 1
-                            Dim intmax As Integer = 0
-                            Try
-                                intmax = ClsDLDataManager.GetScalarValue("Select Max(DD_FVU_dd_sequenceno) from DeducteeTransactionsRevised where  RecordFlag <> 'A' And Orgid='" & k & "' and Challanid='" & DTHeadentry.Rows(challancount)(0).ToString() & "' ")
-                            Catch ex As Exception
+                DTHeadentry = ClsDLDataManager.getTable(challanreturnrtrnqry, True, False)
+                If DTHeadentry.Rows.Count > 0 Then
+                    challancol = New ArrayList
+                    For challancount As Integer = 0 To DTHeadentry.Rows.Count - 1
+                        Dim intmax As Integer = 0
+                        Try
+                            intmax = ClsDLDataManager.GetScalarValue("Select Max(DD_FVU_dd_sequenceno) from DeducteeTransactionsRevised where  RecordFlag <> 'A' And Orgid='" & k & "' and Challanid='" & DTHeadentry.Rows(challancount)(0).ToString() & "' ")
+                        Catch ex As Exception
 
-                            End Try
-                            Dim StrSql As String = "Select * from DeducteeTransactionsRevised where orgid='" & k & "' and finyear=" & sFinyear & " and Challanid='" & DTHeadentry.Rows(challancount)(0).ToString() & "' and formcode='" & formcode1 & "' and RecordFlag='A' "
-                            DTTran = ClsDLDataManager.getTable(StrSql, True, False)
-                            If DTTran.Rows.Count > 0 Then
-                                For innercount As Integer = 0 To DTTran.Rows.Count - 1
-                                    intmax = intmax + 1
-                                    nsig = "Update DeducteeTransactionsRevised Set DD_FVU_dd_sequenceno = " & intmax & " "
-                                    nsig += " where Orgid='" + k.ToString() + "' and Challanid='" + DTHeadentry.Rows(challancount)(0).ToString() + "' "
-                                    nsig += " and Finyear = " + CInt(sFinyear).ToString() + " and formcode = '" + formcode1 + "' "
-                                    nsig += " and Transactionid='" + System.Convert.ToString(DTTran.Rows(innercount)("Transactionid")) + "'"
-                                    challancol.Add(nsig)
-                                Next
-                            End If
+                        End Try
+                        Dim StrSql As String = "Select * from DeducteeTransactionsRevised where orgid='" & k & "' and finyear=" & sFinyear & " and Challanid='" & DTHeadentry.Rows(challancount)(0).ToString() & "' and formcode='" & formcode1 & "' and RecordFlag='A' "
+                        DTTran = ClsDLDataManager.getTable(StrSql, True, False)
+                        If DTTran.Rows.Count > 0 Then
+                            For innercount As Integer = 0 To DTTran.Rows.Count - 1
+                                intmax = intmax + 1
+                                nsig = "Update DeducteeTransactionsRevised Set DD_FVU_dd_sequenceno = " & intmax & " "
+                                nsig += " where Orgid='" + k.ToString() + "' and Challanid='" + DTHeadentry.Rows(challancount)(0).ToString() + "' "
+                                nsig += " and Finyear = " + CInt(sFinyear).ToString() + " and formcode = '" + formcode1 + "' "
+                                nsig += " and Transactionid='" + System.Convert.ToString(DTTran.Rows(innercount)("Transactionid")) + "'"
+                                challancol.Add(nsig)
+                            Next
+                        End If
 
 
-                        Next
+                    Next
 
-                        ClsDLDataManager.executeTransaction(challancol)
-                    End If
-                    DTTran.Dispose()
-                    DTHeadentry.Dispose()
-                    '##########################################################################
-                    result = True
-                Else
-                    result = False
+                    If Not ClsDLDataManager.executeTransaction(challancol) Then Return False
                 End If
+                DTTran.Dispose()
+                DTHeadentry.Dispose()
+                '##########################################################################
+                result = True
+            Else
+                result = False
             End If
 
         Catch ex As Exception

@@ -175,9 +175,14 @@ Partial Public Class ClsDLTransaction
     Public Property Finyear() As Integer
         Get
             If gTableTran.Rows.Count > 0 Then
-                Return Convert.ToString(gTableTran.Rows(0).Item("Finyear"))
+                Try
+                    ' A null column reads as "", which is no number, and gives 0.
+                    Return Convert.ToString(gTableTran.Rows(0).Item("Finyear"))
+                Catch ex As Exception
+                    Return 0
+                End Try
             Else
-                Return ""
+                Return 0
             End If
         End Get
         Set(ByVal Value As Integer)
@@ -189,9 +194,14 @@ Partial Public Class ClsDLTransaction
     Public Property RecordType() As Integer
         Get
             If gTableTran.Rows.Count > 0 Then
-                Return Convert.ToString(gTableTran.Rows(0).Item("RecordType"))
+                Try
+                    ' A null column reads as "", which is no number, and gives 0.
+                    Return Convert.ToString(gTableTran.Rows(0).Item("RecordType"))
+                Catch ex As Exception
+                    Return 0
+                End Try
             Else
-                Return ""
+                Return 0
             End If
         End Get
         Set(ByVal Value As Integer)
@@ -203,9 +213,14 @@ Partial Public Class ClsDLTransaction
     Public Property Month() As Integer
         Get
             If gTableTran.Rows.Count > 0 Then
-                Return Convert.ToString(gTableTran.Rows(0).Item("Month"))
+                Try
+                    ' A null column reads as "", which is no number, and gives 0.
+                    Return Convert.ToString(gTableTran.Rows(0).Item("Month"))
+                Catch ex As Exception
+                    Return 0
+                End Try
             Else
-                Return ""
+                Return 0
             End If
         End Get
         Set(ByVal Value As Integer)
@@ -231,9 +246,14 @@ Partial Public Class ClsDLTransaction
     Public Property DatePosted() As Date
         Get
             If gTableTran.Rows.Count > 0 Then
-                Return Convert.ToString(gTableTran.Rows(0).Item("DatePosted"))
+                Try
+                    Return Convert.ToString(gTableTran.Rows(0).Item("DatePosted"))
+                Catch ex As Exception
+                    ' A null column reads as "", which is no date, and gives the fallback date.
+                    Return "01-01-1900"
+                End Try
             Else
-                Return ""
+                Return "01-01-1900"
             End If
         End Get
         Set(ByVal Value As Date)
@@ -304,9 +324,14 @@ Partial Public Class ClsDLTransaction
     Public Property DateAmountPaid() As Date
         Get
             If gTableTran.Rows.Count > 0 Then
-                Return Convert.ToString(gTableTran.Rows(0).Item("DateAmountPaid"))
+                Try
+                    Return Convert.ToString(gTableTran.Rows(0).Item("DateAmountPaid"))
+                Catch ex As Exception
+                    ' A null column reads as "", which is no date, and gives the fallback date.
+                    Return "01-01-1900"
+                End Try
             Else
-                Return ""
+                Return "01-01-1900"
             End If
         End Get
         Set(ByVal Value As Date)
@@ -339,7 +364,11 @@ Partial Public Class ClsDLTransaction
     Public Property SurchargeCheck() As Boolean
         Get
             If gTableTran.Rows.Count > 0 Then
-                Return Convert.ToBoolean(gTableTran.Rows(0).Item("SurchargeCheck"))
+                Try
+                    Return Convert.ToBoolean(gTableTran.Rows(0).Item("SurchargeCheck"))
+                Catch ex As Exception
+                    Return False
+                End Try
             Else
                 Return False
             End If

@@ -6,8 +6,8 @@ Imports DataAccessLayer.ClsDLDataManager
 Partial Public Class ClsDLTransaction
     ''' <summary>
     ''' Saves the rows of DTDeductee.Tables(0) for one quarter. Column 0 of each row must hold the
-    ''' challan serial number. Returns True only when both insert batches succeed. On any failure
-    ''' ImportedTransactionIds is cleared.
+    ''' challan serial number. Returns True only when the rows and their challan links are saved,
+    ''' together in one transaction. On any failure ImportedTransactionIds is cleared.
     ''' </summary>
     Public Shared Function saveTransDataToDB2013(ByVal currentuser As String, ByVal currentOrg As String, ByVal DTDeductee As DataSet, ByVal sFinyear As String, ByRef pbr As ProgressBar, Optional ByVal formcode1 As String = "", Optional ByVal quarter As String = "") As Boolean
         saveTransDataToDB2013 = False
@@ -102,6 +102,10 @@ Partial Public Class ClsDLTransaction
                             ' reaches the 2009 branch.
                             Select Case CInt(sFinyear)
                                 Case Is >= 2019
+                                    ' From 2019 nothing is folded into TDS, and each row keeps its own surcharge and cess.
+                                    dSurAmt = Val(Convert.ToString(DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser")))
+                                    dECAmt = Val(Convert.ToString(DTDeductee.Tables(0).Rows(i)("ECAmtUser")))
+                                    dSHECAmt = Val(Convert.ToString(DTDeductee.Tables(0).Rows(i)("SHECAmtUser")))
                                     If (sFormCode = "27Q" Or sFormCode = "26Q") And (sSecCode = "94N" Or sSecCode = "4NC" Or sSecCode = "4NF" Or sSecCode = "9FT") Then
 
                                         ' CDbl throws on DBNull. The outer Catch then returns
@@ -124,8 +128,12 @@ Partial Public Class ClsDLTransaction
 
                                         ' For 2009 to 2018, forms other than 27Q and 27EQ fold
                                         ' surcharge and cess into TDS. TDS 1000, surcharge 100, EC
-                                        ' 30 and SHEC 15 become TDS 1145 with the three others 0.
+                                        ' 30 and SHEC 15 become TDS 1145 with the three others 0,
+                                        ' in the row too, so saving the rows again adds them once.
                                         DTDeductee.Tables(0).Rows(i)("TDSAmtUser") = CDbl(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) + CDbl(DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser")) + CDbl(DTDeductee.Tables(0).Rows(i)("ECAmtUser")) + CDbl(DTDeductee.Tables(0).Rows(i)("SHECAmtUser"))
+                                        DTDeductee.Tables(0).Rows(i)("SurchargeAmtUser") = 0
+                                        DTDeductee.Tables(0).Rows(i)("ECAmtUser") = 0
+                                        DTDeductee.Tables(0).Rows(i)("SHECAmtUser") = 0
                                         dSurAmt = Nothing
                                         dECAmt = Nothing
                                         dSHECAmt = Nothing
@@ -170,6 +178,10 @@ Partial Public Class ClsDLTransaction
                         sChallanDetails = ""
                     End If
                     'tds rate changes 2019 start
+                    ' Rows of other sections store no 2019 amounts and no non-filing flag.
+                    AmtPaidExeedOneCrore = 0
+                    AmtPaidExeedTwentyLakh = 0
+                    IsNotFiledThreePreceeding = ""
                     If (sFormCode = "27Q" Or sFormCode = "26Q") And (sSecCode = "94N" Or sSecCode = "4NC" Or sSecCode = "4NF" Or sSecCode = "9FT") And CInt(sFinyear) >= 2019 Then
                         AmtPaidExeedOneCrore = Convert.ToDouble(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore"))
                     End If
@@ -184,6 +196,8 @@ Partial Public Class ClsDLTransaction
                     End If
                     'tds rate changes 2019 end
                     ' 27eq changes
+                    NewRegime = 0
+                    RemovedChlnV = 0
                     If CInt(sFinyear) >= 2021 Then
 
                         If sFormCode = "27EQ" And sSecCode = "R" Then
@@ -300,28 +314,21 @@ Partial Public Class ClsDLTransaction
                     sAddStrChallan(iCounter) = "Insert into ChallanTranSerial (ChallanID,ChallanSerial,TransactionID) values"
                     sAddStrChallan(iCounter) += "('" & SqlLiteralText(scounter) & "'," & CInt(Val(DTDeductee.Tables(0).Rows(i)(0))) & ",'" & sTranID & "')"
                     iCounter = iCounter + 1
+                    ' The list is kept as quoted ids, each followed by a comma, for example 'a','b',.
+                    ImportedTransactionIds += "'" & sTranID & "',"
                 End If
-                ' The list is kept as quoted ids, each followed by a comma, for example 'a','b',.
-                ImportedTransactionIds += "'" & sTranID & "',"
                 pbr.Value = i
             Next
             Clslogger.LogInfo("End point  " & Now())
             Clslogger.LogInfo("Saving Strart point  " & Now())
-            ' The challan links run only after every transaction row has been inserted.
-            If executeTransaction(sAddStr) Then
-                If executeTransaction(sAddStrChallan) Then
-                    Clslogger.LogInfo("Saving End point  " & Now())
+            ' The transaction rows and their challan links are saved in one transaction.
+            If executeTransaction(sAddStr, sAddStrChallan) Then
+                Clslogger.LogInfo("Saving End point  " & Now())
 
-                    saveTransDataToDB2013 = True
-
-                Else
-
-                    ' The ids are cleared so callers do not treat a failed save as imported.
-                    ImportedTransactionIds = ""
-                    Return False
-                End If
+                saveTransDataToDB2013 = True
 
             Else
+                ' The ids are cleared so callers do not treat a failed save as imported.
                 ImportedTransactionIds = ""
             End If
 

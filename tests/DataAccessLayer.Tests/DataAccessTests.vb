@@ -53,6 +53,13 @@ Public Class DataAccessTests
         Return ds
     End Function
 
+    ' A further grid row: the first row's cells, with this section and these (column, value) pairs.
+    Private Shared Sub AddRow(ds As DataSet, section As String, ParamArray pairs() As String)
+        Dim r = ds.Tables(0).Rows.Add(ds.Tables(0).Rows(0).ItemArray)
+        r("sectionCode") = section
+        For i = 0 To pairs.Length - 1 Step 2 : r(pairs(i)) = pairs(i + 1) : Next
+    End Sub
+
     Private Function Stored(table As String, column As String) As String
         Return ClsDLDataManager.GetScalarValue("select " & column & " from " & table & " where orgid='" & Org & "'")
     End Function
@@ -67,6 +74,17 @@ Public Class DataAccessTests
         Assert.True(t.SurchargeCheck)
         Assert.Equal(New Date(2024, 1, 5), t.DateAmountPaid)
         Assert.Equal("", New ClsDLTransaction(id, False, 2012).Orgid)
+    End Sub
+
+    <Fact>
+    Public Sub D1_GettersGiveDefaultsForNullColumnsAndNoRow()
+        Dim id = Guid.NewGuid().ToString()
+        Exec("insert into DeducteeTransactions (Transactionid,Orgid) values (@p0,@p1)", id, Org)
+        For Each t In {New ClsDLTransaction(id), New ClsDLTransaction("none")}
+            Assert.Equal(0, t.Finyear) : Assert.Equal(0, t.RecordType) : Assert.Equal(0, t.Month)
+            Assert.Equal(New Date(1900, 1, 1), t.DatePosted) : Assert.Equal(New Date(1900, 1, 1), t.DateAmountPaid)
+            Assert.False(t.SurchargeCheck)
+        Next
     End Sub
 
     <Fact>
@@ -100,6 +118,21 @@ Public Class DataAccessTests
         Next
         Assert.Equal(7, Count("DeducteeTransactions"))
         Assert.Equal(1, Count("DeducteeTransactions", " and Challanid='" & newC & "'"))
+    End Sub
+
+    ' With every pooled connection taken, the lookup before the transaction fails once the pool's wait (15 s) ends.
+    <Fact>
+    Public Sub D4_SaveForRevisedGivesFalseWhenNoConnectionIsFree()
+        Dim t As New ClsDLTransaction(Org, "DED1", False, 0)
+        Dim held As New List(Of NpgsqlConnection)
+        Try
+            For i = 1 To 3
+                held.Add(New NpgsqlConnection(ClsDLDataManager.ConnectionString)) : held(held.Count - 1).Open()
+            Next
+            Assert.False(t.saveTransactionforRevised("tester"))
+        Finally
+            held.ForEach(Sub(c) c.Dispose())
+        End Try
     End Sub
 
     <Fact>
@@ -137,6 +170,26 @@ Public Class DataAccessTests
     End Sub
 
     <Fact>
+    Public Sub D6_EachRowKeepsItsOwnSurchargeInAYearAfter2012()
+        SeedChallan("headentrytaxdeposit", "ChallanSerial", 2013, "26Q")
+        Dim ds = Grid("26Q", "195")
+        AddRow(ds, "92A", "SurchargeAmtUser", "3") : AddRow(ds, "194C")
+        Assert.True(ClsDLTransaction.saveTransDataToDB("tester", Org, ds, "2013", New ProgressBar, "26Q", "2"))
+        Assert.Equal(1, Count("DeducteeTransactions", " and SectionCode='92A' and SurchargeAmtUser=3"))
+        Assert.Equal(1, Count("DeducteeTransactions", " and SectionCode='194C' and TDSAmtUser=517 and SurchargeAmtUser=0"))
+    End Sub
+
+    <Fact>
+    Public Sub D6_SavingAgainAfterAFailedImportFoldsSurchargeOnce()
+        SeedChallan("headentrytaxdeposit", "ChallanSerial", 2012, "26Q")
+        Dim ds = Grid("26Q", "194C", "SerialNo", "99")
+        Assert.False(ClsDLTransaction.saveTransDataToDB("tester", Org, ds, "2012", New ProgressBar, "26Q", "2"))
+        ds.Tables(0).Rows(0)("SerialNo") = "7"
+        Assert.True(ClsDLTransaction.saveTransDataToDB("tester", Org, ds, "2012", New ProgressBar, "26Q", "2"))
+        Assert.Equal("517", Stored("DeducteeTransactions", "TDSAmtUser"))
+    End Sub
+
+    <Fact>
     Public Sub D7_Import2013StoresRowsAndLinks()
         SeedChallan("headentrytaxdeposit2013", "ChallanSerial", 2015, "26Q")
         Assert.True(ClsDLTransaction.saveTransDataToDB2013("tester", Org, Grid("26Q", "194C", "CertificateNo", "C'1"), "2015", New ProgressBar, "26Q", "2"))
@@ -156,8 +209,30 @@ Public Class DataAccessTests
         Assert.Contains(Stored("DeducteeTransactions2013", "Transactionid"), ClsDLTransaction.ImportedTransactionIds)
     End Sub
 
-    Private Sub SeedRevised()
-        SeedChallan("headentrytaxdepositRevised", "ChallanSerialRevised", 2015, "26Q")
+    <Fact>
+    Public Sub D8_Import2026StoresTextWithQuotes()
+        SeedChallan("headentrytaxdeposit2013", "ChallanSerial", 2026, "26Q")
+        Assert.True(ClsDLTransaction.saveTransDataToDB2026("tester", Org, Grid("26Q", "194C", "CertificateNo", "C'1", "ReasonforNonDeduction", "O'Brien"), "2026", New ProgressBar, "26Q", "2"))
+        Assert.Equal(1, Count("DeducteeTransactions2013", " and CertificateNo='C''1' and ReasonforNonDeduction='O''Brien'"))
+    End Sub
+
+    ' A 195 row with surcharge, a 94N row with its amounts, a 27EQ section R row, then a 194C row with a surcharge of 3.
+    <Fact>
+    Public Sub D7_D8_LaterRowTakesNoValuesOfEarlierRows()
+        SeedChallan("headentrytaxdeposit2013", "ChallanSerial", 2026, "26Q")
+        For Each save In {New Func(Of DataSet, Boolean)(Function(ds) ClsDLTransaction.saveTransDataToDB2013("tester", Org, ds, "2026", New ProgressBar, "26Q", "2")),
+                          Function(ds) ClsDLTransaction.saveTransDataToDB2026("tester", Org, ds, "2026", New ProgressBar, "26Q", "2")}
+            Dim rows = Grid("26Q", "195")
+            AddRow(rows, "94N", "AmtPaidExeedOneCrore", "100", "AmtPaidExeedTwentyLakh", "50", "IsNotFiledThreePreceeding", "Yes")
+            AddRow(rows, "R", "FormCode", "27EQ") : AddRow(rows, "194C", "SurchargeAmtUser", "3")
+            Assert.True(save(rows))
+        Next
+        Assert.Equal(2, Count("DeducteeTransactions2013", " and SectionCode='194C' and SurchargeAmtUser=3 and AmtPaidExeedOneCrore=0 and AmtPaidExeedTwentyLakh=0" &
+                              " and IsNotFiledThreePreceeding='' and not TaxCollectible206C and not TaxDeductible206C"))
+    End Sub
+
+    Private Sub SeedRevised(Optional finyear As Integer = 2015, Optional form As String = "26Q")
+        SeedChallan("headentrytaxdepositRevised", "ChallanSerialRevised", finyear, form)
         Exec("insert into DeducteeMaster (Orgid,DeducteeId,LastName) values (@p0,'D1','Rao')", Org)
         Exec("insert into DeducteeTransactionsRevised (Transactionid,Orgid,Challanid,RecordFlag,DD_FVU_dd_sequenceno) values (@p0,@p1,@p2,'O',3)", Guid.NewGuid().ToString(), Org, Chl)
     End Sub
@@ -194,6 +269,15 @@ Public Class DataAccessTests
         Assert.Equal(1, Count("DeducteeTransactionsRevised", " and RecordFlag='A' and DD_FVU_dd_sequenceno=4 and DDNameT='O''Neil'" &
                               " and DateTaxDeducted='2022-08-05' and DateAmountPaid='2022-08-25'"))
         Assert.Equal("Rao", Stored("DeducteeMasterRevised", "LastName"))
+    End Sub
+
+    <Fact>
+    Public Sub D10_RevisedImport2013Of27QStoresQuotedNameAndEachRowsSurcharge()
+        SeedRevised(2021, "27Q")
+        Dim ds = Grid("27Q", "195")
+        AddRow(ds, "94E", "SurchargeAmtUser", "3")
+        Assert.True(ClsDLTransaction.saveImportsTransDataRevisedToDB2013("tester", Org, ds, "2021", New ProgressBar, "27Q", "2"))
+        Assert.Equal(1, Count("DeducteeTransactionsRevised", " and SectionCode='94E' and SurchargeAmtUser=3 and SurchargeCheck and DDNameT='O''Neil'"))
     End Sub
 
     <Fact>
