@@ -749,7 +749,9 @@ L0:
             Dim currFrame As New StackFrame
             st.GetFrame(2)
             WriteLog("Error = " & Err.Message.ToString & " : Methodname = " & currFrame.GetMethod.Name.ToString & " : Linenumber = " & currFrame.GetFileLineNumber, "")
-            GoTo 1
+            ' The copy starts again only while its source is missing, as when the media is taken
+            ' out, and the start asks for the media. Any other error ends the copy here.
+            If Not System.IO.Directory.Exists(SourcePath & "\" & Dir) Then GoTo 1
         End Try
     End Sub
 

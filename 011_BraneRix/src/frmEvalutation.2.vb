@@ -147,7 +147,7 @@ Partial Public Class frmEvalutation
         Else
             WriteLog("Trying to update User Details", Environment.StackTrace)
             UpdateUserOtherXML(strUserInformationPath, "root//UserRegistrationInfo", "EMail", txteMail.Text)
-            UpdateUserOtherXML(strUserInformationPath, "root//UserRegistrationInfo", "Salutation", CombSalut.SelectedItem.ToString())
+            UpdateUserOtherXML(strUserInformationPath, "root//UserRegistrationInfo", "Salutation", CombSalut.Text)
 
             UpdateUserOtherXML(strUserInformationPath, "root//UserRegistrationInfo", "FName", txtFrstName.Text)
             UpdateUserOtherXML(strUserInformationPath, "root//UserRegistrationInfo", "LName", txtLastName.Text)
@@ -177,7 +177,7 @@ Partial Public Class frmEvalutation
             UpdateUserOtherXML(strUserInformationPath, "root//UserRegistrationInfo", "ProductUpdates", CheckBox1.Checked)
             ' Every panel shows the same greeting, built as salutation, ". ", first name, a space,
             ' last name.
-            Lblguest1.Text = CombSalut.SelectedItem.ToString() & ". " & txtFrstName.Text & " " & txtLastName.Text
+            Lblguest1.Text = CombSalut.Text & ". " & txtFrstName.Text & " " & txtLastName.Text
             Lblguest2.Text = Lblguest1.Text
             Lblguest3.Text = Lblguest1.Text
             Lblguest4.Text = Lblguest1.Text
@@ -194,7 +194,7 @@ Partial Public Class frmEvalutation
                 Dim RetValue As Long = CheckUserAuth.EmailCheck(txteMail.Text)
                 If RetValue = 0 Then
 
-                    CheckUserDtls.Salutation = CombSalut.SelectedItem.ToString()
+                    CheckUserDtls.Salutation = CombSalut.Text
                     CheckUserDtls.FirstName = txtFrstName.Text
                     CheckUserDtls.LastName = txtLastName.Text
                     CheckUserDtls.CompanyName = txtOrg.Text
@@ -225,8 +225,8 @@ Partial Public Class frmEvalutation
                     CheckUserDtls.PhoneNo = txtBussnessPh.Text
                     CheckUserDtls.MobileNo = txtMobile.Text
                     CheckUserDtls.IsSubscribe = CheckBox1.Checked
-                    CheckUserDtls.RefferedBy = txtRefferedSource.Text
-                    CheckUserDtls.RefferedSource = CmbReffered.Text
+                    CheckUserDtls.RefferedBy = CmbReffered.Text
+                    CheckUserDtls.RefferedSource = txtRefferedSource.Text
 
 
                     Dim ReturnedId As Long = CheckUserAuth.Register(CheckUserDtls)
@@ -293,9 +293,10 @@ Partial Public Class frmEvalutation
                 WriteLog("Trying to register user on webserver.", Environment.StackTrace)
                 Dim RetValue As Long = CheckUserAuth.EmailCheck(txteMail.Text)
                 If RetValue = 0 Then
-                    CheckUserDtls.Salutation = CombSalut.SelectedItem.ToString()
+                    CheckUserDtls.Salutation = CombSalut.Text
                     CheckUserDtls.FirstName = txtFrstName.Text
                     CheckUserDtls.LastName = txtLastName.Text
+                    CheckUserDtls.CompanyName = txtOrg.Text
                     CheckUserDtls.EmailID = txteMail.Text
                     CheckUserDtls.Designation = txtDesign.Text
                     txtBirthDay.CustomFormat = "MM/dd/yyyy"
@@ -320,8 +321,8 @@ Partial Public Class frmEvalutation
                     CheckUserDtls.PhoneNo = txtBussnessPh.Text
                     CheckUserDtls.MobileNo = txtMobile.Text
                     CheckUserDtls.IsSubscribe = CheckBox1.Checked
-                    CheckUserDtls.RefferedBy = txtRefferedSource.Text
-                    CheckUserDtls.RefferedSource = CmbReffered.Text
+                    CheckUserDtls.RefferedBy = CmbReffered.Text
+                    CheckUserDtls.RefferedSource = txtRefferedSource.Text
 
                     Dim ReturnedId As Long = CheckUserAuth.Register(CheckUserDtls)
                     If ReturnedId > 0 Then

@@ -222,8 +222,8 @@ Partial Public Class frmEvalutation
             Me.Visible = True
         Catch exp As Exception
             Dim st As StackTrace = New StackTrace(exp, True)
-            Dim sf As StackFrame = New StackFrame
-            st.GetFrame(2)
+            ' Frame 0 is where the exception was thrown.
+            Dim sf As StackFrame = st.GetFrame(0)
             If sf.ToString() <> Nothing Then
                 WriteLog(("Error = " & exp.Message.ToString() + " : Methodname = " & sf.GetMethod().Name.ToString() + " : Linenumber = " & sf.GetFileLineNumber()), "")
             End If

@@ -27,8 +27,8 @@ Partial Public Class frmEvalutation
         txtSTD.Text = GetInfoNodeOtherInfoXML(strUserInformationPath, "//UserRegistrationInfo", "STD")
         txtBussnessPh.Text = GetInfoNodeOtherInfoXML(strUserInformationPath, "//UserRegistrationInfo", "Business")
         txtMobile.Text = GetInfoNodeOtherInfoXML(strUserInformationPath, "//UserRegistrationInfo", "Mobile")
-        CmbReffered.Text = GetInfoNodeOtherInfoXML(strUserInformationPath, "//UserRegistrationInfo", "RefferedSource")
-        txtRefferedSource.Text = GetInfoNodeOtherInfoXML(strUserInformationPath, "//UserRegistrationInfo", "RefferedBy")
+        CmbReffered.Text = GetInfoNodeOtherInfoXML(strUserInformationPath, "//UserRegistrationInfo", "RefferedBy")
+        txtRefferedSource.Text = GetInfoNodeOtherInfoXML(strUserInformationPath, "//UserRegistrationInfo", "RefferedSource")
         Try
             ' Quotes are stripped before CDate. A value that does not parse as a date throws,
             ' which is swallowed, so the box keeps its previous text.
@@ -52,9 +52,8 @@ Partial Public Class frmEvalutation
         If txtFrstName.Text.Trim = "" Or txtFrstName.Text.Trim = "0" Then
             Lblguest1.Text = myComputerName
         Else
-            ' Relies on the salutation set above matching a combo item, so that SelectedItem is
-            ' not Nothing.
-            Lblguest1.Text = CombSalut.SelectedItem.ToString() & ". " & txtFrstName.Text & " " & txtLastName.Text
+            ' The salutation is the text set above, whether or not it matches a combo item.
+            Lblguest1.Text = CombSalut.Text & ". " & txtFrstName.Text & " " & txtLastName.Text
         End If
         Lblguest2.Text = Lblguest1.Text
         Lblguest3.Text = Lblguest1.Text

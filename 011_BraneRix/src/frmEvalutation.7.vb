@@ -23,15 +23,17 @@ Partial Public Class frmEvalutation
                 End If
             End If
 
-            ' NewsUpdates is two-dimensional, so Length counts both columns and is twice the row
-            ' count. When the counter reaches it, the list is reloaded and the counter reset to 0.
-            If ModGlobal.NewsCounter <> ModGlobal.NewsUpdates.Length Then
+            ' NewsUpdates holds one row per news item (column 0 the title, column 1 the link).
+            ' When the counter reaches the row count, the list is reloaded and the counter reset
+            ' to 0.
+            If ModGlobal.NewsCounter <> ModGlobal.NewsUpdates.GetLength(0) Then
                 For NewsCounter As Integer = 0 To ModGlobal.NewsUpdates.Length
                     ' At most one title is set per call, because the label is no longer empty
-                    ' after the first one.
-                    If Me.lblNews.Text = "" Then
+                    ' after the first one. Empty rows are passed over up to the row count.
+                    If Me.lblNews.Text = "" AndAlso ModGlobal.NewsCounter < ModGlobal.NewsUpdates.GetLength(0) Then
                         Me.lblNews.Text = ModGlobal.NewsUpdates(ModGlobal.NewsCounter, 0)
-                        Dim strp As New System.Windows.Forms.ToolTip
+                        ' One tooltip per form serves every title.
+                        Static strp As New System.Windows.Forms.ToolTip
                         strp.ShowAlways = True
                         strp.SetToolTip(Me.lblNews, "Click to read this News from Web")
                         Me.Timer1.Enabled = True
@@ -104,10 +106,10 @@ Partial Public Class frmEvalutation
                             ' Each title gets 100 leading spaces. The listed character sequences
                             ' become plain quotes, and escaped b and br tags are dropped.
                             ModGlobal.NewsUpdates(NewsCount, 0) = Space(100) + strTextTitle(i).Substring(0, strTextTitle(i).ToString.IndexOf("</title>")).Replace(".com.", ".com").Replace("â€˜", "'").Replace("â€™", "'").Replace("â€œ", """""").Replace("â€" & ChrW(157), """").Replace("&lt;/b&gt;", "").Replace("&lt;br&gt;", "").Replace("&lt;b&gt;", "").Replace("â€""", "")
-                            ' The link is cut from the upper-cased text, using 1-based InStr
-                            ' positions. The 6 is Len("<LINK>"). Because of this the stored URL is
-                            ' all upper case, and lblNews_Click lowercases it.
-                            ModGlobal.NewsUpdates(NewsCount, 1) = Mid(UCase(strTextTitle(i)), InStr(1, UCase(strTextTitle(i)), "<LINK>", vbBinaryCompare) + Len("<LINK>"), InStr(1, UCase(strTextTitle(i)), "</LINK>", vbBinaryCompare) - InStr(1, UCase(strTextTitle(i)), "<LINK>", vbBinaryCompare) - 6)
+                            ' The tags are found in the upper-cased text, using 1-based InStr
+                            ' positions, and the link is cut from the text as received, so it
+                            ' keeps its case. The 6 is Len("<LINK>").
+                            ModGlobal.NewsUpdates(NewsCount, 1) = Mid(strTextTitle(i), InStr(1, UCase(strTextTitle(i)), "<LINK>", vbBinaryCompare) + Len("<LINK>"), InStr(1, UCase(strTextTitle(i)), "</LINK>", vbBinaryCompare) - InStr(1, UCase(strTextTitle(i)), "<LINK>", vbBinaryCompare) - 6)
                             NewsCount += 1
                         End If
 
@@ -137,12 +139,13 @@ Partial Public Class frmEvalutation
                         ' holding up the ticker.
                         request.Timeout = 2000
                         Dim myEncoding As System.Text.Encoding = System.Text.Encoding.Default
-                        Dim response As System.Net.HttpWebResponse = request.GetResponse()
-                        Dim reader As StreamReader = New StreamReader(response.GetResponseStream(), myEncoding)
-                        newfileText = ""
-                        newfileText = reader.ReadToEnd
-                        response.Close()
-                        reader.Close()
+                        ' The response and its reader are closed also when reading fails.
+                        Using response As System.Net.HttpWebResponse = request.GetResponse(), reader As StreamReader = New StreamReader(response.GetResponseStream(), myEncoding)
+                            newfileText = ""
+                            newfileText = reader.ReadToEnd
+                            response.Close()
+                            reader.Close()
+                        End Using
                     Catch ex As Exception
                         Return ""
                     End Try
@@ -169,9 +172,8 @@ Partial Public Class frmEvalutation
     End Sub
     Private Sub lblNews_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblNews.Click
         Try
-            ' Lowercases the URL, so the original case of its path is not kept. Also turns &amp;
-            ' back into &.
-            ModGlobal.LoadExternalUrl(ModGlobal.NewsUpdates(ModGlobal.NewsCounter - 1, 1).ToString.ToLower.Replace("&amp;", "&"))
+            ' Opens the URL as received, turning &amp; back into &.
+            ModGlobal.LoadExternalUrl(ModGlobal.NewsUpdates(ModGlobal.NewsCounter - 1, 1).ToString.Replace("&amp;", "&"))
         Catch ex As Exception
         End Try
     End Sub
@@ -201,8 +203,8 @@ Partial Public Class frmEvalutation
         UpdateLVUserRegistrationInfo()
         ' PictureBox26_Click finds this dialog by this name to close it.
         frmPnlRegDetails.Name = "RegistrationInformation"
-        ' Adding the panel to the new form takes it out of this form. It stays in the dialog after
-        ' the dialog closes.
+        ' Adding the panel to the new form takes it out of this form. It is taken out of the
+        ' dialog again before the dialog is disposed.
         frmPnlRegDetails.Controls.Add(Me.PNL_RegistrationDetails)
         PNL_RegistrationDetails.Dock = DockStyle.Fill
         frmPnlRegDetails.BackColor = Color.WhiteSmoke
@@ -211,6 +213,8 @@ Partial Public Class frmEvalutation
         PNL_RegistrationDetails.Show()
         ' Blocks until the dialog closes. Imag only sets the size.
         frmPnlRegDetails.ShowDialog()
+        frmPnlRegDetails.Controls.Remove(Me.PNL_RegistrationDetails)
+        frmPnlRegDetails.Dispose()
     End Sub
     Public Sub UpdateLVUserRegistrationInfo()
 
@@ -335,7 +339,9 @@ Partial Public Class frmEvalutation
         Try
             For Each singleFrm As Form In Application.OpenForms
                 If singleFrm.Name = "RegistrationInformation" Then
+                    ' Closing the form changes OpenForms, so the loop ends here.
                     singleFrm.Close()
+                    Exit For
                 End If
 
             Next

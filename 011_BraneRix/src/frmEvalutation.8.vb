@@ -33,7 +33,7 @@ Partial Public Class frmEvalutation
                     End If
                     If Textpswrd.Text.Trim = "" Then
                         AddToolTip(Textpswrd, "Blank password.", "Please check password.", "info")
-                        TextUserEmail.Select()
+                        Textpswrd.Select()
                         Exit Sub
                     End If
                     Me.Cursor = Cursors.WaitCursor
@@ -108,16 +108,17 @@ Partial Public Class frmEvalutation
                         ' DOB is read as M/D/YYYY: the month comes before the first slash, the day
                         ' sits between the slashes, and the four characters after the last slash
                         ' are the year. "7/14/1985" gives year 1985, month 7, day 14. A bad format
-                        ' throws into the empty Catch, which also skips the anniversary date.
-                        dob = New DateTime(BirthDate.Substring(BirthDate.LastIndexOf("/") + 1, 4), BirthDate.Substring(0, BirthDate.IndexOf("/")), BirthDate.Substring(BirthDate.IndexOf("/") + 1, (BirthDate.LastIndexOf("/") - (BirthDate.IndexOf("/") + 1))))
-                        txtBirthDay.Value = dob
+                        ' is logged, and the anniversary date is still read.
+                        Try
+                            dob = New DateTime(BirthDate.Substring(BirthDate.LastIndexOf("/") + 1, 4), BirthDate.Substring(0, BirthDate.IndexOf("/")), BirthDate.Substring(BirthDate.IndexOf("/") + 1, (BirthDate.LastIndexOf("/") - (BirthDate.IndexOf("/") + 1))))
+                            txtBirthDay.Value = dob
+                        Catch ex As Exception
+                            WriteLog(ex.Message.ToString, Environment.StackTrace)
+                        End Try
                     End If
 2:                  BirthDate = dsActData.Tables(0).Rows(0)("AnniversaryDate").ToString
                     If BirthDate.ToString.Trim = "" Then
-                        ' A blank anniversary date jumps straight to label 3. The referral fields
-                        ' are then never filled from the server or from the stored file, and keep
-                        ' their current text.
-                        GoTo 3
+                        ' A blank anniversary date leaves the anniversary picker as it is.
                     Else
                         dob = New DateTime(BirthDate.Substring(BirthDate.LastIndexOf("/") + 1, 4), BirthDate.Substring(0, BirthDate.IndexOf("/")), BirthDate.Substring(BirthDate.IndexOf("/") + 1, (BirthDate.LastIndexOf("/") - (BirthDate.IndexOf("/") + 1))))
                         txtAnniver.Value = dob
@@ -271,7 +272,9 @@ Partial Public Class frmEvalutation
     Private Sub Pict_DTL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pict_DTL.Click, Pict_CL.Click, Pict_All.Click
         For Each frm As Form In Application.OpenForms
             If frm.Name = "RegistrationInformation" Then
+                ' Closing the form changes OpenForms, so the loop ends here.
                 frm.Close()
+                Exit For
             End If
         Next
         ' Returning from registration clears the three key boxes and stops Timer1 before the first
@@ -309,7 +312,9 @@ Partial Public Class frmEvalutation
             WebBrowser1.Document.Window.StatusBarText = ""
             For Each frm As Form In Application.OpenForms
                 If frm.Name = "RegistrationInformation" Then
+                    ' Closing the form changes OpenForms, so the loop ends here.
                     frm.Close()
+                    Exit For
                 End If
             Next
             FromRegInfo = True

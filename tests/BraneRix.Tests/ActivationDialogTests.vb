@@ -172,4 +172,28 @@ Public Class ActivationDialogTests
         Assert.Equal("\Files", ShowMediaNotFound("\Files"))
         Assert.True(shown)
     End Sub
+
+    ' A copy error while the source is there (the destination is a file) ends the copy after one pass; the media
+    ' message shows twice per pass. After four messages the test frees the destination, so a copy that retries ends.
+    <Fact>
+    Public Sub B13_CopyErrorWithSourcePresentIsNotRetried()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "BraneRix.Tests", "copy")
+        If Directory.Exists(dir) Then Directory.Delete(dir, True)
+        Directory.CreateDirectory(Path.Combine(dir, "src"))
+        File.WriteAllText(Path.Combine(dir, "src", "a.txt"), "a")
+        File.WriteAllText(Path.Combine(dir, "dst"), "in the way")
+        Dim seen As New List(Of Form)
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim m = Application.OpenForms.OfType(Of frmMsgShow)().FirstOrDefault(Function(x) x.Visible AndAlso Not seen.Contains(x))
+                                If m Is Nothing Then Return
+                                seen.Add(m)
+                                If seen.Count = 4 Then File.Delete(Path.Combine(dir, "dst"))
+                                m.btnOk.PerformClick()
+                            End Sub
+        tm.Start()
+        CopyDataToHDD(Path.Combine(dir, "src"), Path.Combine(dir, "dst"))
+        tm.Dispose()
+        Assert.Equal(2, seen.Count)
+    End Sub
 End Class

@@ -124,6 +124,13 @@ Public Class StandInJobsTests
         Return CType(Stored(ModGlobal.strUserInformationPath).SelectSingleNode("//UserRegistrationInfo"), XmlElement).GetAttribute(attr)
     End Function
 
+    ' The stand-in server's record of a registered user.
+    Private Shared Function WebUser(mail As String) As XmlElement
+        Dim users As New XmlDocument
+        users.Load(Path.Combine(StandInSite.Root, "stubs/StandInServer/data/users.xml"))
+        Return CType(users.SelectSingleNode("//user[@EmailID='" & mail & "']"), XmlElement)
+    End Function
+
     Private Shared Function ProductStatus() As String
         Return CType(Stored(ModGlobal.strProductInfoPath).SelectSingleNode("//Product[@MasterKey='8557']"), XmlElement).GetAttribute("Status")
     End Function
@@ -174,6 +181,35 @@ Public Class StandInJobsTests
         Dim id As Long = ModGlobal.CheckUserAuth.EmailCheck(mail)
         Assert.True(id > 0)
         Assert.Equal(id.ToString(), ModGlobal.webUsrID)
+    End Sub
+
+    ' A salutation typed rather than picked, and the two referral fields: saved, sent to the service and loaded back
+    ' as entered; the retry sends the organisation too.
+    <Fact>
+    Public Sub B4_TypedSalutationAndReferralsKeptInFileWebRecordAndReload()
+        Dim f As frmEvalutation = NewForm()
+        Dim mail As String = NewMail("b4s")
+        FillDetails(f, mail)
+        f.CombSalut.SelectedIndex = -1
+        f.CombSalut.Text = "Mr"
+        ModGlobal.UpdateUserOtherXML(ModGlobal.strUserInformationPath, "root//UserRegistrationInfo", "Salutation", "")
+        ModGlobal.UpdateUserOtherXML(ModGlobal.strUserInformationPath, "root//UserRegistrationInfo", "WebRegistered", "")
+        Click(f.btnProceed2)
+        Assert.Equal("Mr", UserInfo("Salutation"))
+        Assert.Equal("Mr. Asha Rao", f.Lblguest1.Text)
+        Dim web As XmlElement = WebUser(mail)
+        Assert.Equal({"Mr", "Friend", "Seminar"}, {web.GetAttribute("Salutation"), web.GetAttribute("RefferedBy"), web.GetAttribute("RefferedSource")})
+        Dim g As frmEvalutation = NewForm()
+        GetType(frmEvalutation).GetMethod("InsertUserInformation", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, Nothing)
+        Assert.Equal({"Mr. Asha Rao", "Friend", "Seminar"}, {g.Lblguest1.Text, g.CmbReffered.Text, g.txtRefferedSource.Text})
+
+        mail = NewMail("b4t")
+        FillDetails(g, mail)
+        g.txtOrg.Text = "Nair Traders"
+        ModGlobal.UpdateUserOtherXML(ModGlobal.strUserInformationPath, "root//UserRegistrationInfo", "WebRegistered", "")
+        g.CheckNSendUserDetails2Web()
+        web = WebUser(mail)
+        Assert.Equal({"Nair Traders", "Friend", "Seminar"}, {web.GetAttribute("CompanyName"), web.GetAttribute("RefferedBy"), web.GetAttribute("RefferedSource")})
     End Sub
 
     <Fact>
@@ -227,7 +263,7 @@ Public Class StandInJobsTests
         f.UpDateNewsText()
         f.UpDateNewsText()
         Assert.Equal("TDS return due date for the third quarter announced", ModGlobal.NewsUpdates(0, 0).Trim())
-        Assert.Equal((Site & "news/tds-q3-due-date.htm").ToUpper(), ModGlobal.NewsUpdates(0, 1))
+        Assert.Equal(Site & "news/tds-q3-due-date.htm", ModGlobal.NewsUpdates(0, 1))
         Dim nextNews As MethodInfo = GetType(frmEvalutation).GetMethod("NextNews", BindingFlags.NonPublic Or BindingFlags.Instance)
         nextNews.Invoke(f, Nothing)
         Assert.Equal(ModGlobal.NewsUpdates(0, 0), f.lblNews.Text)
@@ -237,6 +273,48 @@ Public Class StandInJobsTests
         Next
         Assert.Equal("Revised rates for payments to contractors", f.lblNews.Text.Trim())
         Assert.True(StandInSite.Opens(Site & "news/contractor-rates.htm", Sub() Click(f.lblNews)))
+    End Sub
+
+    <Fact>
+    Public Sub B10_AfterTheLastHeadlineTheTickerStartsAgain()
+        Dim f As frmEvalutation = NewForm()
+        f.UpDateNewsText()
+        f.UpDateNewsText()
+        Dim nextNews As MethodInfo = GetType(frmEvalutation).GetMethod("NextNews", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim shown As New List(Of String)
+        For i As Integer = 1 To 8
+            f.lblNews.Text = ""
+            nextNews.Invoke(f, Nothing)
+            shown.Add(f.lblNews.Text.Trim())
+        Next
+        Assert.Equal("Revised rates for payments to contractors", shown(2))
+        Assert.Contains(shown(0), shown.Skip(3))
+    End Sub
+
+    ' The pictures in the registration details dialog (behind the check, as in B11) close it and go back to key entry.
+    <Fact>
+    Public Sub B11_PictureInRegistrationDialogClosesItAndClearsTheKey()
+        Dim f As frmEvalutation = NewForm()
+        ModGlobal.pkey = "8557"
+        CreateNUpdateCDAttributes("8557", "WXYZ-EFGH-IJKL", "SER-2", Date.Today.ToString("d-M-yyyy"), "", "365")
+        f.Check_N_Rearrange_Activation_Stage()
+        f.txtCDKey1.Text = "ABCD"
+        Dim failure As Exception = Nothing
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               If Not Application.OpenForms.Cast(Of Form).Any(Function(o) o.Name = "RegistrationInformation" AndAlso o.Visible) Then Return
+                               t.Stop()
+                               Try
+                                   Click(f.Pict_DTL)
+                               Catch ex As Exception
+                                   failure = ex
+                               End Try
+                           End Sub
+        t.Start()
+        f.ShowPnlReg(f.PNL_RegistrationDetails)
+        t.Dispose()
+        Assert.Null(failure)
+        Assert.Equal("", f.txtCDKey1.Text)
     End Sub
 
     <Fact>
