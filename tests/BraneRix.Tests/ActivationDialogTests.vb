@@ -196,4 +196,16 @@ Public Class ActivationDialogTests
         tm.Dispose()
         Assert.Equal(2, seen.Count)
     End Sub
+
+    ' 009's WriteLog into a folder that cannot be made gives up on that line and returns.
+    <Fact>
+    Public Sub B14_WriteLogToAFolderThatCannotBeMadeReturns()
+        Dim saved As String = LicenseModule.Global.TempPath
+        LicenseModule.Global.TempPath = "/proc/no-such-folder"
+        Try
+            LicenseModule.Global.WriteLog("log line", "")
+        Finally
+            LicenseModule.Global.TempPath = saved
+        End Try
+    End Sub
 End Class
