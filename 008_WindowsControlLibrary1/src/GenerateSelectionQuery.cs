@@ -106,10 +106,10 @@ namespace WindowsControlLibrary1
                 GenricClass.DateFormat df = new DateFormat();
                 Ssql = "";
                 string TailSql;
-                // Both dates are checked before anything is built, even a date in an unused second
-                // row. && binds tighter than ||, so each line is one field's test.
+                // Both dates are checked before anything is built, the second row's only when its
+                // operator is not None. && binds tighter than ||, so each line is one field's test.
                 if ((dtype[comboBoxSelectField1.SelectedIndex] == "D") && !df.Dateformatcheck(textBoxValue1.Text.ToString()) || 
-                    (dtype[comboBoxSelectField2.SelectedIndex] == "D") && !df.Dateformatcheck(textBoxValue2.Text.ToString()) )
+                    (comboBoxSelectOperator2.SelectedIndex != 0) && (dtype[comboBoxSelectField2.SelectedIndex] == "D") && !df.Dateformatcheck(textBoxValue2.Text.ToString()) )
                 {
                     // An invalid date gives the same empty result as "no filter".
                     return "";
@@ -127,7 +127,7 @@ namespace WindowsControlLibrary1
                         if ((dtype[comboBoxSelectField1.SelectedIndex] == "N"))
                         {
                             // Numbers go in unquoted. int.Parse throws on non-numeric text, and
-                            // the catch below then returns "".
+                            // the catch below passes that on to the caller.
                             Ssql = comboBoxSelectField1.SelectedValue + " " + OpTable[comboBoxSelectOperator1.SelectedIndex] + " " + int.Parse(textBoxValue1.Text) + " ";
                         }
                         else if ((dtype[comboBoxSelectField1.SelectedIndex] == "D")  )
@@ -219,11 +219,11 @@ namespace WindowsControlLibrary1
                         Ssql = Ssql + comboBoxSelectCond.Text + " " + TailSql;
                     }
                 }
-                // Every exception also ends in "", so callers cannot tell a failure from an empty
+                // Any exception goes on to the caller, so a failure is never taken for an empty
                 // filter.
                 return Ssql;
             }
-            catch { return "";};
+            catch { throw; }
         }
 
         #region Component_Designer_generated_code

@@ -21,7 +21,12 @@ static class Program
         var form = new Form { Text = "Selection query example", Width = 1000, Height = 150 };
         var query = new GenerateSelectionQuery { Left = 5, Top = 5 };
         var button = new Button { Text = "Generate query", Left = 15, Top = 80, Width = 150 };
-        button.Click += (s, e) => MessageBox.Show("WHERE " + query.GenerateQuery(), form.Text);
+        // A value the field's type cannot take (text in a number field) raises; the host shows why.
+        button.Click += (s, e) =>
+        {
+            try { MessageBox.Show("WHERE " + query.GenerateQuery(), form.Text); }
+            catch (Exception ex) { MessageBox.Show(ex.Message, form.Text); }
+        };
         form.Controls.Add(query);
         form.Controls.Add(button);
         query.InitControl(fields, form.Name);

@@ -67,4 +67,16 @@ public class GenerateSelectionQueryTests
     {
         Assert.Equal("", Query("Birth date", 1, "31-Feb-2024"));
     }
+
+    [Fact]
+    public void UnusedSecondRowDateKeepsFirstCondition()
+    {
+        Assert.Equal("Name = 'ab' ", Query("Name", 1, "ab", "", "Birth date", 0, ""));
+    }
+
+    [Fact]
+    public void TextInNumberFieldIsNotTakenForNoFilter()
+    {
+        Assert.Throws<FormatException>(() => Query("Quantity", 4, "abc"));
+    }
 }
