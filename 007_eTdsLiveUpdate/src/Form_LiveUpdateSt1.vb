@@ -37,6 +37,7 @@ Public Class Form_LiveUpdateSt1
                 End
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information, strMsgTitle)
         End Try
 
     End Sub

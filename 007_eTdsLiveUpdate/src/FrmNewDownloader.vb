@@ -354,6 +354,7 @@ Public Class FrmNewDownloader
                         Next
                     Catch ex As Exception
                         MsgBox(ex.Message)
+                        End
                     Finally
                         objConnection.Close()
                     End Try
@@ -489,7 +490,7 @@ Public Class FrmNewDownloader
 
             reader.KeepAlive = False
             reader.AuthenticationLevel = Security.AuthenticationLevel.None
-            reader.Timeout = 1000
+            reader.Timeout = 100000
             reader.ServicePoint.CloseConnectionGroup(reader.ConnectionGroupName)
 
             Dim response As HttpWebResponse = DirectCast(reader.GetResponse(), HttpWebResponse)

@@ -2,12 +2,17 @@ Imports System.Reflection
 Imports eTdsLiveUpdate
 
 ' Child-process driver: the jobs under test end with End, which would end the test host.
-' Usage: eTdsLiveUpdate.Tests.exe u2|nonet <ApisUrl>. Message boxes are printed ("MSG: ...") and closed.
+' Usage: eTdsLiveUpdate.Tests.exe u2|nonet <ApisUrl>, or dl <package URL> (Download alone, its result printed).
+' Message boxes are printed ("MSG: ...") and closed.
 Public Module Driver
     Public Sub Main(ByVal args() As String)
         CommonFunc.ApisUrl = args(1)
         Dim closer As New Timer With {.Interval = 300, .Enabled = True}
         AddHandler closer.Tick, Sub() CloseMessageBoxes()
+        If args(0) = "dl" Then
+            Console.WriteLine("DOWNLOAD: " & FrmNewDownloader.Download(Application.StartupPath, "Slow.ZIP", "", "", args(1), New ProgressBar, New Label, 7, New Label, False))
+            Return
+        End If
         Dim f As Form
         If args(0) = "u2" Then
             Dim d As New FrmNewDownloader

@@ -106,6 +106,30 @@ Public Class LiveUpdateTests
     End Sub
 
     <Fact>
+    Public Sub U2_PackageFromAServerThatAnswersAfterTwoSecondsIsDownloaded()
+        ' A server of its own, on a free port, that answers two seconds after the request.
+        Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        probe.Start()
+        Dim port As Integer = CType(probe.LocalEndpoint, Net.IPEndPoint).Port
+        probe.Stop()
+        Dim listener As New Net.HttpListener
+        listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
+        listener.Start()
+        Task.Run(Sub()
+                     Dim ctx As Net.HttpListenerContext = listener.GetContext()
+                     Threading.Thread.Sleep(2000)
+                     ctx.Response.OutputStream.Write(Text.Encoding.ASCII.GetBytes("package"), 0, 7)
+                     ctx.Response.Close()
+                 End Sub)
+        Try
+            Dim r = RunChild("dl", "http://127.0.0.1:" & port & "/files/Slow.ZIP")
+            Assert.True(r.Item1.Contains("DOWNLOAD: True"), r.Item1)
+        Finally
+            listener.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub U2_NothingNewerOpensTheDownloaderWithAnEmptyList()
         InstallOnly2600()
         Db("INSERT INTO ETdsLiveUpdate VALUES ('2601', 'Sample live update 2601', '12/01/2026')")
