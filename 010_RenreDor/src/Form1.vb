@@ -875,14 +875,15 @@ Public Class Form1
     Private Function GetCDKEY() As String
         Dim dsCdKey As New DataSet
         Try
-            Dim msCon As New NpgsqlConnection
-            Dim msCmd As New NpgsqlCommand
-            Dim str As String = ""
+            Using msCon As New NpgsqlConnection
+                Dim msCmd As New NpgsqlCommand
+                Dim str As String = ""
 
-            msCon.ConnectionString = strConnectionString
-            If msCon.State = ConnectionState.Closed Then msCon.Open()
+                msCon.ConnectionString = strConnectionString
+                If msCon.State = ConnectionState.Closed Then msCon.Open()
 
-            Return GetInfoNodeOtherInfoXML(Application.StartupPath & "\XML\ProductInformation.XML", "//Products/Product[@MasterKey='" & Me.ProductId.ToString & "']", "AccessID")
+                Return GetInfoNodeOtherInfoXML(Application.StartupPath & "\XML\ProductInformation.XML", "//Products/Product[@MasterKey='" & Me.ProductId.ToString & "']", "AccessID")
+            End Using
 
         Catch ex As Exception
 
@@ -1104,9 +1105,9 @@ Public Class Form1
     Public Sub ChangeSettings()
         My.Settings.BoolWeekCheck = False
         My.Settings.Save()
-        Me.Timer1.Interval = rememberInterval
+        Me.Timer1.Interval = rememberInterval * 60000
         Me.Timer1.Enabled = True
-        Me.CheckInterval = rememberInterval
+        Me.CheckInterval = rememberInterval * 60000
         Me.i = 0
         Me.b = False
 
@@ -1119,17 +1120,18 @@ Public Class Form1
     ''' </summary>
     Public Function ExecuteQuery(ByVal strQry) As String
         Try
-            Dim msCon As New NpgsqlConnection
-            Dim msCmd As New NpgsqlCommand
-            Dim retVal As Object
+            Using msCon As New NpgsqlConnection
+                Dim msCmd As New NpgsqlCommand
+                Dim retVal As Object
 
 
-            msCon.ConnectionString = strConnectionString
-            If msCon.State = ConnectionState.Closed Then msCon.Open()
+                msCon.ConnectionString = strConnectionString
+                If msCon.State = ConnectionState.Closed Then msCon.Open()
 
-            msCmd = New NpgsqlCommand(strQry, msCon)
-            retVal = msCmd.ExecuteScalar()
-            Return retVal
+                msCmd = New NpgsqlCommand(strQry, msCon)
+                retVal = msCmd.ExecuteScalar()
+                Return retVal
+            End Using
 
         Catch ex As Exception
         End Try
