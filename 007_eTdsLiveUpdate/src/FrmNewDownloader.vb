@@ -1,5 +1,4 @@
 Imports eTdsLiveUpdate.CommonFunc
-Imports eTdsLiveUpdate.CommanModules
 Imports System.IO
 Imports System.Net
 Imports System.Text
