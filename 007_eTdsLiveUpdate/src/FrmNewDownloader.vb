@@ -145,9 +145,9 @@ Public Class FrmNewDownloader
                     End If
 
                     FileSize = FileLength
-                    label9.Text = "Remaining Download:  " & Convert.ToDouble(Math.Ceiling(FileSize / 1000000)) & " MB"
-                    label9.Text = "Remaining Download:  " & Convert.ToDouble(Math.Ceiling(FileLength / 1000000)) & " MB"
-                    label7.Text = "Total Downlods size:-" & Convert.ToDouble((Math.Ceiling(FileLength / 1000000))) & " MB"
+                    label9.Text = "Remaining Download:  " & Math.Ceiling(FileSize / 1000000) & " MB"
+                    label9.Text = "Remaining Download:  " & Math.Ceiling(FileLength / 1000000) & " MB"
+                    label7.Text = "Total Downlods size:-" & Math.Ceiling(FileLength / 1000000) & " MB"
                     ProgressBar1.Maximum = Convert.ToInt32(Math.Ceiling(FileLength / 1000))
                     FileSize = FileSize - FileLength
                     Me.Refresh()
