@@ -85,7 +85,7 @@ Public Class Form_LiveUpdateSt1
     Private Sub Form_LiveUpdateSt1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The command line is trimmed and lowercased, so " SERVER " also sets isServer; any other
         ' or extra argument clears it.
-        Dim strCmmd As String = Command().ToString().Trim().ToLower()
+        Dim strCmmd As String = Command().Trim().ToLower()
         If strCmmd = "server" Then
             isServer = True
         Else
@@ -116,7 +116,7 @@ Public Class Form_LiveUpdateSt1
     End Sub
 
     Private Sub Form_LiveUpdateSt1_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
-        FullPath = My.Application.Info.DirectoryPath.ToString()
+        FullPath = My.Application.Info.DirectoryPath
         ' Runs once the form is visible; Process.Start does not wait, so removal continues
         ' alongside this screen.
         UnInstallSyncronizationService(FullPath)

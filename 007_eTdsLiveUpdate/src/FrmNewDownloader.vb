@@ -232,14 +232,14 @@ Public Class FrmNewDownloader
                     Dim SourcePath As String = String.Empty
                     Dim DestinationPath As String = String.Empty
 
-                    SourcePath = Application.StartupPath.ToString()
+                    SourcePath = Application.StartupPath
                     SourcePath = SourcePath & "\ValrelixeData\ClientUpdate"
 
                     If Not (Directory.Exists(SourcePath)) Then Directory.CreateDirectory(SourcePath)
                     If Not Directory.Exists(SourcePath & "\Downloads") Then Directory.CreateDirectory(SourcePath & "\Downloads")
                     If Directory.Exists(SourcePath & "\Downloads") Then
                         Dim currentSrcDir As String = String.Empty
-                        currentSrcDir = Application.StartupPath.ToString()
+                        currentSrcDir = Application.StartupPath
 
                         currentSrcDir = currentSrcDir & "\ValrelixeData\ClientUpdate\Downloads\" & Replace(FileName, ".ZIP", "", 1, 1, CompareMethod.Text)
 
@@ -274,13 +274,13 @@ Public Class FrmNewDownloader
                                 DocumentNode = itemDoc.Attributes("ID").Value
                             Next
                             Dim strarrysplit() As String = Split(SourcePath.ToLower, "debug\")
-                            If (Not (File.Exists(My.Application.Info.DirectoryPath.ToString() & "\" & strarrysplit(1)))) Then
-                                File.Copy(SourcePath, My.Application.Info.DirectoryPath.ToString() & "\" & strarrysplit(1))
+                            If (Not (File.Exists(My.Application.Info.DirectoryPath & "\" & strarrysplit(1)))) Then
+                                File.Copy(SourcePath, My.Application.Info.DirectoryPath & "\" & strarrysplit(1))
                             Else
-                                Dim filenfo As New FileInfo(My.Application.Info.DirectoryPath.ToString() & "\" & strarrysplit(1))
+                                Dim filenfo As New FileInfo(My.Application.Info.DirectoryPath & "\" & strarrysplit(1))
                                 filenfo.Attributes = FileAttributes.Normal
-                                File.Delete(My.Application.Info.DirectoryPath.ToString() & "\" & strarrysplit(1))
-                                File.Copy(SourcePath, My.Application.Info.DirectoryPath.ToString() & "\" & strarrysplit(1), True)
+                                File.Delete(My.Application.Info.DirectoryPath & "\" & strarrysplit(1))
+                                File.Copy(SourcePath, My.Application.Info.DirectoryPath & "\" & strarrysplit(1), True)
                             End If
                             ListView_DTL_LUpdt.Items(k).SubItems(2).Text = "Updated"
                             ListView_DTL_LUpdt.Items(k).SubItems(2).ForeColor = Color.Green
@@ -298,7 +298,7 @@ Public Class FrmNewDownloader
                             SourcePath = node.Attributes("SourceDirectory").Value
                             SourcePath = Mid(Newd, 1, InStr(Newd, ":")) & SourcePath
                             DestinationPath = node.Attributes("DestinationDirectory").Value
-                            Dim strarrysplit() As String = Split(My.Application.Info.DirectoryPath.ToString(), "\bin")
+                            Dim strarrysplit() As String = Split(My.Application.Info.DirectoryPath, "\bin")
                             DestinationPath = strarrysplit(0) & DestinationPath
 
                             If node.Attributes("OldFileName").Value <> "" Then
@@ -441,7 +441,7 @@ Public Class FrmNewDownloader
         zpl = Nothing
     End Function
     Private Sub FrmNewDownloader_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
-        FullPath = My.Application.Info.DirectoryPath.ToString()
+        FullPath = My.Application.Info.DirectoryPath
         UnInstallSyncronizationService(FullPath)
     End Sub
     Public Sub UnInstallSyncronizationService(ByVal sourcePath As String)
