@@ -457,13 +457,13 @@ Public Class FrmNewDownloader
         End Try
     End Sub
     Public Shared Function Download(ByVal filePath As String, ByVal fileName As String,
-          ByVal UID As String, ByVal PWD As String, ByVal SERVERIP As String,
+          ByVal UID As String, ByVal PWD As String, ByVal url As String,
           ByRef Pbar As ProgressBar, ByRef LblDownload_status As Label,
           ByVal fSize As Long, ByRef lblremain As Label, ByVal File_Exist As Boolean) As Boolean
         Dim BufferSize As Integer = 4096
         Dim startDate As Date
-        Dim strBuffer(BufferSize) As Byte
-        Dim reader As HttpWebRequest
+        Dim buffer(BufferSize) As Byte
+        Dim request As HttpWebRequest
         Dim bytesReceived As Integer
         Dim outStream As System.IO.FileStream
         Dim binRd As BinaryReader
@@ -473,7 +473,7 @@ Public Class FrmNewDownloader
 
             finfo = New FileInfo(filePath & "\" & fileName)
 
-            reader = DirectCast(WebRequest.Create(SERVERIP), HttpWebRequest)
+            request = DirectCast(WebRequest.Create(url), HttpWebRequest)
 
             If File.Exists(filePath & "\\" & fileName) Then
                 File.Delete(filePath & "\\" & fileName)
@@ -483,21 +483,21 @@ Public Class FrmNewDownloader
             Else
                 finfo = New FileInfo(filePath & "\" & fileName)
                 outStream = New System.IO.FileStream(filePath & "\\" & fileName, System.IO.FileMode.Append)
-                reader.Method = "RETR"
+                request.Method = "RETR"
                 [Resume] = CInt(finfo.Length / 4098)
             End If
 
-            reader.KeepAlive = False
-            reader.AuthenticationLevel = Security.AuthenticationLevel.None
-            reader.Timeout = 100000
-            reader.ServicePoint.CloseConnectionGroup(reader.ConnectionGroupName)
+            request.KeepAlive = False
+            request.AuthenticationLevel = Security.AuthenticationLevel.None
+            request.Timeout = 100000
+            request.ServicePoint.CloseConnectionGroup(request.ConnectionGroupName)
 
-            Dim response As HttpWebResponse = DirectCast(reader.GetResponse(), HttpWebResponse)
+            Dim response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
             Dim stream As Stream = response.GetResponseStream()
             binRd = New BinaryReader(stream)
 
             Dim filesize As Long = response.ContentLength
-            bytesReceived = stream.Read(strBuffer, 0, BufferSize)
+            bytesReceived = stream.Read(buffer, 0, BufferSize)
             startDate = DateTime.Now
             Dim icounttime As Integer = 0
             Dim first_time As Boolean = False
@@ -507,7 +507,7 @@ Public Class FrmNewDownloader
                 If icount >= [Resume] Then
 
                     Application.DoEvents()
-                    outStream.Write(strBuffer, 0, bytesReceived)
+                    outStream.Write(buffer, 0, bytesReceived)
 
                     val = CInt(finfo.Length / 1000)
 
@@ -518,7 +518,7 @@ Public Class FrmNewDownloader
                     End If
 
                     Pbar.Value = val
-                    bytesReceived = stream.Read(strBuffer, 0, BufferSize)
+                    bytesReceived = stream.Read(buffer, 0, BufferSize)
 
                 End If
                 If (icounttime = 0) Then first_time = True
