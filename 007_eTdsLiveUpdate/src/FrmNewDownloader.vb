@@ -125,7 +125,7 @@ Public Class FrmNewDownloader
         End Try
         '*********
         Dim Newd As String = ""
-        Dim Fsize As Long
+        Dim freeSpace As Long
         Dim FileLength As Long = 0
         Dim FileName As String
         FileName = ""
@@ -172,12 +172,12 @@ Public Class FrmNewDownloader
                             If d.IsReady = True Then
                                 If d.DriveType = DriveType.Fixed Then
                                     If InStr(Newd, d.RootDirectory.FullName, CompareMethod.Text) > 0 Then
-                                        Fsize = d.TotalFreeSpace
+                                        freeSpace = d.TotalFreeSpace
                                     End If
                                 End If
                             End If
                         Next
-                        If Fsize < FileSize Then
+                        If freeSpace < FileSize Then
                             MsgBox("Not enough space available.", MsgBoxStyle.Information, strMsgTitle)
                             End
                         End If
