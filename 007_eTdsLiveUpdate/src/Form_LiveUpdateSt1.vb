@@ -50,9 +50,9 @@ Public Class Form_LiveUpdateSt1
         ' one pixel.
         Dim content_rect As New Rectangle(1, 0, Me.Width - 2, Me.Height)
 
-        Dim circle_width As Double = 5
+        Dim circle_radius As Double = 5
         ' 2 * 5 gives a 10-pixel square, so each corner arc has a 5-pixel radius.
-        Dim circle_size As Integer = 2 * circle_width
+        Dim circle_size As Integer = 2 * circle_radius
         Dim circle_rect As New Rectangle(content_rect.Location,
             New Size(circle_size, circle_size))
 

@@ -31,8 +31,8 @@ Public Class FrmNewDownloader
     Private Sub makeCurveInForm2()
         Dim GP As New System.Drawing.Drawing2D.GraphicsPath
         Dim R As New Rectangle(1, 0, Me.Width - 2, Me.Height)
-        Dim diameter As Double = 5
-        Dim curveSize As Integer = CInt(2 * diameter)
+        Dim radius As Double = 5
+        Dim curveSize As Integer = CInt(2 * radius)
         Dim arc As New Rectangle(R.Location, New Size(curveSize, curveSize))
 
         GP.AddArc(arc, 180, 90)
