@@ -19,7 +19,7 @@ Public Module CommonFunc
     Public finfo As FileInfo
     Public lastRemaingTimeGet As Double
     Public tsize As Long
-    Public val As Integer
+    Public progressValue As Integer
 
     ' As 010's Form1_Load: second attribute of the first connectionStrings entry, Base64 between 7-character markers.
     Public Function ReadConnectionString(ByVal configPath As String) As String

@@ -509,15 +509,15 @@ Public Class FrmNewDownloader
                     Application.DoEvents()
                     outStream.Write(buffer, 0, bytesReceived)
 
-                    val = CInt(finfo.Length / 1000)
+                    progressValue = CInt(finfo.Length / 1000)
 
-                    If val < Pbar.Minimum Then
-                        val = Pbar.Minimum
-                    ElseIf val > Pbar.Maximum Then
-                        val = Pbar.Maximum
+                    If progressValue < Pbar.Minimum Then
+                        progressValue = Pbar.Minimum
+                    ElseIf progressValue > Pbar.Maximum Then
+                        progressValue = Pbar.Maximum
                     End If
 
-                    Pbar.Value = val
+                    Pbar.Value = progressValue
                     bytesReceived = stream.Read(buffer, 0, BufferSize)
 
                 End If
