@@ -18,7 +18,7 @@ Public Module CommonFunc
     Public sConnectionString As String = ReadConnectionString(My.Application.Info.DirectoryPath & "\eTDS2012.exe.config")
     Public finfo As FileInfo
     Public lastRemaingTimeGet As Double
-    Public tsize As Long
+    Public remainingBytes As Long
     Public progressValue As Integer
 
     ' As 010's Form1_Load: second attribute of the first connectionStrings entry, Base64 between 7-character markers.

@@ -523,9 +523,9 @@ Public Class FrmNewDownloader
                 End If
                 If (icounttime = 0) Then first_time = True
 
-                tsize = Download_Status(filePath, fileName, LblDownload_status, fSize, bytesReceived, dateNow, first_time, startDate)
+                remainingBytes = Download_Status(filePath, fileName, LblDownload_status, fSize, bytesReceived, dateNow, first_time, startDate)
                 first_time = False
-                lblremain.Text = "Remaining Download: " & Convert.ToString(Math.Round(tsize / 1000000)) & " MB"
+                lblremain.Text = "Remaining Download: " & Convert.ToString(Math.Round(remainingBytes / 1000000)) & " MB"
                 icounttime = icounttime + 1
                 If icounttime > 1000 Then icounttime = 0
                 lblremain.Update()
