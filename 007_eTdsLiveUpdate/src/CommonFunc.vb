@@ -17,7 +17,7 @@ Public Module CommonFunc
     Public FILE_TransferInfo, flg As Boolean
     Public sConnectionString As String = ReadConnectionString(My.Application.Info.DirectoryPath & "\eTDS2012.exe.config")
     Public finfo As FileInfo
-    Public lastRemaingTimeGet As Double
+    Public lastStatusSeconds As Double
     Public remainingBytes As Long
     Public progressValue As Integer
 
@@ -86,8 +86,8 @@ Public Module CommonFunc
         finfo.Refresh()
         Dim done As Long = If(finfo.Exists, finfo.Length, 0)
         Dim secs As Double = (dateNow - startDate).TotalSeconds
-        If firstTime OrElse secs - lastRemaingTimeGet >= 1 Then
-            lastRemaingTimeGet = secs
+        If firstTime OrElse secs - lastStatusSeconds >= 1 Then
+            lastStatusSeconds = secs
             Dim speed As Double = If(secs > 0, done / secs, 0)
             lblStatus.Text = "Speed: " & Math.Round(speed / 1000) & " KB/s, time left: " & If(speed > 0, Math.Round((fSize - done) / speed), 0) & " s"
         End If

@@ -501,7 +501,7 @@ Public Class FrmNewDownloader
             startDate = DateTime.Now
             Dim icounttime As Integer = 0
             Dim first_time As Boolean = False
-            lastRemaingTimeGet = 0
+            lastStatusSeconds = 0
             While bytesReceived > 0
                 Dim dateNow = DateTime.Now
                 If icount >= [Resume] Then
