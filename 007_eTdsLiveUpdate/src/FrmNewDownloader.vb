@@ -402,16 +402,16 @@ Public Class FrmNewDownloader
 
     Private Function GetUnZipFile(ByVal filepath As String, ByVal Filename As String, ByVal TempDir As String) As String
         Dim strDBPath As String = ""
-        Dim strstring As String = ""
+        Dim fileMask As String = ""
         If UCase(Mid(Filename, 1, 1)) >= "A" And UCase(Mid(Filename, 1, 1)) <= "Z" Or IsNumeric(Mid(Filename, 1, 1)) = True Then
-            strstring = Filename
+            fileMask = Filename
         Else
-            strstring = "*" & Mid(Filename, 2)
+            fileMask = "*" & Mid(Filename, 2)
         End If
 
         Dim Zipobject As New ZIPLight
         Zipobject.ZipFileName = filepath
-        Zipobject.FilesToProcess = strstring
+        Zipobject.FilesToProcess = fileMask
         Zipobject.RecurseSubDirectories = True
         Zipobject.ExtractDirectory = TempDir
         Zipobject.Extract()
@@ -421,9 +421,8 @@ Public Class FrmNewDownloader
 
         sDBData = File.ReadAllText(strDBPath) ''returns complete contents as string
         File.Delete(strDBPath)
-        strDBPath = sDBData
 
-        Return strDBPath
+        Return sDBData
     End Function
 
     Private Function MakeZip(ByVal SourcePath As String, ByVal DestinationPath As String) As Boolean
