@@ -1144,7 +1144,7 @@ Public Class Form1
     ''' Accepts a certificate only when there are no SSL policy errors, the same result as default
     ''' validation.
     ''' </summary>
-    Private Function AcceptAllCertifications(ByVal sender As Object, ByVal certification As X509Certificate, ByVal chain As X509Chain, ByVal sslPolicyErrors As SslPolicyErrors) As Boolean
+    Private Function AcceptValidCertificates(ByVal sender As Object, ByVal certification As X509Certificate, ByVal chain As X509Chain, ByVal sslPolicyErrors As SslPolicyErrors) As Boolean
         Return sslPolicyErrors = SslPolicyErrors.None
     End Function
 
@@ -1158,7 +1158,7 @@ Public Class Form1
 
             Dim tls As SecurityProtocolType = SecurityProtocolType.Tls12
             ServicePointManager.SecurityProtocol = tls
-            ServicePointManager.ServerCertificateValidationCallback = New RemoteCertificateValidationCallback(AddressOf AcceptAllCertifications)
+            ServicePointManager.ServerCertificateValidationCallback = New RemoteCertificateValidationCallback(AddressOf AcceptValidCertificates)
 
             Dim request As HttpWebRequest = CType(WebRequest.Create(sUrl), HttpWebRequest)
             Dim response As HttpWebResponse = CType(request.GetResponse(), HttpWebResponse)
