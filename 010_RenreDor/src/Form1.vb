@@ -69,7 +69,7 @@ Public Class Form1
     Private iMax As Int16
     Private iMin As Int16
 
-    Private LoopFlag As Boolean = False
+    Private isDeleted As Boolean = False
 
     Private FFlag As Boolean = False
     Private NextLine() As String
@@ -215,8 +215,8 @@ Public Class Form1
                 If WebDsMessage.Tables(0).Rows.Count > 0 Then
                     For CountRows As Integer = 0 To WebDsMessage.Tables(0).Rows.Count - 1
                         Try
-                            LoopFlag = WebDsMessage.Tables(0).Rows(CountRows).Item("IsDeleted")
-                            If LoopFlag = False Then
+                            isDeleted = WebDsMessage.Tables(0).Rows(CountRows).Item("IsDeleted")
+                            If isDeleted = False Then
                                 al.Add(WebDsMessage.Tables(0).Rows(CountRows).Item("Msg").ToString)
                             End If
                         Catch ex As Exception
