@@ -324,7 +324,7 @@ Public Class Form1
             ' Setting Text selects the matching item, which raises SelectedIndexChanged when the
             ' selection changes, so this can rewrite the file and call ChangeSettings. Minute
             ' values not in this list leave the combo text unchanged.
-            getSelectedIndex(secStr)
+            selectIntervalItem(secStr)
             ' The string is converted implicitly to the Long that FromBinary expects, so a
             ' non-numeric file body throws here.
             dateTime = DateTime.FromBinary(varStr)
@@ -366,8 +366,8 @@ Public Class Form1
 
     End Function
 
-    Public Function getSelectedIndex(ByVal int As Int16) As Int16
-        Select Case int
+    Public Function selectIntervalItem(ByVal minutes As Int16) As Int16
+        Select Case minutes
             Case 1
                 Me.ComboBox_Hours.Text = "1 Minute"
             Case 5
@@ -383,7 +383,7 @@ Public Class Form1
     End Function
     ''' <summary>
     ''' Fires for code-driven selections too, such as SelectedIndex = 0 at load ("--Select--", which
-    ''' does nothing) and Text set from getSelectedIndex.
+    ''' does nothing) and Text set from selectIntervalItem.
     ''' </summary>
     Private Sub ComboBox_Hours_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox_Hours.SelectedIndexChanged
         Select Case Me.ComboBox_Hours.Text
