@@ -26,7 +26,7 @@ Public Class Form1
     Private iTop As Integer
     Private iBtm As Integer
     'to store current height of poup
-    Private FHight As Integer
+    Private FHeight As Integer
     Private check As Boolean
     Private YLoc As Integer = 0
     Public strConnectionString As String = ""
@@ -164,12 +164,12 @@ Public Class Form1
             Me.x = System.Windows.Forms.SystemInformation.PrimaryMonitorSize.Width
 
 
-            Me.FHight = Me.Height
+            Me.FHeight = Me.Height
 
             ' The top edge at full height sits on the working-area bottom minus the form height.
             ' For example, a 1080 px screen with a taskbar ending at 1040 and a height of 231
             ' gives 1080 - 231 - 40 = 809.
-            Me.iTop = System.Windows.Forms.SystemInformation.PrimaryMonitorSize.Height - Me.FHight - (System.Windows.Forms.SystemInformation.PrimaryMonitorSize.Height - System.Windows.Forms.SystemInformation.WorkingArea.Bottom)
+            Me.iTop = System.Windows.Forms.SystemInformation.PrimaryMonitorSize.Height - Me.FHeight - (System.Windows.Forms.SystemInformation.PrimaryMonitorSize.Height - System.Windows.Forms.SystemInformation.WorkingArea.Bottom)
             Me.iBtm = System.Windows.Forms.SystemInformation.WorkingArea.Bottom
 
             ' Starts 1 px tall and hidden at the screen bottom, so the first ticks can grow it
@@ -478,11 +478,11 @@ Public Class Form1
                 End If
             Else
                 Timer1.Interval = 100
-                FHight = Me.Height
+                FHeight = Me.Height
                 Me.Width = 250
 
 
-                iTop = System.Windows.Forms.SystemInformation.PrimaryMonitorSize.Height - FHight - (System.Windows.Forms.SystemInformation.PrimaryMonitorSize.Height - System.Windows.Forms.SystemInformation.WorkingArea.Bottom)
+                iTop = System.Windows.Forms.SystemInformation.PrimaryMonitorSize.Height - FHeight - (System.Windows.Forms.SystemInformation.PrimaryMonitorSize.Height - System.Windows.Forms.SystemInformation.WorkingArea.Bottom)
 
                 If Me.isShowNewYearMessage = False Then
                     Me.Timer1.Enabled = False
