@@ -857,10 +857,9 @@ Public Class Form1
         Dim Label As Label = DirectCast(sender, Label)
 
 
-        Dim StartInfoBrowser As New ProcessStartInfo
-        Dim BrowserProcess As New Process
-        StartInfoBrowser.FileName = Path.Combine(My.Application.Info.DirectoryPath, "eTdsLiveUpdate.exe")
-        BrowserProcess = Process.Start(StartInfoBrowser)
+        Dim updaterStartInfo As New ProcessStartInfo
+        updaterStartInfo.FileName = Path.Combine(My.Application.Info.DirectoryPath, "eTdsLiveUpdate.exe")
+        Process.Start(updaterStartInfo)
         Me.Timer1.Enabled = True
         Me.Width = 0
         Me.Height = 0
