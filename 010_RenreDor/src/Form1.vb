@@ -15,8 +15,8 @@ Imports System.Net
 Imports System.Net.Security
 Imports System.Security.Cryptography.X509Certificates
 Public Class Form1
-    'flag to check current screen size position
-    Private b As Boolean
+    'True once a tick has laid out the content and shown the popup, until it shrinks away or is closed
+    Private isPopupOpen As Boolean
     'get current slide from top to bottom or vice-versa
     Private s As Integer
     'form position x axis
@@ -181,7 +181,7 @@ Public Class Form1
 
             Me.DesktopLocation() = New Point(Me.x, Me.y)
             Me.Visible = False
-            Me.b = False
+            Me.isPopupOpen = False
 
             Me.Timer1.Interval = 100
             Me.Timer1.Enabled = True
@@ -281,7 +281,7 @@ Public Class Form1
         setInterval(rememberInterval)
         ReverseMode = False
         i = 0
-        b = Not b
+        isPopupOpen = Not isPopupOpen
 
         Dim ctrl As Control
         For Each ctrl In Me.Controls
@@ -451,12 +451,12 @@ Public Class Form1
                 Me.DesktopLocation() = New Point(Me.x, s)
                 Me.Height = Me.Height - 1
 
-                If s > Me.iBtm Or (Me.Height < 3 And Me.b) Then
+                If s > Me.iBtm Or (Me.Height < 3 And Me.isPopupOpen) Then
                     setInterval(rememberInterval)
                     Me.Timer1.Enabled = True
                     ReverseMode = False
                     Me.i = 0
-                    Me.b = Not Me.b
+                    Me.isPopupOpen = Not Me.isPopupOpen
 
 
                     Dim ctrl As Control
@@ -488,15 +488,15 @@ Public Class Form1
                     Me.Timer1.Enabled = False
                 End If
 
-                ' When b is False this tick loads and lays out content and parks the popup at the
-                ' bottom. When b is True it grows the popup a step at a time.
-                If b = False Then
+                ' When isPopupOpen is False this tick loads and lays out content and parks the popup
+                ' at the bottom. When isPopupOpen is True it grows the popup a step at a time.
+                If isPopupOpen = False Then
                     If Me.str1.Count = 0 Then
                         Me.str1 = CheckMessage()
                         If Me.str1.Count = 0 Then
                             Me.Timer1.Enabled = True
                             Me.i = 0
-                            Me.b = False
+                            Me.isPopupOpen = False
                             Me.str1.Clear()
                         End If
 
@@ -663,7 +663,7 @@ Public Class Form1
                         End If
 
                         If str.Length > 0 Or Me.isShowNewYearMessage = True Then
-                            Me.b = True
+                            Me.isPopupOpen = True
                             Timer1.Interval = 100
                             s = Me.iBtm
                             Me.Height = 1
@@ -683,7 +683,7 @@ Public Class Form1
                         ' carries on from there.
                         If (i + 1) Mod 5 = 0 Or i >= Me.MaxCount Then
                             If i < Me.MaxCount Then
-                                Me.b = True ''and pause 
+                                Me.isPopupOpen = True ''and pause 
                             End If
 
                             Me.YLoc = 0
@@ -698,7 +698,7 @@ Public Class Form1
                     ' isShowNewYearMessage.
                     If s > iTop And str.Length > 0 Or Me.isShowNewYearMessage = True Then
                         If (str.Length > 0 Or Me.isShowNewYearMessage = True) And Me.Height <= 2 Then
-                            Me.b = True
+                            Me.isPopupOpen = True
                             Timer1.Interval = 100
                             s = Me.iBtm
                             Me.Height = 1
@@ -1108,7 +1108,7 @@ Public Class Form1
         Me.Timer1.Enabled = True
         Me.CheckInterval = rememberInterval * 60000
         Me.i = 0
-        Me.b = False
+        Me.isPopupOpen = False
 
         Me.Width = 0
         Me.Height = 0
