@@ -18,7 +18,7 @@ Public Class Form1
     'True once a tick has laid out the content and shown the popup, until it shrinks away or is closed
     Private isPopupOpen As Boolean
     'get current slide from top to bottom or vice-versa
-    Private s As Integer
+    Private slideTop As Integer
     'form position x axis
     Private x As Integer
     'form position y axis
@@ -447,11 +447,11 @@ Public Class Form1
                 LinkLabel_Remind.Visible = False
                 ComboBox_Hours.Visible = False
 
-                s = s + 1
-                Me.DesktopLocation() = New Point(Me.x, s)
+                slideTop = slideTop + 1
+                Me.DesktopLocation() = New Point(Me.x, slideTop)
                 Me.Height = Me.Height - 1
 
-                If s > Me.iBtm Or (Me.Height < 3 And Me.isPopupOpen) Then
+                If slideTop > Me.iBtm Or (Me.Height < 3 And Me.isPopupOpen) Then
                     setInterval(rememberInterval)
                     Me.Timer1.Enabled = True
                     ReverseMode = False
@@ -665,7 +665,7 @@ Public Class Form1
                         If str.Length > 0 Or Me.isShowNewYearMessage = True Then
                             Me.isPopupOpen = True
                             Timer1.Interval = 100
-                            s = Me.iBtm
+                            slideTop = Me.iBtm
                             Me.Height = 1
                             Me.Visible = True
 
@@ -674,7 +674,7 @@ Public Class Form1
                                 Me.x = System.Windows.Forms.SystemInformation.PrimaryMonitorSize.Width
                                 Me.x = Me.x - Me.Width - 5
                             End If
-                            Me.DesktopLocation() = New Point(Me.x, Me.s)
+                            Me.DesktopLocation() = New Point(Me.x, Me.slideTop)
                             Me.Timer1.Enabled = True
                         End If
                         Me.CheckFstFv = True
@@ -694,13 +694,13 @@ Public Class Form1
                     Next
 
                 Else
-                    ' And binds tighter than Or, so this reads (s > iTop And str.Length > 0) Or
+                    ' And binds tighter than Or, so this reads (slideTop > iTop And str.Length > 0) Or
                     ' isShowNewYearMessage.
-                    If s > iTop And str.Length > 0 Or Me.isShowNewYearMessage = True Then
+                    If slideTop > iTop And str.Length > 0 Or Me.isShowNewYearMessage = True Then
                         If (str.Length > 0 Or Me.isShowNewYearMessage = True) And Me.Height <= 2 Then
                             Me.isPopupOpen = True
                             Timer1.Interval = 100
-                            s = Me.iBtm
+                            slideTop = Me.iBtm
                             Me.Height = 1
                             If Me.Height < 5 Then
                                 Me.Visible = True
@@ -713,17 +713,17 @@ Public Class Form1
                                 Me.x = Me.x - Me.Width - 5
                             End If
 
-                            Me.DesktopLocation() = New Point(Me.x, s)
+                            Me.DesktopLocation() = New Point(Me.x, slideTop)
                             Me.Timer1.Enabled = True
 
                         End If
 
-                        Me.DesktopLocation() = New Point(Me.x, s)
+                        Me.DesktopLocation() = New Point(Me.x, slideTop)
                         If Me.iMin < Me.iMax Then
 
                             If Me.Height < 200 Then
 
-                                s -= 2
+                                slideTop -= 2
                                 Me.Height += 2
                                 Me.GroupBox1.Width = 250
                                 If Me.Height > 150 Then
@@ -773,7 +773,7 @@ Public Class Form1
                                         ' This branch grows 4 px per tick (two steps of 2), moving
                                         ' the top edge up by the same amount, so the bottom stays
                                         ' on the working-area edge.
-                                        s -= 2
+                                        slideTop -= 2
                                         Me.Height += 2
 
                                         ' The browser area is the text-based height less 60, but
@@ -797,14 +797,14 @@ Public Class Form1
                                         End If
                                         System.Windows.Forms.Application.DoEvents()
 
-                                        s -= 2
+                                        slideTop -= 2
                                         Me.Height += 2
 
                                     End If
                                 Else
 
 
-                                    s -= 2
+                                    slideTop -= 2
                                     Me.Height += 2
 
                                     If (str.Length * 17 / 50) - 60 < 40 Then
@@ -825,7 +825,7 @@ Public Class Form1
                                     End If
                                     System.Windows.Forms.Application.DoEvents()
 
-                                    s -= 2
+                                    slideTop -= 2
                                     Me.Height += 2
 
 
