@@ -38,7 +38,7 @@ Public Class Form1
     Public Shared ftppassword As String
     'string variables for display popup
     Private str As String = ""
-    Private str1 As New ArrayList
+    Private messages As New ArrayList
     Private StrHyperLink() As String
     Private CheckFstFv As Boolean = False
     Private MaxCount As Integer
@@ -291,7 +291,7 @@ Public Class Form1
             End If
         Next
 
-        Me.str1.Clear()
+        Me.messages.Clear()
         Me.iMin = 10
         Me.iMax = 200
         Me.Height = 1
@@ -467,7 +467,7 @@ Public Class Form1
                         End If
                     Next
 
-                    Me.str1.Clear()
+                    Me.messages.Clear()
                     Me.iMin = 10
                     Me.iMax = 200
                 End If
@@ -491,18 +491,18 @@ Public Class Form1
                 ' When isPopupOpen is False this tick loads and lays out content and parks the popup
                 ' at the bottom. When isPopupOpen is True it grows the popup a step at a time.
                 If isPopupOpen = False Then
-                    If Me.str1.Count = 0 Then
-                        Me.str1 = CheckMessage()
-                        If Me.str1.Count = 0 Then
+                    If Me.messages.Count = 0 Then
+                        Me.messages = CheckMessage()
+                        If Me.messages.Count = 0 Then
                             Me.Timer1.Enabled = True
                             Me.i = 0
                             Me.isPopupOpen = False
-                            Me.str1.Clear()
+                            Me.messages.Clear()
                         End If
 
                     End If
 
-                    Me.MaxCount = str1.Count
+                    Me.MaxCount = messages.Count
 
                     Dim pOpenLink As Boolean = False
 
@@ -624,10 +624,10 @@ Public Class Form1
 
                         Else
 
-                            If Me.str1.Count > 0 Then
+                            If Me.messages.Count > 0 Then
                                 Me.Timer1.Enabled = True
 
-                                str = str1(i).ToString
+                                str = messages(i).ToString
                             End If
                             If Me.isShowNewYearMessage = True Then
                                 Me.Timer1.Enabled = True
@@ -653,10 +653,10 @@ Public Class Form1
                     For Me.i = Me.i To Me.MaxCount - 1
 
 
-                        If Me.str1.Count > 0 Then
+                        If Me.messages.Count > 0 Then
                             Me.Timer1.Enabled = True
 
-                            str = str1(i).ToString
+                            str = messages(i).ToString
                         End If
                         If Me.isShowNewYearMessage = True Then
                             Me.Timer1.Enabled = True
