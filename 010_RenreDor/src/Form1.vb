@@ -1155,8 +1155,7 @@ Public Class Form1
             ' request. TLS 1.2 is forced for every later connection.
             ServicePointManager.Expect100Continue = True
 
-            Dim tls As SecurityProtocolType = SecurityProtocolType.Tls12
-            ServicePointManager.SecurityProtocol = tls
+            ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
             ServicePointManager.ServerCertificateValidationCallback = New RemoteCertificateValidationCallback(AddressOf AcceptValidCertificates)
 
             Dim request As HttpWebRequest = CType(WebRequest.Create(sUrl), HttpWebRequest)
@@ -1183,10 +1182,7 @@ Public Class Form1
                     json = JsonConvert.DeserializeObject(Of GetJsonDataKey)(jsonObj.Root.ToString())
 
                     If json.Success Then
-                        Dim dtData As New DataTable
-                        dtData = GetDataTableFromJsonString(JsonConvert.SerializeObject(json.Data))
-
-                        dsDbData.Tables.Add(dtData)
+                        dsDbData.Tables.Add(GetDataTableFromJsonString(JsonConvert.SerializeObject(json.Data)))
                     End If
 
                 ElseIf sUrl.Contains("?LiveUpdateNo") = True Then
@@ -1194,20 +1190,14 @@ Public Class Form1
                     json = JsonConvert.DeserializeObject(Of GetJsonLiveupdateListData)(jsonObj.Root.ToString())
 
                     If json.Success Then
-                        Dim dtData As New DataTable
-                        dtData = GetDataTableFromJsonString(JsonConvert.SerializeObject(json.Data))
-
-                        dsDbData.Tables.Add(dtData)
+                        dsDbData.Tables.Add(GetDataTableFromJsonString(JsonConvert.SerializeObject(json.Data)))
                     End If
                 Else
                     Dim json As GetJsonData
                     json = JsonConvert.DeserializeObject(Of GetJsonData)(jsonObj.Root.ToString())
 
                     If json.Success Then
-                        Dim dtData As New DataTable
-                        dtData = GetDataTableFromJsonString(JsonConvert.SerializeObject(json.Data))
-
-                        dsDbData.Tables.Add(dtData)
+                        dsDbData.Tables.Add(GetDataTableFromJsonString(JsonConvert.SerializeObject(json.Data)))
                     End If
 
                 End If
@@ -1231,9 +1221,7 @@ Public Class Form1
     ''' </summary>
     Public Function GetDataTableFromJsonString(ByVal json As String) As DataTable
         json = json.Replace("sDate", "Date") '' When send data xml compatible format hence Date replace with sDate
-        Dim result As DataTable = New DataTable()
-        result = JsonConvert.DeserializeObject(Of DataTable)(json)
-        Return result
+        Return JsonConvert.DeserializeObject(Of DataTable)(json)
     End Function
 
 End Class
