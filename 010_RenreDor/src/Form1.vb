@@ -37,7 +37,7 @@ Public Class Form1
     Public Shared ftplogin As String
     Public Shared ftppassword As String
     'string variables for display popup
-    Private str As String = ""
+    Private currentMessage As String = ""
     Private messages As New ArrayList
     Private StrHyperLink() As String
     Private CheckFstFv As Boolean = False
@@ -295,7 +295,7 @@ Public Class Form1
         Me.iMin = 10
         Me.iMax = 200
         Me.Height = 1
-        Me.str = ""
+        Me.currentMessage = ""
         Me.i = 0
 
         Me.Visible = False
@@ -592,7 +592,7 @@ Public Class Form1
                             MaxCount = 1
                             pOpenLink = True
 
-                            str = "tt"
+                            currentMessage = "tt"
                             Me.iMin = 10
                             Me.iMax = 200
                         End If
@@ -627,13 +627,13 @@ Public Class Form1
                             If Me.messages.Count > 0 Then
                                 Me.Timer1.Enabled = True
 
-                                str = messages(i).ToString
+                                currentMessage = messages(i).ToString
                             End If
                             If Me.isShowNewYearMessage = True Then
                                 Me.Timer1.Enabled = True
                             End If
 
-                            If str.Length > 0 Or Me.isShowNewYearMessage = True Then
+                            If currentMessage.Length > 0 Or Me.isShowNewYearMessage = True Then
 
                                 Me.ComboBox_Hours.Location = New System.Drawing.Point(Me.Width - (ComboBox_Hours.Width + 5), Me.Height - 30)
                                 Me.LinkLabel_Remind.Location = New System.Drawing.Point(Me.Width - (LinkLabel_Remind.Width + ComboBox_Hours.Width + 5), Me.Height - 25)
@@ -641,7 +641,7 @@ Public Class Form1
                                 Me.LinkLabel_Remind.Visible = True
 
                                 Me.WebBrowser1.Show()
-                                Me.WebBrowser1.DocumentText = str
+                                Me.WebBrowser1.DocumentText = currentMessage
                             End If
                         End If
 
@@ -656,13 +656,13 @@ Public Class Form1
                         If Me.messages.Count > 0 Then
                             Me.Timer1.Enabled = True
 
-                            str = messages(i).ToString
+                            currentMessage = messages(i).ToString
                         End If
                         If Me.isShowNewYearMessage = True Then
                             Me.Timer1.Enabled = True
                         End If
 
-                        If str.Length > 0 Or Me.isShowNewYearMessage = True Then
+                        If currentMessage.Length > 0 Or Me.isShowNewYearMessage = True Then
                             Me.isPopupOpen = True
                             Timer1.Interval = 100
                             slideTop = Me.iBtm
@@ -694,10 +694,10 @@ Public Class Form1
                     Next
 
                 Else
-                    ' And binds tighter than Or, so this reads (slideTop > iTop And str.Length > 0) Or
+                    ' And binds tighter than Or, so this reads (slideTop > iTop And currentMessage.Length > 0) Or
                     ' isShowNewYearMessage.
-                    If slideTop > iTop And str.Length > 0 Or Me.isShowNewYearMessage = True Then
-                        If (str.Length > 0 Or Me.isShowNewYearMessage = True) And Me.Height <= 2 Then
+                    If slideTop > iTop And currentMessage.Length > 0 Or Me.isShowNewYearMessage = True Then
+                        If (currentMessage.Length > 0 Or Me.isShowNewYearMessage = True) And Me.Height <= 2 Then
                             Me.isPopupOpen = True
                             Timer1.Interval = 100
                             slideTop = Me.iBtm
@@ -754,10 +754,10 @@ Public Class Form1
                             ' Target height grows with message length, with 120 as the minimum.
                             ' For example, 500 characters gives 500*17/50 = 170, while 200
                             ' characters gives 68, which is raised to 120.
-                            If str.Length * 17 / 50 <= 100 Then
+                            If currentMessage.Length * 17 / 50 <= 100 Then
                                 defaultHeight = 120
                             Else
-                                defaultHeight = str.Length * 17 / 50
+                                defaultHeight = currentMessage.Length * 17 / 50
                             End If
 
 
@@ -779,10 +779,10 @@ Public Class Form1
                                         ' The browser area is the text-based height less 60, but
                                         ' never under 40. For example, 500 characters gives 170 -
                                         ' 60 = 110.
-                                        If (str.Length * 17 / 50) - 60 < 40 Then
+                                        If (currentMessage.Length * 17 / 50) - 60 < 40 Then
                                             Me.WebBrowser1.Height = 40
                                         Else
-                                            Me.WebBrowser1.Height = (str.Length * 17 / 50) - 60
+                                            Me.WebBrowser1.Height = (currentMessage.Length * 17 / 50) - 60
                                         End If
 
                                         If Me.Height > defaultHeight - 10 Then
@@ -807,10 +807,10 @@ Public Class Form1
                                     slideTop -= 2
                                     Me.Height += 2
 
-                                    If (str.Length * 17 / 50) - 60 < 40 Then
+                                    If (currentMessage.Length * 17 / 50) - 60 < 40 Then
                                         Me.WebBrowser1.Height = 40
                                     Else
-                                        Me.WebBrowser1.Height = (str.Length * 17 / 50) - 60
+                                        Me.WebBrowser1.Height = (currentMessage.Length * 17 / 50) - 60
                                     End If
 
                                     If Me.Height > defaultHeight - 10 Then
