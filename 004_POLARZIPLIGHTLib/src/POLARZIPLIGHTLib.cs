@@ -47,13 +47,13 @@ namespace POLARZIPLIGHTLib
         public _IZIPLightEvents_FileStatusEventHandler m_FileStatusDelegate;
         public _IZIPLightEvents_FileInfoEventHandler m_FileInfoDelegate;
 
-        public void Error(pzePolarZipErrorConstants a, string b)
+        public void Error(pzePolarZipErrorConstants ErrorCode, string ErrorDesc)
         {
             // Calls for an event this helper was not created for land here with a null delegate
             // and are ignored.
             if (this.m_ErrorDelegate != null)
             {
-                this.m_ErrorDelegate(a, b);
+                this.m_ErrorDelegate(ErrorCode, ErrorDesc);
                 return;
             }
         }
@@ -76,22 +76,22 @@ namespace POLARZIPLIGHTLib
             }
         }
 
-        public void FileStatus(string a, int b, int c, double d, double e, bool f, ref bool g)
+        public void FileStatus(string sFilename, int lSize, int lCompressedSize, double FilePercent, double TotalPercent, bool bFileCompleted, ref bool pAbort)
         {
             if (this.m_FileStatusDelegate != null)
             {
-                // g is passed by ref so a value set by the handler is written back into the
-                // component's pAbort.
-                this.m_FileStatusDelegate(a, b, c, d, e, f, ref g);
+                // pAbort is passed by ref so a value set by the handler is written back to the
+                // component.
+                this.m_FileStatusDelegate(sFilename, lSize, lCompressedSize, FilePercent, TotalPercent, bFileCompleted, ref pAbort);
                 return;
             }
         }
 
-        public void FileInfo(string a, string b, int c, int d, int e, int f, DateTime g, bool h)
+        public void FileInfo(string sFilename, string sComment, int lSize, int lCompressedSize, int lCompressionRatio, int lCrc32, DateTime dtLastModified, bool bEncrypted)
         {
             if (this.m_FileInfoDelegate != null)
             {
-                this.m_FileInfoDelegate(a, b, c, d, e, f, g, h);
+                this.m_FileInfoDelegate(sFilename, sComment, lSize, lCompressedSize, lCompressionRatio, lCrc32, dtLastModified, bEncrypted);
                 return;
             }
         }
