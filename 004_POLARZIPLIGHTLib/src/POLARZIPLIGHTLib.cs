@@ -122,12 +122,12 @@ namespace POLARZIPLIGHTLib
         /// </summary>
         private void Init()
         {
-            IConnectionPoint val;
-            Guid val2 = new Guid(new byte[] { 0xe7, 0x3a, 0xa5, 100, 0x99, 0xd5, 0xfc, 0x45, 0xa8, 0x7e, 12, 0x40, 0x3e, 0x61, 0xf3, 0xb3 });
+            IConnectionPoint connectionPoint;
+            Guid eventsInterfaceId = new Guid(new byte[] { 0xe7, 0x3a, 0xa5, 0x64, 0x99, 0xd5, 0xfc, 0x45, 0xa8, 0x7e, 0x0c, 0x40, 0x3e, 0x61, 0xf3, 0xb3 });
             // FindConnectionPoint throws if the container does not offer this outgoing interface.
             // m_ConnectionPoint then stays null, so the next add tries Init again.
-            this.m_ConnectionPointContainer.FindConnectionPoint(ref val2, out val);
-            this.m_ConnectionPoint = (IConnectionPoint)val;
+            this.m_ConnectionPointContainer.FindConnectionPoint(ref eventsInterfaceId, out connectionPoint);
+            this.m_ConnectionPoint = connectionPoint;
             // A new empty list is made each time the connection point is reopened. Helpers from an
             // earlier connection were all unadvised before the list was dropped.
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
