@@ -190,7 +190,7 @@ namespace POLARZIPLIGHTLib
                                 // unadvised. A handler added twice was advised twice and needs two
                                 // removes, and removing a handler that was never added changes
                                 // nothing.
-                                if ((helper.m_ErrorDelegate != null) && (helper.m_ErrorDelegate.Equals(value) != false))
+                                if ((helper.m_ErrorDelegate != null) && (helper.m_ErrorDelegate.Equals(value)))
                                 {
                                     this.m_aEventSinkHelpers.RemoveAt(index);
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -269,7 +269,7 @@ namespace POLARZIPLIGHTLib
                             while (true)
                             {
                                 _IZIPLightEvents_SinkHelper helper = (_IZIPLightEvents_SinkHelper)this.m_aEventSinkHelpers[index];
-                                if ((helper.m_ProcessStartedDelegate != null) && (helper.m_ProcessStartedDelegate.Equals(value) != false))
+                                if ((helper.m_ProcessStartedDelegate != null) && (helper.m_ProcessStartedDelegate.Equals(value)))
                                 {
                                     this.m_aEventSinkHelpers.RemoveAt(index);
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -342,7 +342,7 @@ namespace POLARZIPLIGHTLib
                             while (true)
                             {
                                 _IZIPLightEvents_SinkHelper helper = (_IZIPLightEvents_SinkHelper)this.m_aEventSinkHelpers[index];
-                                if ((helper.m_ProcessEndedDelegate != null) && (helper.m_ProcessEndedDelegate.Equals(value) != false))
+                                if ((helper.m_ProcessEndedDelegate != null) && (helper.m_ProcessEndedDelegate.Equals(value)))
                                 {
                                     this.m_aEventSinkHelpers.RemoveAt(index);
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -415,7 +415,7 @@ namespace POLARZIPLIGHTLib
                             while (true)
                             {
                                 _IZIPLightEvents_SinkHelper helper = (_IZIPLightEvents_SinkHelper)this.m_aEventSinkHelpers[index];
-                                if ((helper.m_FileStatusDelegate != null) && (helper.m_FileStatusDelegate.Equals(value) != false))
+                                if ((helper.m_FileStatusDelegate != null) && (helper.m_FileStatusDelegate.Equals(value)))
                                 {
                                     this.m_aEventSinkHelpers.RemoveAt(index);
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -488,7 +488,7 @@ namespace POLARZIPLIGHTLib
                             while (true)
                             {
                                 _IZIPLightEvents_SinkHelper helper = (_IZIPLightEvents_SinkHelper)this.m_aEventSinkHelpers[index];
-                                if ((helper.m_FileInfoDelegate != null) && (helper.m_FileInfoDelegate.Equals(value) != false))
+                                if ((helper.m_FileInfoDelegate != null) && (helper.m_FileInfoDelegate.Equals(value)))
                                 {
                                     this.m_aEventSinkHelpers.RemoveAt(index);
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
