@@ -647,11 +647,7 @@ namespace POLARZIPLIGHTLib
         pzeErrorTooLarge = 0xce,
         pzeErrorInvalidComment = 0xcf,
         pzeErrorTestFailed = 0xd0,
-        /// <summary>
-        /// Decimal literals sit among the hex ones: 210 is 0xd2, 220 is 0xdc, 240 is 0xf0 and 250
-        /// is 0xfa.
-        /// </summary>
-        pzeErrorTempFile = 210,
+        pzeErrorTempFile = 0xd2,
         pzeErrorReadSeek = 0xd3,
         pzeErrorNothingToDo = 0xd4,
         pzeErrorMissingZip = 0xd5,
@@ -661,7 +657,7 @@ namespace POLARZIPLIGHTLib
         pzeErrorOpen = 0xd9,
         pzeErrorNoZip = 0xda,
         pzeErrorSourceDir = 0xdb,
-        pzeErrorTempPath = 220,
+        pzeErrorTempPath = 0xdc,
         pzeErrorZipPath = 0xdd,
         pzeErrorUnknown = 0xde,
         /// <summary>
@@ -682,7 +678,7 @@ namespace POLARZIPLIGHTLib
         pzeErrorUnsupported = 0xed,
         pzeErrorBadPassword = 0xee,
         pzeErrorUnzipNoZip = 0xef,
-        pzeErrorNoExtractDir = 240,
+        pzeErrorNoExtractDir = 0xf0,
         pzeErrorReadSpan = 0xf1,
         pzeErrorReadSpanMem = 0xf2,
         pzeErrorReadSpanUnknown = 0xf3,
@@ -692,7 +688,7 @@ namespace POLARZIPLIGHTLib
         pzeErrorBrowseForFile = 0xf7,
         pzeErrorSpanNoFiles = 0xf8,
         pzeErrorSpanTooManyFiles = 0xf9,
-        pzeErrorSpanCreatingOutput = 250,
+        pzeErrorSpanCreatingOutput = 0xfa,
         pzeErrorSpanReading = 0xfb
     }
 }
