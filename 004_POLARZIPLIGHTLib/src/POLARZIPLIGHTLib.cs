@@ -110,7 +110,7 @@ namespace POLARZIPLIGHTLib
         }
     }
 
-    internal sealed partial class _IZIPLightEvents_EventProvider : _IZIPLightEvents_Event, IDisposable
+    internal sealed class _IZIPLightEvents_EventProvider : _IZIPLightEvents_Event, IDisposable
     {
         private IConnectionPointContainer m_ConnectionPointContainer;
         private System.Collections.ArrayList m_aEventSinkHelpers;
