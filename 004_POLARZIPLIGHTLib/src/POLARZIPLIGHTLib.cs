@@ -661,7 +661,7 @@ namespace POLARZIPLIGHTLib
         pzeErrorZipPath = 0xdd,
         pzeErrorUnknown = 0xde,
         /// <summary>
-        /// 0xdf, 0xe6 and 0xec have no names. A code like that can still reach a handler as an
+        /// 0xd1, 0xdf, 0xe6 and 0xec have no names. A code like that can still reach a handler as an
         /// unnamed enum value, so switch statements need a default branch.
         /// </summary>
         pzeErrorUnzipGeneric = 0xe0,
