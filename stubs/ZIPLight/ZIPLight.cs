@@ -1,6 +1,6 @@
 // Stands in for the COM zip component "ZIPLight" (polarziplight.dll, coclass POLARZIPLIGHTLib.ZIPLightClass),
-// which needs COM. Written from its callers (007 FrmNewDownloader, 011 frmEvalutation); hands on to
-// System.IO.Compression. Compiled into 004 (POLARZIPLIGHTLib.csproj), whose ZIPLight interface names it as coclass.
+// which needs COM. Has the members its callers use (007 FrmNewDownloader, 011 frmEvalutation) and hands
+// on to System.IO.Compression. Compiled into 004 (POLARZIPLIGHTLib.csproj), whose ZIPLight interface names it as coclass.
 using System;
 using System.Collections.Generic;
 using System.IO;
