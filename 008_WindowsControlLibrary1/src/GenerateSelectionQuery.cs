@@ -108,8 +108,8 @@ namespace WindowsControlLibrary1
                 string TailSql;
                 // Both dates are checked before anything is built, the second row's only when its
                 // operator is not None. && binds tighter than ||, so each line is one field's test.
-                if ((dtype[comboBoxSelectField1.SelectedIndex] == "D") && !df.Dateformatcheck(textBoxValue1.Text.ToString()) || 
-                    (comboBoxSelectOperator2.SelectedIndex != 0) && (dtype[comboBoxSelectField2.SelectedIndex] == "D") && !df.Dateformatcheck(textBoxValue2.Text.ToString()) )
+                if ((dtype[comboBoxSelectField1.SelectedIndex] == "D") && !df.Dateformatcheck(textBoxValue1.Text) || 
+                    (comboBoxSelectOperator2.SelectedIndex != 0) && (dtype[comboBoxSelectField2.SelectedIndex] == "D") && !df.Dateformatcheck(textBoxValue2.Text) )
                 {
                     // An invalid date gives the same empty result as "no filter".
                     return "";
