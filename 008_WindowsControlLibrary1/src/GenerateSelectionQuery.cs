@@ -101,129 +101,125 @@ namespace WindowsControlLibrary1
          }
         public string GenerateQuery()
         {
-            try
+            GenricClass.DateFormat df = new DateFormat();
+            Ssql = "";
+            string TailSql;
+            // Both dates are checked before anything is built, the second row's only when its
+            // operator is not None. && binds tighter than ||, so each line is one field's test.
+            if ((dtype[comboBoxSelectField1.SelectedIndex] == "D") && !df.Dateformatcheck(textBoxValue1.Text) || 
+                (comboBoxSelectOperator2.SelectedIndex != 0) && (dtype[comboBoxSelectField2.SelectedIndex] == "D") && !df.Dateformatcheck(textBoxValue2.Text) )
             {
-                GenricClass.DateFormat df = new DateFormat();
-                Ssql = "";
-                string TailSql;
-                // Both dates are checked before anything is built, the second row's only when its
-                // operator is not None. && binds tighter than ||, so each line is one field's test.
-                if ((dtype[comboBoxSelectField1.SelectedIndex] == "D") && !df.Dateformatcheck(textBoxValue1.Text) || 
-                    (comboBoxSelectOperator2.SelectedIndex != 0) && (dtype[comboBoxSelectField2.SelectedIndex] == "D") && !df.Dateformatcheck(textBoxValue2.Text) )
-                {
-                    // An invalid date gives the same empty result as "no filter".
-                    return "";
-                }
-                TailSql = "";
-                //this condition ensures the user has selected an option
-
-                if (comboBoxSelectField1.Text != "--Select Field--")
-                {
-
-                    //this condition will check if the user has choosen , opeator other the CONTAINS
-                    //becuse contians uses % as well
-                    if (comboBoxSelectOperator1.SelectedIndex < 7)
-                    {
-                        if ((dtype[comboBoxSelectField1.SelectedIndex] == "N"))
-                        {
-                            // Numbers go in unquoted. int.Parse throws on non-numeric text, and
-                            // the catch below passes that on to the caller.
-                            Ssql = comboBoxSelectField1.SelectedValue + " " + OpTable[comboBoxSelectOperator1.SelectedIndex] + " " + int.Parse(textBoxValue1.Text) + " ";
-                        }
-                        else if ((dtype[comboBoxSelectField1.SelectedIndex] == "D")  )
-                        {
-                            if (!df.Dateformatcheck(textBoxValue1.Text))
-                            {
-                                Ssql = "";
-                            }
-                            else
-                            {
-                                Ssql = comboBoxSelectField1.SelectedValue + " " + OpTable[comboBoxSelectOperator1.SelectedIndex] + " '" + textBoxValue1.Text.Replace("'","''") + "' ";
-                            }
-                        }
-                        else
-                        {
-                             Ssql = comboBoxSelectField1.SelectedValue + " " + OpTable[comboBoxSelectOperator1.SelectedIndex] + " '" + textBoxValue1.Text.Replace("'", "''") + "' ";
-                        }
-                    }
-                    //if the operator in cains, then % symbol will be used
-                    else if (comboBoxSelectOperator1.SelectedIndex < 10)
-                    {
-                        // The value closes the open pattern. For example, contains "ab" gives
-                        // "Name LIKE '%ab%' ".
-                        Ssql = comboBoxSelectField1.SelectedValue + " " + OpTable[comboBoxSelectOperator1.SelectedIndex] + textBoxValue1.Text.Replace("'", "''") + "%' ";
-                    }
-                    else if (comboBoxSelectOperator1.SelectedIndex == 10)
-                    {
-                        Ssql = comboBoxSelectField1.SelectedValue + " " + OpTable[comboBoxSelectOperator1.SelectedIndex] + textBoxValue1.Text.Replace("'", "''") + "' ";
-                    }
-
-                }
-
-                //this will check if the operator is none, then no query is valid
-                if (comboBoxSelectOperator1.SelectedIndex == 0)
-                {
-                    Ssql = "";
-                }
-
-
-
-                //this condition ensures the user has selected an option
-                if ((comboBoxSelectOperator2.Text != "-- None --") && (comboBoxSelectField2.Text != "--Select Field--"))
-                {
-
-                    //this condition will check if the user has choosen , opeator other the CONTAINS
-                    //becuse contians uses % as well
-                    if (comboBoxSelectOperator2.SelectedIndex < 7)
-                    {
-                        // This row has no separate date branch. Dates are quoted like text, and
-                        // their format was already checked at the top.
-                        if ((dtype[comboBoxSelectField2.SelectedIndex] == "N"))
-                        {
-                            TailSql = comboBoxSelectField2.SelectedValue + " " + OpTable[comboBoxSelectOperator2.SelectedIndex] + " " + int.Parse(textBoxValue2.Text) + " ";
-                        }
-                        else
-                        {
-                            TailSql = comboBoxSelectField2.SelectedValue + " " + OpTable[comboBoxSelectOperator2.SelectedIndex] + " '" + textBoxValue2.Text.Replace("'", "''") + "' ";
-                        }
-                    }
-                    //treat the contain cadition diffrently
-                    //ie insert % in the between the Inverted comma
-                    else if (comboBoxSelectOperator2.SelectedIndex < 10)
-                    {
-                        TailSql = comboBoxSelectField2.SelectedValue + " " + OpTable[comboBoxSelectOperator2.SelectedIndex] + textBoxValue2.Text.Replace("'", "''") + "%' ";
-
-                    }
-                    else if (comboBoxSelectOperator2.SelectedIndex == 10)
-                    {
-                        TailSql = comboBoxSelectField2.SelectedValue + " " + OpTable[comboBoxSelectOperator2.SelectedIndex] + textBoxValue2.Text.Replace("'", "''") + "' ";
-                    }
-
-                }
-
-                //if the operator is none then no fr the 2nd section, we need to generate no query.
-                //becuse 2nd section is empty. 
-                if (comboBoxSelectOperator2.SelectedIndex == 0)
-                {
-                    TailSql = "";
-                }
-                // The second row is appended only when a joiner is chosen and both rows are
-                // non-empty. If the first row is empty, the second is discarded and "" is
-                // returned. Example: "Qty = 5 And Name LIKE 'ab%' ".
-                if ((comboBoxSelectCond.Text.Trim() != "") && (TailSql != ""))
-                {
-                    if (Ssql.Trim() != "")
-                    {
-
-                        //assumin first section is alway not emptyt , this will be final string  of the qury
-                        Ssql = Ssql + comboBoxSelectCond.Text + " " + TailSql;
-                    }
-                }
-                // Any exception goes on to the caller, so a failure is never taken for an empty
-                // filter.
-                return Ssql;
+                // An invalid date gives the same empty result as "no filter".
+                return "";
             }
-            catch { throw; }
+            TailSql = "";
+            //this condition ensures the user has selected an option
+
+            if (comboBoxSelectField1.Text != "--Select Field--")
+            {
+
+                //this condition will check if the user has choosen , opeator other the CONTAINS
+                //becuse contians uses % as well
+                if (comboBoxSelectOperator1.SelectedIndex < 7)
+                {
+                    if ((dtype[comboBoxSelectField1.SelectedIndex] == "N"))
+                    {
+                        // Numbers go in unquoted. int.Parse throws on non-numeric text, and
+                        // the exception goes on to the caller.
+                        Ssql = comboBoxSelectField1.SelectedValue + " " + OpTable[comboBoxSelectOperator1.SelectedIndex] + " " + int.Parse(textBoxValue1.Text) + " ";
+                    }
+                    else if ((dtype[comboBoxSelectField1.SelectedIndex] == "D")  )
+                    {
+                        if (!df.Dateformatcheck(textBoxValue1.Text))
+                        {
+                            Ssql = "";
+                        }
+                        else
+                        {
+                            Ssql = comboBoxSelectField1.SelectedValue + " " + OpTable[comboBoxSelectOperator1.SelectedIndex] + " '" + textBoxValue1.Text.Replace("'","''") + "' ";
+                        }
+                    }
+                    else
+                    {
+                         Ssql = comboBoxSelectField1.SelectedValue + " " + OpTable[comboBoxSelectOperator1.SelectedIndex] + " '" + textBoxValue1.Text.Replace("'", "''") + "' ";
+                    }
+                }
+                //if the operator in cains, then % symbol will be used
+                else if (comboBoxSelectOperator1.SelectedIndex < 10)
+                {
+                    // The value closes the open pattern. For example, contains "ab" gives
+                    // "Name LIKE '%ab%' ".
+                    Ssql = comboBoxSelectField1.SelectedValue + " " + OpTable[comboBoxSelectOperator1.SelectedIndex] + textBoxValue1.Text.Replace("'", "''") + "%' ";
+                }
+                else if (comboBoxSelectOperator1.SelectedIndex == 10)
+                {
+                    Ssql = comboBoxSelectField1.SelectedValue + " " + OpTable[comboBoxSelectOperator1.SelectedIndex] + textBoxValue1.Text.Replace("'", "''") + "' ";
+                }
+
+            }
+
+            //this will check if the operator is none, then no query is valid
+            if (comboBoxSelectOperator1.SelectedIndex == 0)
+            {
+                Ssql = "";
+            }
+
+
+
+            //this condition ensures the user has selected an option
+            if ((comboBoxSelectOperator2.Text != "-- None --") && (comboBoxSelectField2.Text != "--Select Field--"))
+            {
+
+                //this condition will check if the user has choosen , opeator other the CONTAINS
+                //becuse contians uses % as well
+                if (comboBoxSelectOperator2.SelectedIndex < 7)
+                {
+                    // This row has no separate date branch. Dates are quoted like text, and
+                    // their format was already checked at the top.
+                    if ((dtype[comboBoxSelectField2.SelectedIndex] == "N"))
+                    {
+                        TailSql = comboBoxSelectField2.SelectedValue + " " + OpTable[comboBoxSelectOperator2.SelectedIndex] + " " + int.Parse(textBoxValue2.Text) + " ";
+                    }
+                    else
+                    {
+                        TailSql = comboBoxSelectField2.SelectedValue + " " + OpTable[comboBoxSelectOperator2.SelectedIndex] + " '" + textBoxValue2.Text.Replace("'", "''") + "' ";
+                    }
+                }
+                //treat the contain cadition diffrently
+                //ie insert % in the between the Inverted comma
+                else if (comboBoxSelectOperator2.SelectedIndex < 10)
+                {
+                    TailSql = comboBoxSelectField2.SelectedValue + " " + OpTable[comboBoxSelectOperator2.SelectedIndex] + textBoxValue2.Text.Replace("'", "''") + "%' ";
+
+                }
+                else if (comboBoxSelectOperator2.SelectedIndex == 10)
+                {
+                    TailSql = comboBoxSelectField2.SelectedValue + " " + OpTable[comboBoxSelectOperator2.SelectedIndex] + textBoxValue2.Text.Replace("'", "''") + "' ";
+                }
+
+            }
+
+            //if the operator is none then no fr the 2nd section, we need to generate no query.
+            //becuse 2nd section is empty. 
+            if (comboBoxSelectOperator2.SelectedIndex == 0)
+            {
+                TailSql = "";
+            }
+            // The second row is appended only when a joiner is chosen and both rows are
+            // non-empty. If the first row is empty, the second is discarded and "" is
+            // returned. Example: "Qty = 5 And Name LIKE 'ab%' ".
+            if ((comboBoxSelectCond.Text.Trim() != "") && (TailSql != ""))
+            {
+                if (Ssql.Trim() != "")
+                {
+
+                    //assumin first section is alway not emptyt , this will be final string  of the qury
+                    Ssql = Ssql + comboBoxSelectCond.Text + " " + TailSql;
+                }
+            }
+            // Any exception goes on to the caller, so a failure is never taken for an empty
+            // filter.
+            return Ssql;
         }
 
         #region Component_Designer_generated_code
