@@ -51,7 +51,7 @@ namespace WindowsControlLibrary1
         #endregion
 
         //initial state of the user control loading
-        private void UserControl1_Load(object sender, EventArgs e)
+        private void GenerateSelectionQuery_Load(object sender, EventArgs e)
         {
             comboBoxSelectCond.SelectedIndex = 0;   
         }
@@ -356,7 +356,7 @@ namespace WindowsControlLibrary1
             this.Controls.Add(this.comboBoxSelectField1);
             this.Name = "GenerateSelectionQuery";
             this.Size = new System.Drawing.Size(843, 68);
-            this.Load += new System.EventHandler(this.UserControl1_Load);
+            this.Load += new System.EventHandler(this.GenerateSelectionQuery_Load);
             this.ResumeLayout(false);
             this.PerformLayout();
 
