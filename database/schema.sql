@@ -7,7 +7,7 @@
 SET client_min_messages = warning;
 UPDATE pg_cast SET castcontext = 'a' WHERE castsource = 'integer'::regtype AND casttarget = 'boolean'::regtype;
 
--- T-SQL ISNULL(x, y) as used by ClsDLTransaction.4.vb: ISNULL(MAX(...),0)
+-- T-SQL ISNULL(x, y) as used by ClsDLTransaction.ImportRevised.vb: ISNULL(MAX(...),0)
 CREATE OR REPLACE FUNCTION isnull(anyelement, anyelement) RETURNS anyelement
   LANGUAGE sql IMMUTABLE AS 'SELECT COALESCE($1, $2)';
 
