@@ -12,7 +12,6 @@ Partial Public Class ClsDLTransaction
     ''' </remarks>
     Public Shared Function saveImportsTransDataRevisedToDB2013(ByVal currentuser As String, ByVal currentOrg As String, ByVal DTDeductee As DataSet, ByVal sFinyear As String, ByRef pbr As System.Windows.Forms.ProgressBar, Optional ByVal formcode1 As String = "", Optional ByVal quarter As String = "") As Boolean
         Dim result As Boolean = False
-        Dim succescount As Integer
 
         Dim k As String
         Dim i As Integer
@@ -25,28 +24,12 @@ Partial Public Class ClsDLTransaction
         Dim cnt As Integer = 0
 
         Dim nsig = ""
-        Dim ssig = ""
-        Dim SShcrg = ""
 
         Dim tdsssh As Double
         Dim secsc As Double
         Dim secssh As Double
-        Dim Secfc As Double
         Dim secshe As Double
-        Dim SHEcA As Double
-        Dim SHEcselfA As Double
-        Dim SHEcA_s As Double
-        Dim SHEcselfA_s As Double
         Dim secA As String
-        Dim srno As Integer
-        Dim DAmntPaid As Double
-        Dim TorgAmt As Double
-        Dim nsigp As String
-        Dim criteria As Integer
-        Dim snamep As String
-        Dim sqlp As String
-        Dim pp As String
-        Dim ECAmtShow As Double
 
         Dim SurchargeAmt As Double = 0 'Surcharge
         Dim ECAmt As Double = 0         'EC
@@ -62,10 +45,7 @@ Partial Public Class ClsDLTransaction
         Dim ValueofPurchase As Double = 0D
 
         k = currentOrg
-        Dim revisedtblcheck As Boolean = False
         Dim blnIsShiftedTDSAmtOneOrMoreThanOne As Boolean = False
-        Dim sdr As SqlClient.SqlDataReader
-        Dim cmd As SqlClient.SqlCommand
 
         Try
 
