@@ -13,11 +13,11 @@ Partial Public Class ClsDLTransaction
     Public Shared Function saveImportsTransDataRevisedToDB2013(ByVal currentuser As String, ByVal currentOrg As String, ByVal DTDeductee As DataSet, ByVal sFinyear As String, ByRef pbr As System.Windows.Forms.ProgressBar, Optional ByVal formcode1 As String = "", Optional ByVal quarter As String = "") As Boolean
         Dim result As Boolean = False
 
-        Dim k As String
+        Dim orgId As String
         Dim i As Integer
-        Dim q As String
-        Dim T As String
-        Dim R As String
+        Dim deducteeId As String
+        Dim option1Value As String
+        Dim transactionId As String
         Dim sqry(DTDeductee.Tables(0).Rows.Count) As Object
         Dim challanrtrnqry(DTDeductee.Tables(0).Rows.Count) As String
         Dim challanreturnrtrnqry As String
@@ -41,7 +41,7 @@ Partial Public Class ClsDLTransaction
         Dim formcode_ As String
         Dim ValueofPurchase As Double = 0D
 
-        k = currentOrg
+        orgId = currentOrg
         Dim blnIsShiftedTDSAmtOneOrMoreThanOne As Boolean = False
 
         Try
@@ -60,7 +60,7 @@ Partial Public Class ClsDLTransaction
                 innerCon = "(10,11,12)"
             End If
             Dim strsqlgetChallan As String = "Select HET.challanid,cs.Serialnumber from headentrytaxdepositRevised HET inner join ChallanSerialRevised CS on HET.challanid = CS.ChallnID where " & _
-                                " HET.Orgid = '" & k & "' and HET.FinYear = " & sFinyear & " and HET.FormCode = '" & formcode1 & "' and HET.challanmonth in " & innerCon & ""
+                                " HET.Orgid = '" & orgId & "' and HET.FinYear = " & sFinyear & " and HET.FormCode = '" & formcode1 & "' and HET.challanmonth in " & innerCon & ""
             Dim DT_Challan As New DataTable
             DT_Challan = ClsDLDataManager.getTable(strsqlgetChallan, True, False)
 
@@ -201,26 +201,26 @@ Partial Public Class ClsDLTransaction
                     End Select
 
 
-                    q = DTDeductee.Tables(0).Rows(i)("DeducteeID").ToString
-                    R = System.Guid.NewGuid.ToString()
+                    deducteeId = DTDeductee.Tables(0).Rows(i)("DeducteeID").ToString
+                    transactionId = System.Guid.NewGuid.ToString()
 
                     If SurchargeAmt > 0 Then
-                        T = "1" 'Value will be pass in a field option1(section 68)
+                        option1Value = "1" 'Value will be pass in a field option1(section 68)
                         SurchargeCheck = 1 ' when value will 1 , SurchargeCheck field will be checked on
                     Else
                         SurchargeCheck = 0
-                        T = "1"
+                        option1Value = "1"
                     End If
                     Select Case CInt(sFinyear)
                         Case Is >= 2013
                             If secA = "94I" Or secA = "94J" Then
-                                T = DTDeductee.Tables(0).Rows(i)("option1").ToString
+                                option1Value = DTDeductee.Tables(0).Rows(i)("option1").ToString
                             Else
-                                T = "" 'it will store blank value in database when section is not 94I or 94J
+                                option1Value = "" 'it will store blank value in database when section is not 94I or 94J
                             End If
 
                         Case Else
-                            T = ""
+                            option1Value = ""
                     End Select
 
                     If Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) = 0 Then
@@ -248,7 +248,7 @@ Partial Public Class ClsDLTransaction
                     End If
 
                     Dim ChqueDDNo As String = DT_Challan.Select("Serialnumber='" & Val(DTDeductee.Tables(0).Rows(i)(0)) & "'")(0).ItemArray(0).ToString
-                    'Saving T field in database
+                    'Saving option1Value in database
                     intTranIDMaxCount = intTranIDMaxCount + 1
 
                     If formcode_ = "27Q" Then
@@ -264,9 +264,9 @@ Partial Public Class ClsDLTransaction
                                 DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh") = "0"
                             End If
 
-                            sqry(cnt) = ClsDLDataManager.NewCommand(sqry(cnt) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & ValueofPurchase & " ,@p9,@p10, @p10, " & intTranIDMaxCount & ",@p11,@p12,@p13,@p14,@p15," & CInt(quarter) & ", @p16,@p17,@p18,@p19," & TDSRate & " , @p20 , @p21 , @p22 , @p23 , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck4")) & " , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck5")) & " )", k, ChqueDDNo, R, q, secA, ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString), ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString), formcode1, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), T, currentuser, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("TDSDTAARate")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("Natureofremittance")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("UNIACKNO")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CountryMade")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNotFiledThreePreceeding")))
+                            sqry(cnt) = ClsDLDataManager.NewCommand(sqry(cnt) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & ValueofPurchase & " ,@p9,@p10, @p10, " & intTranIDMaxCount & ",@p11,@p12,@p13,@p14,@p15," & CInt(quarter) & ", @p16,@p17,@p18,@p19," & TDSRate & " , @p20 , @p21 , @p22 , @p23 , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck4")) & " , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck5")) & " )", orgId, ChqueDDNo, transactionId, deducteeId, secA, ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString), ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString), formcode1, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), option1Value, currentuser, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("TDSDTAARate")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("Natureofremittance")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("UNIACKNO")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CountryMade")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNotFiledThreePreceeding")))
                         Else
-                            sqry(cnt) = ClsDLDataManager.NewCommand(sqry(cnt) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & ValueofPurchase & " ,@p9,@p10, @p10, " & intTranIDMaxCount & ",@p11,@p12,@p13,@p14,@p15," & CInt(quarter) & ", @p16,@p17,@p18,@p19," & TDSRate & " , @p20 , 0 , 0 , 0 , 0 , 0 )", k, ChqueDDNo, R, q, secA, ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString), ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString), formcode1, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), T, currentuser, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("TDSDTAARate")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("Natureofremittance")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("UNIACKNO")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CountryMade")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")))
+                            sqry(cnt) = ClsDLDataManager.NewCommand(sqry(cnt) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & ValueofPurchase & " ,@p9,@p10, @p10, " & intTranIDMaxCount & ",@p11,@p12,@p13,@p14,@p15," & CInt(quarter) & ", @p16,@p17,@p18,@p19," & TDSRate & " , @p20 , 0 , 0 , 0 , 0 , 0 )", orgId, ChqueDDNo, transactionId, deducteeId, secA, ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString), ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString), formcode1, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), option1Value, currentuser, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("TDSDTAARate")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("Natureofremittance")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("UNIACKNO")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CountryMade")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")))
                         End If
 
                     Else
@@ -288,9 +288,9 @@ Partial Public Class ClsDLTransaction
                                 DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh") = "0"
                             End If
 
-                            sqry(cnt) = ClsDLDataManager.NewCommand(sqry(cnt) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & ValueofPurchase & " ,@p9,@p10, @p10, " & intTranIDMaxCount & ",@p11 ," & CInt(quarter) & " ,@p12 ,@p13,@p14,@p15," & TDSRate & ", @p16, @p17, @p18 , @p19 , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck4")) & " , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck5")) & " , " & IsTDSliable27EQ * 1 & " )", k, ChqueDDNo, R, q, secA, ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString), ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString), formcode1, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), T, currentuser, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNotFiledThreePreceeding")))
+                            sqry(cnt) = ClsDLDataManager.NewCommand(sqry(cnt) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & ValueofPurchase & " ,@p9,@p10, @p10, " & intTranIDMaxCount & ",@p11 ," & CInt(quarter) & " ,@p12 ,@p13,@p14,@p15," & TDSRate & ", @p16, @p17, @p18 , @p19 , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck4")) & " , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck5")) & " , " & IsTDSliable27EQ * 1 & " )", orgId, ChqueDDNo, transactionId, deducteeId, secA, ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString), ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString), formcode1, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), option1Value, currentuser, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNotFiledThreePreceeding")))
                         Else
-                            sqry(cnt) = ClsDLDataManager.NewCommand(sqry(cnt) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & ValueofPurchase & " ,@p9,@p10, @p10, " & intTranIDMaxCount & ",@p11 ," & CInt(quarter) & " ,@p12 ,@p13,@p14,@p15," & TDSRate & ", @p16 , 0 , 0 , 0 , 0 , 0 , " & IsTDSliable27EQ * 1 & " )", k, ChqueDDNo, R, q, secA, ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString), ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString), formcode1, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), T, currentuser, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")))
+                            sqry(cnt) = ClsDLDataManager.NewCommand(sqry(cnt) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & ValueofPurchase & " ,@p9,@p10, @p10, " & intTranIDMaxCount & ",@p11 ," & CInt(quarter) & " ,@p12 ,@p13,@p14,@p15," & TDSRate & ", @p16 , 0 , 0 , 0 , 0 , 0 , " & IsTDSliable27EQ * 1 & " )", orgId, ChqueDDNo, transactionId, deducteeId, secA, ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString), ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString), formcode1, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), option1Value, currentuser, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")))
 
                         End If
 
@@ -298,13 +298,13 @@ Partial Public Class ClsDLTransaction
                     '' 23 August 2021 work end
 
                     challanrtrnqry(cnt) = "Insert into ChallanTranSerialRevised (ChallanID,ChallanSerial,TransactionID) values"
-                    challanrtrnqry(cnt) += "('" + ChqueDDNo + "'," & CInt(Val(DTDeductee.Tables(0).Rows(i)(0))) & ",'" & R & "')"
+                    challanrtrnqry(cnt) += "('" + ChqueDDNo + "'," & CInt(Val(DTDeductee.Tables(0).Rows(i)(0))) & ",'" & transactionId & "')"
                     cnt = cnt + 1
 
                     Dim strsql2 As String = ""
                     strsql2 = "Select Count(*) from DeducteeMasterRevised where orgid=@p0 "
                     strsql2 += " and DeducteeID=@p1 and Quarter=" & CInt(quarter) & " "
-                    Dim Dt2cnt As Integer = Val(ClsDLDataManager.GetScalarValue(strsql2, k, q))
+                    Dim Dt2cnt As Integer = Val(ClsDLDataManager.GetScalarValue(strsql2, orgId, deducteeId))
                     strsql2 = ""
                     If Dt2cnt <= 0 Then
 
@@ -322,7 +322,7 @@ Partial Public Class ClsDLTransaction
                         strsql2 += " from DeducteeMaster where orgid=@p1 "
                         strsql2 += " and DeducteeID=@p2 "
                         Try
-                            ClsDLDataManager.executequery(strsql2, True, currentuser.ToString(), k, q)
+                            ClsDLDataManager.executequery(strsql2, True, currentuser, orgId, deducteeId)
                         Catch ex As Exception
                             ' Rows without their deductee master would point at nothing, so the import stops before any row is saved.
                             Throw
@@ -349,7 +349,7 @@ Partial Public Class ClsDLTransaction
                 Dim DTTran As New DataTable
 
                 Dim challancol As ArrayList
-                challanreturnrtrnqry = " Select Distinct ChallanId from DeducteeTransactionsRevised where Orgid='" & k.ToString() & "' and Finyear = " & CInt(sFinyear) & " and formcode = '" & formcode1 & "' and RecordFlag='A'  and DDQtr=" & CInt(quarter) & " "
+                challanreturnrtrnqry = " Select Distinct ChallanId from DeducteeTransactionsRevised where Orgid='" & orgId & "' and Finyear = " & CInt(sFinyear) & " and formcode = '" & formcode1 & "' and RecordFlag='A'  and DDQtr=" & CInt(quarter) & " "
 
                 DTHeadentry = ClsDLDataManager.getTable(challanreturnrtrnqry, True, False)
                 If DTHeadentry.Rows.Count > 0 Then
@@ -357,17 +357,17 @@ Partial Public Class ClsDLTransaction
                     For challancount As Integer = 0 To DTHeadentry.Rows.Count - 1
                         Dim intmax As Integer = 0
                         Try
-                            intmax = ClsDLDataManager.GetScalarValue("Select Max(DD_FVU_dd_sequenceno) from DeducteeTransactionsRevised where  RecordFlag <> 'A' And Orgid='" & k & "' and Challanid='" & DTHeadentry.Rows(challancount)(0).ToString() & "' ")
+                            intmax = ClsDLDataManager.GetScalarValue("Select Max(DD_FVU_dd_sequenceno) from DeducteeTransactionsRevised where  RecordFlag <> 'A' And Orgid='" & orgId & "' and Challanid='" & DTHeadentry.Rows(challancount)(0).ToString() & "' ")
                         Catch ex As Exception
 
                         End Try
-                        Dim StrSql As String = "Select * from DeducteeTransactionsRevised where orgid='" & k & "' and finyear=" & sFinyear & " and Challanid='" & DTHeadentry.Rows(challancount)(0).ToString() & "' and formcode='" & formcode1 & "' and RecordFlag='A' "
+                        Dim StrSql As String = "Select * from DeducteeTransactionsRevised where orgid='" & orgId & "' and finyear=" & sFinyear & " and Challanid='" & DTHeadentry.Rows(challancount)(0).ToString() & "' and formcode='" & formcode1 & "' and RecordFlag='A' "
                         DTTran = ClsDLDataManager.getTable(StrSql, True, False)
                         If DTTran.Rows.Count > 0 Then
                             For innercount As Integer = 0 To DTTran.Rows.Count - 1
                                 intmax = intmax + 1
                                 nsig = "Update DeducteeTransactionsRevised Set DD_FVU_dd_sequenceno = " & intmax & " "
-                                nsig += " where Orgid='" + k.ToString() + "' and Challanid='" + DTHeadentry.Rows(challancount)(0).ToString() + "' "
+                                nsig += " where Orgid='" + orgId + "' and Challanid='" + DTHeadentry.Rows(challancount)(0).ToString() + "' "
                                 nsig += " and Finyear = " + CInt(sFinyear).ToString() + " and formcode = '" + formcode1 + "' "
                                 nsig += " and Transactionid='" + System.Convert.ToString(DTTran.Rows(innercount)("Transactionid")) + "'"
                                 challancol.Add(nsig)
