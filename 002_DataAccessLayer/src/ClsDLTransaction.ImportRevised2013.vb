@@ -19,14 +19,14 @@ Partial Public Class ClsDLTransaction
         Dim option1Value As String
         Dim transactionId As String
         Dim sqry(DTDeductee.Tables(0).Rows.Count) As Object
-        Dim challanrtrnqry(DTDeductee.Tables(0).Rows.Count) As String
-        Dim challanreturnrtrnqry As String
+        Dim serialQueries(DTDeductee.Tables(0).Rows.Count) As String
+        Dim challanQuery As String
         Dim cnt As Integer = 0
 
-        Dim nsig = ""
+        Dim strUpdate = ""
 
         Dim TDSRate As Double
-        Dim secA As String
+        Dim sectionCode As String
 
         Dim SurchargeAmt As Double = 0 'Surcharge
         Dim ECAmt As Double = 0         'EC
@@ -119,9 +119,9 @@ Partial Public Class ClsDLTransaction
                     End If
 
                     Dim GensecClass As New GenricClass.Section
-                    secA = DTDeductee.Tables(0).Rows(i)("sectionCode").ToString
+                    sectionCode = DTDeductee.Tables(0).Rows(i)("sectionCode").ToString
 
-                    Select Case secA
+                    Select Case sectionCode
 
                         Case "92A", "92B", "92C"
 
@@ -155,7 +155,7 @@ Partial Public Class ClsDLTransaction
 
                                     If (((formcode_ = "27Q") Or (formcode_ = "26Q"))) Then
 
-                                        If (((secA = "94N") Or (secA = "4NC") Or (secA = "9FT"))) Then
+                                        If (((sectionCode = "94N") Or (sectionCode = "4NC") Or (sectionCode = "9FT"))) Then
                                             DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore") = CDbl(getValueInt(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore")))
                                             DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh") = CDbl(getValueInt(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh")))
                                         End If
@@ -213,7 +213,7 @@ Partial Public Class ClsDLTransaction
                     End If
                     Select Case CInt(sFinyear)
                         Case Is >= 2013
-                            If secA = "94I" Or secA = "94J" Then
+                            If sectionCode = "94I" Or sectionCode = "94J" Then
                                 option1Value = DTDeductee.Tables(0).Rows(i)("option1").ToString
                             Else
                                 option1Value = "" 'it will store blank value in database when section is not 94I or 94J
@@ -233,7 +233,7 @@ Partial Public Class ClsDLTransaction
 
                     Else
 
-                        Select Case secA
+                        Select Case sectionCode
                             Case "92A", "92B", "92C", "94P"
                                 TDSRate = 0
                                 SurchargeRate = 0
@@ -247,7 +247,7 @@ Partial Public Class ClsDLTransaction
                         End Select
                     End If
 
-                    Dim ChqueDDNo As String = DT_Challan.Select("Serialnumber='" & Val(DTDeductee.Tables(0).Rows(i)(0)) & "'")(0).ItemArray(0).ToString
+                    Dim challanId As String = DT_Challan.Select("Serialnumber='" & Val(DTDeductee.Tables(0).Rows(i)(0)) & "'")(0).ItemArray(0).ToString
                     'Saving option1Value in database
                     intTranIDMaxCount = intTranIDMaxCount + 1
 
@@ -264,9 +264,9 @@ Partial Public Class ClsDLTransaction
                                 DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh") = "0"
                             End If
 
-                            sqry(cnt) = ClsDLDataManager.NewCommand(sqry(cnt) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & ValueofPurchase & " ,@p9,@p10, @p10, " & intTranIDMaxCount & ",@p11,@p12,@p13,@p14,@p15," & CInt(quarter) & ", @p16,@p17,@p18,@p19," & TDSRate & " , @p20 , @p21 , @p22 , @p23 , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck4")) & " , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck5")) & " )", orgId, ChqueDDNo, transactionId, deducteeId, secA, ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString), ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString), formcode1, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), option1Value, currentuser, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("TDSDTAARate")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("Natureofremittance")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("UNIACKNO")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CountryMade")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNotFiledThreePreceeding")))
+                            sqry(cnt) = ClsDLDataManager.NewCommand(sqry(cnt) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & ValueofPurchase & " ,@p9,@p10, @p10, " & intTranIDMaxCount & ",@p11,@p12,@p13,@p14,@p15," & CInt(quarter) & ", @p16,@p17,@p18,@p19," & TDSRate & " , @p20 , @p21 , @p22 , @p23 , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck4")) & " , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck5")) & " )", orgId, challanId, transactionId, deducteeId, sectionCode, ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString), ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString), formcode1, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), option1Value, currentuser, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("TDSDTAARate")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("Natureofremittance")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("UNIACKNO")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CountryMade")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNotFiledThreePreceeding")))
                         Else
-                            sqry(cnt) = ClsDLDataManager.NewCommand(sqry(cnt) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & ValueofPurchase & " ,@p9,@p10, @p10, " & intTranIDMaxCount & ",@p11,@p12,@p13,@p14,@p15," & CInt(quarter) & ", @p16,@p17,@p18,@p19," & TDSRate & " , @p20 , 0 , 0 , 0 , 0 , 0 )", orgId, ChqueDDNo, transactionId, deducteeId, secA, ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString), ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString), formcode1, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), option1Value, currentuser, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("TDSDTAARate")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("Natureofremittance")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("UNIACKNO")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CountryMade")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")))
+                            sqry(cnt) = ClsDLDataManager.NewCommand(sqry(cnt) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & ValueofPurchase & " ,@p9,@p10, @p10, " & intTranIDMaxCount & ",@p11,@p12,@p13,@p14,@p15," & CInt(quarter) & ", @p16,@p17,@p18,@p19," & TDSRate & " , @p20 , 0 , 0 , 0 , 0 , 0 )", orgId, challanId, transactionId, deducteeId, sectionCode, ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString), ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString), formcode1, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), option1Value, currentuser, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("TDSDTAARate")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("Natureofremittance")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("UNIACKNO")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CountryMade")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")))
                         End If
 
                     Else
@@ -288,17 +288,17 @@ Partial Public Class ClsDLTransaction
                                 DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh") = "0"
                             End If
 
-                            sqry(cnt) = ClsDLDataManager.NewCommand(sqry(cnt) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & ValueofPurchase & " ,@p9,@p10, @p10, " & intTranIDMaxCount & ",@p11 ," & CInt(quarter) & " ,@p12 ,@p13,@p14,@p15," & TDSRate & ", @p16, @p17, @p18 , @p19 , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck4")) & " , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck5")) & " , " & IsTDSliable27EQ * 1 & " )", orgId, ChqueDDNo, transactionId, deducteeId, secA, ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString), ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString), formcode1, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), option1Value, currentuser, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNotFiledThreePreceeding")))
+                            sqry(cnt) = ClsDLDataManager.NewCommand(sqry(cnt) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & ValueofPurchase & " ,@p9,@p10, @p10, " & intTranIDMaxCount & ",@p11 ," & CInt(quarter) & " ,@p12 ,@p13,@p14,@p15," & TDSRate & ", @p16, @p17, @p18 , @p19 , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck4")) & " , " & CInt(DTDeductee.Tables(0).Rows(i)("SurCheck5")) & " , " & IsTDSliable27EQ * 1 & " )", orgId, challanId, transactionId, deducteeId, sectionCode, ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString), ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString), formcode1, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), option1Value, currentuser, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedOneCrore")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("AmtPaidExeedTwentyLakh")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNotFiledThreePreceeding")))
                         Else
-                            sqry(cnt) = ClsDLDataManager.NewCommand(sqry(cnt) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & ValueofPurchase & " ,@p9,@p10, @p10, " & intTranIDMaxCount & ",@p11 ," & CInt(quarter) & " ,@p12 ,@p13,@p14,@p15," & TDSRate & ", @p16 , 0 , 0 , 0 , 0 , 0 , " & IsTDSliable27EQ * 1 & " )", orgId, ChqueDDNo, transactionId, deducteeId, secA, ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString), ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString), formcode1, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), option1Value, currentuser, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")))
+                            sqry(cnt) = ClsDLDataManager.NewCommand(sqry(cnt) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmt & "," & ECAmt & "," & SHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & ValueofPurchase & " ,@p9,@p10, @p10, " & intTranIDMaxCount & ",@p11 ," & CInt(quarter) & " ,@p12 ,@p13,@p14,@p15," & TDSRate & ", @p16 , 0 , 0 , 0 , 0 , 0 , " & IsTDSliable27EQ * 1 & " )", orgId, challanId, transactionId, deducteeId, sectionCode, ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted").ToString), ConvertDateForSQL(DTDeductee.Tables(0).Rows(i)("DateAmountPaid").ToString), formcode1, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), option1Value, currentuser, System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("RecordFlag")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDTypeT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("DDNameT")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("PanNoRv")), System.Convert.ToString(DTDeductee.Tables(0).Rows(i)("ChallanSerial")))
 
                         End If
 
                     End If
                     '' 23 August 2021 work end
 
-                    challanrtrnqry(cnt) = "Insert into ChallanTranSerialRevised (ChallanID,ChallanSerial,TransactionID) values"
-                    challanrtrnqry(cnt) += "('" + ChqueDDNo + "'," & CInt(Val(DTDeductee.Tables(0).Rows(i)(0))) & ",'" & transactionId & "')"
+                    serialQueries(cnt) = "Insert into ChallanTranSerialRevised (ChallanID,ChallanSerial,TransactionID) values"
+                    serialQueries(cnt) += "('" + challanId + "'," & CInt(Val(DTDeductee.Tables(0).Rows(i)(0))) & ",'" & transactionId & "')"
                     cnt = cnt + 1
 
                     Dim strsql2 As String = ""
@@ -341,7 +341,7 @@ Partial Public Class ClsDLTransaction
 
 
             ' The rows and their ChallanTranSerialRevised links are saved in one transaction.
-            If ClsDLDataManager.executeTransaction(sqry, challanrtrnqry) = True Then
+            If ClsDLDataManager.executeTransaction(sqry, serialQueries) = True Then
                 clsloggerDAL.Clslogger.LogInfo("Saving End point  " & Now)
 
 
@@ -349,9 +349,9 @@ Partial Public Class ClsDLTransaction
                 Dim DTTran As New DataTable
 
                 Dim challancol As ArrayList
-                challanreturnrtrnqry = " Select Distinct ChallanId from DeducteeTransactionsRevised where Orgid='" & orgId & "' and Finyear = " & CInt(sFinyear) & " and formcode = '" & formcode1 & "' and RecordFlag='A'  and DDQtr=" & CInt(quarter) & " "
+                challanQuery = " Select Distinct ChallanId from DeducteeTransactionsRevised where Orgid='" & orgId & "' and Finyear = " & CInt(sFinyear) & " and formcode = '" & formcode1 & "' and RecordFlag='A'  and DDQtr=" & CInt(quarter) & " "
 
-                DTHeadentry = ClsDLDataManager.getTable(challanreturnrtrnqry, True, False)
+                DTHeadentry = ClsDLDataManager.getTable(challanQuery, True, False)
                 If DTHeadentry.Rows.Count > 0 Then
                     challancol = New ArrayList
                     For challancount As Integer = 0 To DTHeadentry.Rows.Count - 1
@@ -366,11 +366,11 @@ Partial Public Class ClsDLTransaction
                         If DTTran.Rows.Count > 0 Then
                             For innercount As Integer = 0 To DTTran.Rows.Count - 1
                                 intmax = intmax + 1
-                                nsig = "Update DeducteeTransactionsRevised Set DD_FVU_dd_sequenceno = " & intmax & " "
-                                nsig += " where Orgid='" + orgId + "' and Challanid='" + DTHeadentry.Rows(challancount)(0).ToString() + "' "
-                                nsig += " and Finyear = " + CInt(sFinyear).ToString() + " and formcode = '" + formcode1 + "' "
-                                nsig += " and Transactionid='" + System.Convert.ToString(DTTran.Rows(innercount)("Transactionid")) + "'"
-                                challancol.Add(nsig)
+                                strUpdate = "Update DeducteeTransactionsRevised Set DD_FVU_dd_sequenceno = " & intmax & " "
+                                strUpdate += " where Orgid='" + orgId + "' and Challanid='" + DTHeadentry.Rows(challancount)(0).ToString() + "' "
+                                strUpdate += " and Finyear = " + CInt(sFinyear).ToString() + " and formcode = '" + formcode1 + "' "
+                                strUpdate += " and Transactionid='" + System.Convert.ToString(DTTran.Rows(innercount)("Transactionid")) + "'"
+                                challancol.Add(strUpdate)
                             Next
                         End If
 
