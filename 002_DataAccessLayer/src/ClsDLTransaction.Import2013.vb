@@ -13,7 +13,7 @@ Partial Public Class ClsDLTransaction
         saveTransDataToDB2013 = False
         ImportedTransactionIds = ""
         Dim i As Integer
-        Dim k As String = ""
+        Dim orgId As String = ""
         Dim sTranID As String = ""
         Dim sDeducteeID As String = ""
         ' VB array bounds are inclusive, so each array has Rows.Count + 1 slots. Slots after the
@@ -23,21 +23,21 @@ Partial Public Class ClsDLTransaction
         Dim iCounter As Integer = 0
         Dim sFormCode As String
         Dim sSecCode As String
-        Dim sChallanDetails As String
-        Dim IsChlnAmtGrtr25 As Integer
+        Dim option1Value As String
+        Dim surchargeCheck As Integer
         Dim sTDSRate, sSurChrg, sECRate, sSHECRate, dSurAmt, dECAmt, dSHECAmt As Double
-        Dim ProvidentFund As Integer
+        Dim isResident As Integer
         Dim sTCS As Double
         Dim AmtPaidExeedOneCrore As Double   ' tds rate changes 2019 amount
         Dim AmtPaidExeedTwentyLakh As Double   ' tds rate changes 2019 percentage
         Dim IsNotFiledThreePreceeding As String = ""   ' tds rate changes 2019 non filing percentage
 
-        k = currentOrg
+        orgId = currentOrg
         Dim IsAddMessageNS As Boolean = False
         Dim IsAddMessage As Boolean = False
         Dim IsTDS_Liable As Boolean = False
-        Dim RemovedChlnV As Integer = 0               ' 01/04/2021 remove challan
-        Dim NewRegime As Integer = 0           'challan section 206 ---27eq --- 2021
+        Dim taxDeductible206C As Integer = 0               ' 01/04/2021 remove challan
+        Dim taxCollectible206C As Integer = 0           'challan section 206 ---27eq --- 2021
 
         Try
             pbr.Minimum = 0
@@ -57,10 +57,10 @@ Partial Public Class ClsDLTransaction
                 strQtr = "(10,11,12)"
             End If
             Dim sChln As String = "Select HET.challanid,cs.Serialnumber from headentrytaxdeposit2013 HET inner join ChallanSerial CS on HET.challanid = CS.ChallnID " & _
-                                            "where  HET.Orgid = '" & SqlLiteralText(k) & "' and HET.FinYear = " & CInt(sFinyear) & " and HET.FormCode = '" & SqlLiteralText(formcode1) & "' " & _
+                                            "where  HET.Orgid = '" & SqlLiteralText(orgId) & "' and HET.FinYear = " & CInt(sFinyear) & " and HET.FormCode = '" & SqlLiteralText(formcode1) & "' " & _
                                             "and HET.challanmonth in " & strQtr & ""
             Dim tbl As New DataTable
-            Dim scounter As String
+            Dim challanId As String
             tbl = getTable(sChln, True, False)
             ' Each saved row takes the next Reliefreturn after the current table maximum. If the
             ' maximum is 40, three rows get 41, 42 and 43.
@@ -156,26 +156,26 @@ Partial Public Class ClsDLTransaction
                     ' SurchargeCheck is 1 only when the surcharge amount is positive. The challan
                     ' option set here is replaced just below.
                     If dSurAmt > 0 Then
-                        sChallanDetails = "1"
-                        IsChlnAmtGrtr25 = 1
+                        option1Value = "1"
+                        surchargeCheck = 1
                     Else
-                        IsChlnAmtGrtr25 = 0
-                        sChallanDetails = "1"
+                        surchargeCheck = 0
+                        option1Value = "1"
                     End If
                     ' From 2013 the challan option comes from option1 only for the listed
                     ' sections. Every other row gets "", or "1" from 2026.
                     If CInt(sFinyear) >= 2013 Then
                         If sSecCode = "94I" Or sSecCode = "94J" Or sSecCode = "1008" Or sSecCode = "1009" Or sSecCode = "1011" Or sSecCode = "1012" Or sSecCode = "1026" Or sSecCode = "1027" Or sSecCode = "1028" Then
                             'Challan  3% rate, section 194-i, 194-i (a), 1008 (b),1009 ,1011, 1012, 1026, 1027, 1028 – TDS, Surcharge and all cess at 3%
-                            sChallanDetails = DTDeductee.Tables(0).Rows(i)("option1").ToString
+                            option1Value = DTDeductee.Tables(0).Rows(i)("option1").ToString
                         Else
-                            sChallanDetails = ""
+                            option1Value = ""
                         End If
-                        If CInt(sFinyear) >= 2026 And sChallanDetails = "" Then
-                            sChallanDetails = "1"
+                        If CInt(sFinyear) >= 2026 And option1Value = "" Then
+                            option1Value = "1"
                         End If
                     Else
-                        sChallanDetails = ""
+                        option1Value = ""
                     End If
                     'tds rate changes 2019 start
                     ' Rows of other sections store no 2019 amounts and no non-filing flag.
@@ -196,13 +196,13 @@ Partial Public Class ClsDLTransaction
                     End If
                     'tds rate changes 2019 end
                     ' 27eq changes
-                    NewRegime = 0
-                    RemovedChlnV = 0
+                    taxCollectible206C = 0
+                    taxDeductible206C = 0
                     If CInt(sFinyear) >= 2021 Then
 
                         If sFormCode = "27EQ" And sSecCode = "R" Then
-                            NewRegime = 1
-                            RemovedChlnV = 1
+                            taxCollectible206C = 1
+                            taxDeductible206C = 1
                         End If
                     End If
                     ' 27eq changes
@@ -234,21 +234,21 @@ Partial Public Class ClsDLTransaction
                         If sFormCode = "26Q" And sSecCode = "94J" And DTDeductee.Tables(0).Rows(i)("option1").ToString() = "" Then
                             If sTDSRate > 2 Then
                                 DTDeductee.Tables(0).Rows(i)("option1") = 4
-                                sChallanDetails = "4"
+                                option1Value = "4"
                             ElseIf sTDSRate <= 2 Then
                                 DTDeductee.Tables(0).Rows(i)("option1") = 3
-                                sChallanDetails = "3"
+                                option1Value = "3"
                             End If
                         End If
                     End If
 
 
                     ' A 27Q 4LC row with no option gets "3" when the rate is above 5%, else "1".
-                    If (sFormCode = "27Q") And (sSecCode = "4LC") And sChallanDetails = "" Then
+                    If (sFormCode = "27Q") And (sSecCode = "4LC") And option1Value = "" Then
                         If sTDSRate > 5 Then
-                            sChallanDetails = "3"
+                            option1Value = "3"
                         ElseIf sTDSRate <= 5 Then
-                            sChallanDetails = "1"
+                            option1Value = "1"
                         End If
                     End If
 
@@ -256,7 +256,7 @@ Partial Public Class ClsDLTransaction
                     ' Finds the challan id whose serial equals Val of column 0, so "007" matches
                     ' '7'. When no challan in the quarter matches, indexing (0) throws. The outer
                     ' Catch then returns False and nothing is saved.
-                    scounter = tbl.Select("Serialnumber='" & Val(DTDeductee.Tables(0).Rows(i)(0)) & "'")(0).ItemArray(0).ToString
+                    challanId = tbl.Select("Serialnumber='" & Val(DTDeductee.Tables(0).Rows(i)(0)) & "'")(0).ItemArray(0).ToString
                     intreliefvalue = intreliefvalue + 1
 
                     '**************challan serial no information saving logic***********************
@@ -268,21 +268,21 @@ Partial Public Class ClsDLTransaction
                                             "ECAmtUser,SHECAmtUser,TotalAmtUser,FormCode,TotalTaxDeductedorCollected,TotalTaxdeposited," & _
                                             "ReasonforNonDeduction,TotalValueofPurchase,Option1,CreatedBy,LastUpdatedBy,Reliefreturn," & _
                                             "CertificateNo,TDSDTAARate,Natureofremittance,UNIACKNO,CountryMade,DDQtr,AmtPaidExeedOneCrore,AmtPaidExeedTwentyLakh,IsNotFiledThreePreceeding,IsTotalAmountDeposited, IsNewRegime, IsGrossedUp) values "
-                        sAddStr(iCounter) += " ('" & SqlLiteralText(k) & "','" & SqlLiteralText(scounter) & "','" & sTranID & "','" & SqlLiteralText(sDeducteeID) & "','" & SqlLiteralText(sSecCode) & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted")), "dd-MMM-yyyy") & _
-                            "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateAmountPaid")), "dd-MMM-yyyy") & "'," & IsChlnAmtGrtr25 & "," & sTDSRate & "," & sSurChrg & "," & sECRate & "," & sSHECRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & dSurAmt & "," & _
+                        sAddStr(iCounter) += " ('" & SqlLiteralText(orgId) & "','" & SqlLiteralText(challanId) & "','" & sTranID & "','" & SqlLiteralText(sDeducteeID) & "','" & SqlLiteralText(sSecCode) & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted")), "dd-MMM-yyyy") & _
+                            "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateAmountPaid")), "dd-MMM-yyyy") & "'," & surchargeCheck & "," & sTDSRate & "," & sSurChrg & "," & sECRate & "," & sSHECRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & dSurAmt & "," & _
                             dECAmt & "," & dSHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",'" & SqlLiteralText(formcode1) & "'," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,'" & SqlLiteralText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction"))) & "' ," &
-                            sTCS & " ,'" & SqlLiteralText(sChallanDetails) & "','" & SqlLiteralText(currentuser) & "', '" & SqlLiteralText(currentuser) & "', " & intreliefvalue & ",'" & SqlLiteralText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo"))) & "','" & SqlLiteralText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("TDSDTAARate"))) & "','" & SqlLiteralText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("Natureofremittance"))) & "','" & SqlLiteralText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("UNIACKNO"))) & "','" & SqlLiteralText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("CountryMade"))) & "'," & CInt(quarter) & "," & AmtPaidExeedOneCrore & "," & AmtPaidExeedTwentyLakh & ",'" & SqlLiteralText(IsNotFiledThreePreceeding) & "', NULL, NULL, NULL)"
+                            sTCS & " ,'" & SqlLiteralText(option1Value) & "','" & SqlLiteralText(currentuser) & "', '" & SqlLiteralText(currentuser) & "', " & intreliefvalue & ",'" & SqlLiteralText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo"))) & "','" & SqlLiteralText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("TDSDTAARate"))) & "','" & SqlLiteralText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("Natureofremittance"))) & "','" & SqlLiteralText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("UNIACKNO"))) & "','" & SqlLiteralText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("CountryMade"))) & "'," & CInt(quarter) & "," & AmtPaidExeedOneCrore & "," & AmtPaidExeedTwentyLakh & ",'" & SqlLiteralText(IsNotFiledThreePreceeding) & "', NULL, NULL, NULL)"
 
                     Else
                         ' The resident flag is read from IsResident. When that read throws, it is
                         ' read from F17 instead, if that column exists.
                         If (sFormCode = "27EQ") Then
                             Try
-                                ProvidentFund = Convert.ToInt16(IIf(DTDeductee.Tables(0).Rows(i)("IsResident").ToString = "Yes", 1, 0))
+                                isResident = Convert.ToInt16(IIf(DTDeductee.Tables(0).Rows(i)("IsResident").ToString = "Yes", 1, 0))
                             Catch ex As Exception
                                 If (DTDeductee.Tables(0).Columns.Contains("F17") = True) Then
 
-                                    ProvidentFund = Convert.ToInt16(IIf(DTDeductee.Tables(0).Rows(i)("F17").ToString = "Yes", 1, 0))
+                                    isResident = Convert.ToInt16(IIf(DTDeductee.Tables(0).Rows(i)("F17").ToString = "Yes", 1, 0))
                                 End If
                             End Try
                             ' If IsTDSliable27EQ cannot be read, IsTDS_Liable keeps its earlier
@@ -301,18 +301,17 @@ Partial Public Class ClsDLTransaction
                                            "ECAmtUser,SHECAmtUser,TotalAmtUser,FormCode,TotalTaxDeductedorCollected,TotalTaxdeposited," & _
                                            "ReasonforNonDeduction,TotalValueofPurchase,Option1,CreatedBy,LastUpdatedBy,Reliefreturn," & _
                                            "CertificateNo,DDQtr,FlagType,AmtPaidExeedOneCrore, AmtPaidExeedTwentyLakh,IsNotFiledThreePreceeding,IsTDSliable27EQ,TaxCollectible206C, TaxDeductible206C, IsTotalAmountDeposited, IsNewRegime, IsGrossedUp) values "
-                        ' ProvidentFund is written to FlagType, NewRegime to TaxCollectible206C
-                        ' and RemovedChlnV to TaxDeductible206C.
-                        sAddStr(iCounter) += " ('" & SqlLiteralText(k) & "','" & SqlLiteralText(scounter) & "','" & sTranID & "','" & SqlLiteralText(sDeducteeID) & "','" & SqlLiteralText(sSecCode) & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted")), "dd-MMM-yyyy") & _
-                            "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateAmountPaid")), "dd-MMM-yyyy") & "'," & IsChlnAmtGrtr25 & "," & sTDSRate & "," & sSurChrg & "," & sECRate & "," & sSHECRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & dSurAmt & "," &
+                        ' The resident flag goes to FlagType.
+                        sAddStr(iCounter) += " ('" & SqlLiteralText(orgId) & "','" & SqlLiteralText(challanId) & "','" & sTranID & "','" & SqlLiteralText(sDeducteeID) & "','" & SqlLiteralText(sSecCode) & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted")), "dd-MMM-yyyy") & _
+                            "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateAmountPaid")), "dd-MMM-yyyy") & "'," & surchargeCheck & "," & sTDSRate & "," & sSurChrg & "," & sECRate & "," & sSHECRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & dSurAmt & "," &
                             dECAmt & "," & dSHECAmt & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",'" & SqlLiteralText(formcode1) & "'," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,'" & SqlLiteralText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction"))) & "' ," &
-                            sTCS & " ,'" & SqlLiteralText(sChallanDetails) & "','" & SqlLiteralText(currentuser) & "', '" & SqlLiteralText(currentuser) & "', " & intreliefvalue & ",'" & SqlLiteralText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo"))) & "' ," & CInt(quarter) & "," & ProvidentFund & "," & AmtPaidExeedOneCrore & "," & AmtPaidExeedTwentyLakh & ",'" & SqlLiteralText(IsNotFiledThreePreceeding) & "', " & If(IsTDS_Liable, 1, 0) & ", " & NewRegime & ", " & RemovedChlnV & ", NULL, NULL, NULL)"
+                            sTCS & " ,'" & SqlLiteralText(option1Value) & "','" & SqlLiteralText(currentuser) & "', '" & SqlLiteralText(currentuser) & "', " & intreliefvalue & ",'" & SqlLiteralText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo"))) & "' ," & CInt(quarter) & "," & isResident & "," & AmtPaidExeedOneCrore & "," & AmtPaidExeedTwentyLakh & ",'" & SqlLiteralText(IsNotFiledThreePreceeding) & "', " & If(IsTDS_Liable, 1, 0) & ", " & taxCollectible206C & ", " & taxDeductible206C & ", NULL, NULL, NULL)"
 
                     End If
                     ' The link row uses the same sTranID and the same iCounter slot as its
                     ' transaction insert, so the two arrays stay aligned.
                     sAddStrChallan(iCounter) = "Insert into ChallanTranSerial (ChallanID,ChallanSerial,TransactionID) values"
-                    sAddStrChallan(iCounter) += "('" & SqlLiteralText(scounter) & "'," & CInt(Val(DTDeductee.Tables(0).Rows(i)(0))) & ",'" & sTranID & "')"
+                    sAddStrChallan(iCounter) += "('" & SqlLiteralText(challanId) & "'," & CInt(Val(DTDeductee.Tables(0).Rows(i)(0))) & ",'" & sTranID & "')"
                     iCounter = iCounter + 1
                     ' The list is kept as quoted ids, each followed by a comma, for example 'a','b',.
                     ImportedTransactionIds += "'" & sTranID & "',"
