@@ -25,10 +25,9 @@ Partial Public Class ClsDLTransaction
         Dim SurchargeChek As Integer
         Dim IsNotFiledThreePreceeding As String = ""
 
-        Dim is1present As String
+        Dim option1Value As String
         OrgId = currentOrg
 
-        Dim blnNot1 As Boolean = False
         Dim blnNot2 As Boolean = False
         Dim IsResident As Integer
         Dim IsTDSliable27EQ As Boolean = False
@@ -146,24 +145,24 @@ Partial Public Class ClsDLTransaction
                     TransactionId = Guid.NewGuid().ToString
 
                     If SurchargeAmtUser > 0 Then
-                        is1present = "1"
+                        option1Value = "1"
                         SurchargeChek = 1
                     Else
                         SurchargeChek = 0
-                        is1present = "1"
+                        option1Value = "1"
                     End If
 
                     If CInt(sFinyear) >= 2013 Then
                         If SectionCode = "94I" Or SectionCode = "94J" Or SectionCode = "1008" Or SectionCode = "1009" Or SectionCode = "1011" Or SectionCode = "1012" Or SectionCode = "1026" Or SectionCode = "1027" Or SectionCode = "1028" Then
-                            is1present = DTDeductee.Tables(0).Rows(i)("option1").ToString
+                            option1Value = DTDeductee.Tables(0).Rows(i)("option1").ToString
                         Else
-                            is1present = ""
+                            option1Value = ""
                         End If
-                        If CInt(sFinyear) >= 2026 And is1present = "" Then
-                            is1present = "1"
+                        If CInt(sFinyear) >= 2026 And option1Value = "" Then
+                            option1Value = "1"
                         End If
                     Else
-                        is1present = ""
+                        option1Value = ""
                     End If
 
                     ' Rows of other sections store no 2019 amounts and no non-filing flag.
@@ -225,18 +224,18 @@ Partial Public Class ClsDLTransaction
                         If FormCode = "26Q" And SectionCode = "94J" And DTDeductee.Tables(0).Rows(i)("option1").ToString = "" Then
                             If TDSRateuserNew > 2 Then
                                 DTDeductee.Tables(0).Rows(i)("option1") = 4
-                                is1present = "4"
+                                option1Value = "4"
                             ElseIf TDSRateuserNew <= 2 Then
                                 DTDeductee.Tables(0).Rows(i)("option1") = 3
-                                is1present = "3"
+                                option1Value = "3"
                             End If
                         End If
                     End If
-                    If FormCode = "27Q" And SectionCode = "4LC" And is1present = "" Then
+                    If FormCode = "27Q" And SectionCode = "4LC" And option1Value = "" Then
                         If TDSRateuserNew > 5 Then
-                            is1present = "3"
+                            option1Value = "3"
                         ElseIf TDSRateuserNew <= 5 Then
-                            is1present = "1"
+                            option1Value = "1"
                         End If
                     End If
                     Dim ChallanidNew As String = dtChallanId.Select("Serialnumber='" & Val(DTDeductee.Tables(0).Rows(i)(0)) & "'")(0).ItemArray(0).ToString
@@ -245,7 +244,7 @@ Partial Public Class ClsDLTransaction
                     If FormCode = "27Q" Then
                         sql(sqlcount) = "Insert into DeducteeTransactions2013 (OrgID, challanid, Transactionid, DeducteeId, " & _
                      "SectionCode,Finyear,PaymentAmount,DateTaxDeducted,DateAmountPaid,SurchargeCheck,TDSRateUser,SurchargeRateUser,ECRateUser,SHECRateUser,TDSAmtUser,SurchargeAmtUser,ECAmtUser,SHECAmtUser,TotalAmtUser,FormCode,TotalTaxDeductedorCollected,TotalTaxdeposited,ReasonforNonDeduction,TotalValueofPurchase,Option1,CreatedBy,LastUpdatedBy,Reliefreturn,CertificateNo,TDSDTAARate,Natureofremittance,UNIACKNO,CountryMade,DDQtr,AmtPaidExeedOneCrore,AmtPaidExeedTwentyLakh,IsNotFiledThreePreceeding,IsTotalAmountDeposited, IsNewRegime, IsGrossedUp) values "
-                        sql(sqlcount) = ClsDLDataManager.NewCommand(sql(sqlcount) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeChek & "," & TDSRateuserNew & "," & surchargerateusernew & "," & ECRateUserNew & "," & SHECRateUserNew & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmtUser & "," & ECAmtUser & "," & SHECAmtUser & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & TotalValueofPurchase & " ,@p9,@p10, @p10, " & Transseril & ",@p11,@p12,@p13,@p14,@p15," & CInt(quarter) & "," & AmtPaidExeedOneCrore & "," & AmtPaidExeedTwentyLakh & ",@p16, @p17, @p18, @p19 )", OrgId, ChallanidNew, TransactionId, DeducteeId, SectionCode, Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted")), "dd-MMM-yyyy"), Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateAmountPaid")), "dd-MMM-yyyy"), formcode1, Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), is1present, currentuser, Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("TDSDTAARate")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("Natureofremittance")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("UNIACKNO")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("CountryMade")), IsNotFiledThreePreceeding, Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsTotalAmountDeposited")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNewRegime")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsGrossedUp")))
+                        sql(sqlcount) = ClsDLDataManager.NewCommand(sql(sqlcount) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeChek & "," & TDSRateuserNew & "," & surchargerateusernew & "," & ECRateUserNew & "," & SHECRateUserNew & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmtUser & "," & ECAmtUser & "," & SHECAmtUser & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & TotalValueofPurchase & " ,@p9,@p10, @p10, " & Transseril & ",@p11,@p12,@p13,@p14,@p15," & CInt(quarter) & "," & AmtPaidExeedOneCrore & "," & AmtPaidExeedTwentyLakh & ",@p16, @p17, @p18, @p19 )", OrgId, ChallanidNew, TransactionId, DeducteeId, SectionCode, Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted")), "dd-MMM-yyyy"), Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateAmountPaid")), "dd-MMM-yyyy"), formcode1, Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), option1Value, currentuser, Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("TDSDTAARate")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("Natureofremittance")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("UNIACKNO")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("CountryMade")), IsNotFiledThreePreceeding, Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsTotalAmountDeposited")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNewRegime")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsGrossedUp")))
                     Else
 
 
@@ -269,13 +268,13 @@ Partial Public Class ClsDLTransaction
                         If CInt(sFinyear) >= 2026 And (FormCode = "27EQ" Or FormCode = "27Q") Then
                             sql(sqlcount) = "Insert into DeducteeTransactions2013 (OrgID, challanid, Transactionid, DeducteeId, " & _
                          "SectionCode,Finyear,PaymentAmount,DateTaxDeducted,DateAmountPaid,SurchargeCheck,TDSRateUser,SurchargeRateUser,ECRateUser,SHECRateUser,TDSAmtUser,SurchargeAmtUser,ECAmtUser,SHECAmtUser,TotalAmtUser,FormCode,TotalTaxDeductedorCollected,TotalTaxdeposited,ReasonforNonDeduction,TotalValueofPurchase,Option1,CreatedBy,LastUpdatedBy,Reliefreturn,CertificateNo,DDQtr,FlagType,AmtPaidExeedOneCrore, AmtPaidExeedTwentyLakh,IsNotFiledThreePreceeding,IsTDSliable27EQ,TaxCollectible206C, TaxDeductible206C,IsTotalAmountDeposited, IsNewRegime, IsGrossedUp) values "
-                            sql(sqlcount) = ClsDLDataManager.NewCommand(sql(sqlcount) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeChek & "," & TDSRateuserNew & "," & surchargerateusernew & "," & ECRateUserNew & "," & SHECRateUserNew & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmtUser & "," & ECAmtUser & "," & SHECAmtUser & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & TotalValueofPurchase & " ,@p9,@p10, @p10, " & Transseril & ",@p11 ," & CInt(quarter) & "," & IsResident & "," & AmtPaidExeedOneCrore & "," & AmtPaidExeedTwentyLakh & ",@p12, " & Convert.ToInt32(IsTDSliable27EQ) & ", " & taxDeductible206C & ", " & taxcollectible206C & ", @p13, @p14, @p15 )", OrgId, ChallanidNew, TransactionId, DeducteeId, SectionCode, Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted")), "dd-MMM-yyyy"), Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateAmountPaid")), "dd-MMM-yyyy"), formcode1, Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), is1present, currentuser, Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), IsNotFiledThreePreceeding, Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsTotalAmountDeposited")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNewRegime")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsGrossedUp")))
+                            sql(sqlcount) = ClsDLDataManager.NewCommand(sql(sqlcount) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeChek & "," & TDSRateuserNew & "," & surchargerateusernew & "," & ECRateUserNew & "," & SHECRateUserNew & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmtUser & "," & ECAmtUser & "," & SHECAmtUser & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & TotalValueofPurchase & " ,@p9,@p10, @p10, " & Transseril & ",@p11 ," & CInt(quarter) & "," & IsResident & "," & AmtPaidExeedOneCrore & "," & AmtPaidExeedTwentyLakh & ",@p12, " & Convert.ToInt32(IsTDSliable27EQ) & ", " & taxDeductible206C & ", " & taxcollectible206C & ", @p13, @p14, @p15 )", OrgId, ChallanidNew, TransactionId, DeducteeId, SectionCode, Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted")), "dd-MMM-yyyy"), Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateAmountPaid")), "dd-MMM-yyyy"), formcode1, Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), option1Value, currentuser, Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), IsNotFiledThreePreceeding, Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsTotalAmountDeposited")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsNewRegime")), Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsGrossedUp")))
 
                         Else
 
                             sql(sqlcount) = "Insert into DeducteeTransactions2013 (OrgID, challanid, Transactionid, DeducteeId, " & _
                             "SectionCode,Finyear,PaymentAmount,DateTaxDeducted,DateAmountPaid,SurchargeCheck,TDSRateUser,SurchargeRateUser,ECRateUser,SHECRateUser,TDSAmtUser,SurchargeAmtUser,ECAmtUser,SHECAmtUser,TotalAmtUser,FormCode,TotalTaxDeductedorCollected,TotalTaxdeposited,ReasonforNonDeduction,TotalValueofPurchase,Option1,CreatedBy,LastUpdatedBy,Reliefreturn,CertificateNo,DDQtr,FlagType,AmtPaidExeedOneCrore, AmtPaidExeedTwentyLakh,IsNotFiledThreePreceeding,IsTDSliable27EQ,TaxCollectible206C, TaxDeductible206C,IsTotalAmountDeposited) values "
-                            sql(sqlcount) = ClsDLDataManager.NewCommand(sql(sqlcount) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeChek & "," & TDSRateuserNew & "," & surchargerateusernew & "," & ECRateUserNew & "," & SHECRateUserNew & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmtUser & "," & ECAmtUser & "," & SHECAmtUser & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & TotalValueofPurchase & " ,@p9,@p10, @p10, " & Transseril & ",@p11 ," & CInt(quarter) & "," & IsResident & "," & AmtPaidExeedOneCrore & "," & AmtPaidExeedTwentyLakh & ",@p12, " & Convert.ToInt32(IsTDSliable27EQ) & ", " & taxDeductible206C & ", " & taxcollectible206C & ", @p13 )", OrgId, ChallanidNew, TransactionId, DeducteeId, SectionCode, Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted")), "dd-MMM-yyyy"), Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateAmountPaid")), "dd-MMM-yyyy"), formcode1, Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), is1present, currentuser, Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), IsNotFiledThreePreceeding, Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsTotalAmountDeposited")))
+                            sql(sqlcount) = ClsDLDataManager.NewCommand(sql(sqlcount) & " (@p0,@p1,@p2,@p3,@p4," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",@p5,@p6," & SurchargeChek & "," & TDSRateuserNew & "," & surchargerateusernew & "," & ECRateUserNew & "," & SHECRateUserNew & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmtUser & "," & ECAmtUser & "," & SHECAmtUser & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",@p7," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,@p8 ," & TotalValueofPurchase & " ,@p9,@p10, @p10, " & Transseril & ",@p11 ," & CInt(quarter) & "," & IsResident & "," & AmtPaidExeedOneCrore & "," & AmtPaidExeedTwentyLakh & ",@p12, " & Convert.ToInt32(IsTDSliable27EQ) & ", " & taxDeductible206C & ", " & taxcollectible206C & ", @p13 )", OrgId, ChallanidNew, TransactionId, DeducteeId, SectionCode, Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted")), "dd-MMM-yyyy"), Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateAmountPaid")), "dd-MMM-yyyy"), formcode1, Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction")), option1Value, currentuser, Convert.ToString(DTDeductee.Tables(0).Rows(i)("CertificateNo")), IsNotFiledThreePreceeding, Convert.ToString(DTDeductee.Tables(0).Rows(i)("IsTotalAmountDeposited")))
 
                         End If
                     End If
