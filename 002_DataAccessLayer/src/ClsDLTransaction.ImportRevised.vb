@@ -9,9 +9,9 @@ Partial Public Class ClsDLTransaction
         Dim result As Boolean = False
         Dim i As Integer
         Dim strQuery(DTDeductee.Tables(0).Rows.Count) As String
-        Dim strReturnQuery(DTDeductee.Tables(0).Rows.Count) As String
+        Dim serialQueries(DTDeductee.Tables(0).Rows.Count) As String
         Dim cntInsAr As Integer = 0
-        Dim iOrgID, sDeducteeID, sTransactionID, sReasonDiv As String
+        Dim iOrgID, sDeducteeID, sTransactionID, option1Value As String
 
 
         Dim sSection As String
@@ -147,13 +147,13 @@ skp:
 
 
                 If objsur > 0 Then
-                    sReasonDiv = "1"
+                    option1Value = "1"
                     SurCheck = 1
                 Else
                     SurCheck = 0
-                    sReasonDiv = "1"
+                    option1Value = "1"
                 End If
-                sReasonDiv = ""
+                option1Value = ""
 
                 If Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) = 0 Then
                     TDSRate = 0
@@ -180,16 +180,16 @@ skp:
                 largetransactionreliefid = largetransactionreliefid + 1
                 If sForm = "27Q" Then
                     strQuery(cntInsAr) = "Insert into DeducteeTransactionsRevised (OrgID, challanid, Transactionid, DeducteeId, SectionCode,Finyear,PaymentAmount,DateTaxDeducted,DateAmountPaid,SurchargeCheck,TDSRateUser,SurchargeRateUser,ECRateUser,SHECRateUser,TDSAmtUser,SurchargeAmtUser,ECAmtUser,SHECAmtUser,TotalAmtUser,FormCode,AmtTaxDeductedPresRate,TotalTaxDeductedorCollected,TotalTaxdeposited,ReasonforNonDeduction,TotalValueofPurchase,Option1,CreatedBy,LastUpdatedBy,Reliefreturn,TDSAmtuserLessPres,SurAmtuserLessPres,EcessAmtUserLessPres,SHECAmtUserLessPres,TDSRateUserLessPres,SurRateUserLessPres,EcessRateUserLessPres,SHECRateUserLessPres,DDQtr,RecordFlag,DDTypeT,DDNameT,PanNoRv,TorgRate,DD_FVU_CH_Sequenceno) values "
-                    strQuery(cntInsAr) &= " ('" & iOrgID & "','" & strChallanID & "','" & sTransactionID & "','" & EscapeSqlLiteral(sDeducteeID) & "','" & EscapeSqlLiteral(sSection) & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateTaxDeducted")), "dd-MMM-yyyy") & "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateAmountPaid")), "dd-MMM-yyyy") & "'," & SurCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser")) & "," & objsur & "," & objedu & "," & objshe & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalAmtUser")) & ",'" & formcode1 & "'," & Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & " ,'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ReasonforNonDeduction"))) & "' ," & dblPurchaseValue & " ,'" & sReasonDiv & "','" & currentuser & "', '" & currentuser & "', " & largetransactionreliefid & ",0,0,0,0,0,0,0,0," & CInt(quarter) & ",'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("RecordFlag"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDTypeT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDNameT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("PanNoRv"))) & "'," & TDSRate & ", " & Val(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ChallanSerial"))) & " )"
+                    strQuery(cntInsAr) &= " ('" & iOrgID & "','" & strChallanID & "','" & sTransactionID & "','" & EscapeSqlLiteral(sDeducteeID) & "','" & EscapeSqlLiteral(sSection) & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateTaxDeducted")), "dd-MMM-yyyy") & "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateAmountPaid")), "dd-MMM-yyyy") & "'," & SurCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser")) & "," & objsur & "," & objedu & "," & objshe & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalAmtUser")) & ",'" & formcode1 & "'," & Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & " ,'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ReasonforNonDeduction"))) & "' ," & dblPurchaseValue & " ,'" & option1Value & "','" & currentuser & "', '" & currentuser & "', " & largetransactionreliefid & ",0,0,0,0,0,0,0,0," & CInt(quarter) & ",'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("RecordFlag"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDTypeT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDNameT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("PanNoRv"))) & "'," & TDSRate & ", " & Val(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ChallanSerial"))) & " )"
 
                 Else
                     strQuery(cntInsAr) = "Insert into DeducteeTransactionsRevised (OrgID, challanid, Transactionid, DeducteeId, SectionCode,Finyear,PaymentAmount,DateTaxDeducted,DateAmountPaid,SurchargeCheck,TDSRateUser,SurchargeRateUser,ECRateUser,SHECRateUser,TDSAmtUser,SurchargeAmtUser,ECAmtUser,SHECAmtUser,TotalAmtUser,FormCode,TotalTaxDeductedorCollected,TotalTaxdeposited,ReasonforNonDeduction,TotalValueofPurchase,Option1,CreatedBy,LastUpdatedBy,Reliefreturn,TDSAmtuserLessPres,SurAmtuserLessPres,EcessAmtUserLessPres,SHECAmtUserLessPres,TDSRateUserLessPres,SurRateUserLessPres,EcessRateUserLessPres,SHECRateUserLessPres,DDQtr,RecordFlag,DDTypeT,DDNameT,PanNoRv,TorgRate,DD_FVU_CH_Sequenceno) values "
-                    strQuery(cntInsAr) &= " ('" & iOrgID & "','" & strChallanID & "','" & sTransactionID & "','" & EscapeSqlLiteral(sDeducteeID) & "','" & EscapeSqlLiteral(sSection) & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateTaxDeducted")), "dd-MMM-yyyy") & "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateAmountPaid")), "dd-MMM-yyyy") & "'," & SurCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser")) & "," & objsur & "," & objedu & "," & objshe & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalAmtUser")) & ",'" & formcode1 & "'," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & " ,'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ReasonforNonDeduction"))) & "' ," & dblPurchaseValue & " ,'" & sReasonDiv & "','" & currentuser & "', '" & currentuser & "', " & largetransactionreliefid & ",0,0,0,0,0,0,0,0," & CInt(quarter) & ",'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("RecordFlag"))) & "' ,'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDTypeT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDNameT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("PanNoRv"))) & "'," & TDSRate & " ," & Val(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ChallanSerial"))) & ")"
+                    strQuery(cntInsAr) &= " ('" & iOrgID & "','" & strChallanID & "','" & sTransactionID & "','" & EscapeSqlLiteral(sDeducteeID) & "','" & EscapeSqlLiteral(sSection) & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateTaxDeducted")), "dd-MMM-yyyy") & "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateAmountPaid")), "dd-MMM-yyyy") & "'," & SurCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser")) & "," & objsur & "," & objedu & "," & objshe & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalAmtUser")) & ",'" & formcode1 & "'," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & " ,'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ReasonforNonDeduction"))) & "' ," & dblPurchaseValue & " ,'" & option1Value & "','" & currentuser & "', '" & currentuser & "', " & largetransactionreliefid & ",0,0,0,0,0,0,0,0," & CInt(quarter) & ",'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("RecordFlag"))) & "' ,'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDTypeT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDNameT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("PanNoRv"))) & "'," & TDSRate & " ," & Val(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ChallanSerial"))) & ")"
 
 
                 End If
-                strReturnQuery(cntInsAr) = "Insert into ChallanTranSerialRevised (ChallanID,ChallanSerial,TransactionID) values"
-                strReturnQuery(cntInsAr) &= "('" & strChallanID & "'," & CInt(Val(DTDeductee.Tables(0).Rows(i).Item(0))) & ",'" & sTransactionID & "')"
+                serialQueries(cntInsAr) = "Insert into ChallanTranSerialRevised (ChallanID,ChallanSerial,TransactionID) values"
+                serialQueries(cntInsAr) &= "('" & strChallanID & "'," & CInt(Val(DTDeductee.Tables(0).Rows(i).Item(0))) & ",'" & sTransactionID & "')"
                 cntInsAr = cntInsAr + 1
 
                 Dim sSql As String = String.Empty
@@ -238,13 +238,13 @@ xx:
             clsloggerDAL.Clslogger.LogInfo("End point  " & Now())
             clsloggerDAL.Clslogger.LogInfo("Saving Strart point  " & Now())
             ' The rows and their ChallanTranSerialRevised links are saved in one transaction.
-            If ClsDLDataManager.executeTransaction(strQuery, strReturnQuery) Then
+            If ClsDLDataManager.executeTransaction(strQuery, serialQueries) Then
                 clsloggerDAL.Clslogger.LogInfo("Saving End point  " & Now())
                 Dim tbchallan As New DataTable
                 Dim tbtran As New DataTable
                 'Update Sequence Numbers here
                 Dim strchallan As String = " Select Distinct ChallanId from DeducteeTransactionsRevised where Orgid='" & iOrgID.ToString & "' and Finyear = " & CInt(sFinyear) & " and formcode = '" & formcode1 & "' and RecordFlag='A' "
-                strchallan &= " and DDQtr=" & CInt(quarter) & " " 'Added quarter condition
+                strchallan &= " and DDQtr=" & CInt(quarter) & " "
                 tbchallan = ClsDLDataManager.getTable(strchallan, True, False)
                 If tbchallan.Rows.Count > 0 Then
                     Dim ArrayListposting As New ArrayList
