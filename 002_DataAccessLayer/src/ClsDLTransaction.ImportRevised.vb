@@ -11,7 +11,7 @@ Partial Public Class ClsDLTransaction
         Dim strQuery(DTDeductee.Tables(0).Rows.Count) As String
         Dim serialQueries(DTDeductee.Tables(0).Rows.Count) As String
         Dim cntInsAr As Integer = 0
-        Dim iOrgID, sDeducteeID, sTransactionID, option1Value As String
+        Dim orgId, sDeducteeID, sTransactionID, option1Value As String
 
 
         Dim sSection As String
@@ -30,7 +30,7 @@ Partial Public Class ClsDLTransaction
         Dim sForm As String
         Dim blnMatchFound As Boolean = False
 
-        iOrgID = currentOrg
+        orgId = currentOrg
 
         Dim blnShifted As Boolean = False
         Dim blnShiftedSur As Boolean = False
@@ -52,7 +52,7 @@ Partial Public Class ClsDLTransaction
                 qtrcurrent = "(10,11,12)"
             End If
 
-            Dim strPHESerial As String = "Select HET.challanid,cs.Serialnumber from headentrytaxdepositRevised HET inner join ChallanSerialRevised CS on HET.challanid = CS.ChallnID where  HET.Orgid = '" & iOrgID & "' and HET.FinYear = " & sFinyear & " and HET.FormCode = '" & formcode1 & "' and HET.challanmonth in " & qtrcurrent & ""
+            Dim strPHESerial As String = "Select HET.challanid,cs.Serialnumber from headentrytaxdepositRevised HET inner join ChallanSerialRevised CS on HET.challanid = CS.ChallnID where  HET.Orgid = '" & orgId & "' and HET.FinYear = " & sFinyear & " and HET.FormCode = '" & formcode1 & "' and HET.challanmonth in " & qtrcurrent & ""
             Dim tbSerialDetails As New DataTable
             tbSerialDetails = ClsDLDataManager.getTable(strPHESerial, True, False)
             Dim largetransactionreliefid As Integer
@@ -180,11 +180,11 @@ skp:
                 largetransactionreliefid = largetransactionreliefid + 1
                 If sForm = "27Q" Then
                     strQuery(cntInsAr) = "Insert into DeducteeTransactionsRevised (OrgID, challanid, Transactionid, DeducteeId, SectionCode,Finyear,PaymentAmount,DateTaxDeducted,DateAmountPaid,SurchargeCheck,TDSRateUser,SurchargeRateUser,ECRateUser,SHECRateUser,TDSAmtUser,SurchargeAmtUser,ECAmtUser,SHECAmtUser,TotalAmtUser,FormCode,AmtTaxDeductedPresRate,TotalTaxDeductedorCollected,TotalTaxdeposited,ReasonforNonDeduction,TotalValueofPurchase,Option1,CreatedBy,LastUpdatedBy,Reliefreturn,TDSAmtuserLessPres,SurAmtuserLessPres,EcessAmtUserLessPres,SHECAmtUserLessPres,TDSRateUserLessPres,SurRateUserLessPres,EcessRateUserLessPres,SHECRateUserLessPres,DDQtr,RecordFlag,DDTypeT,DDNameT,PanNoRv,TorgRate,DD_FVU_CH_Sequenceno) values "
-                    strQuery(cntInsAr) &= " ('" & iOrgID & "','" & strChallanID & "','" & sTransactionID & "','" & EscapeSqlLiteral(sDeducteeID) & "','" & EscapeSqlLiteral(sSection) & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateTaxDeducted")), "dd-MMM-yyyy") & "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateAmountPaid")), "dd-MMM-yyyy") & "'," & SurCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser")) & "," & objsur & "," & objedu & "," & objshe & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalAmtUser")) & ",'" & formcode1 & "'," & Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & " ,'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ReasonforNonDeduction"))) & "' ," & dblPurchaseValue & " ,'" & option1Value & "','" & currentuser & "', '" & currentuser & "', " & largetransactionreliefid & ",0,0,0,0,0,0,0,0," & CInt(quarter) & ",'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("RecordFlag"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDTypeT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDNameT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("PanNoRv"))) & "'," & TDSRate & ", " & Val(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ChallanSerial"))) & " )"
+                    strQuery(cntInsAr) &= " ('" & orgId & "','" & strChallanID & "','" & sTransactionID & "','" & EscapeSqlLiteral(sDeducteeID) & "','" & EscapeSqlLiteral(sSection) & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateTaxDeducted")), "dd-MMM-yyyy") & "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateAmountPaid")), "dd-MMM-yyyy") & "'," & SurCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser")) & "," & objsur & "," & objedu & "," & objshe & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalAmtUser")) & ",'" & formcode1 & "'," & Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & " ,'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ReasonforNonDeduction"))) & "' ," & dblPurchaseValue & " ,'" & option1Value & "','" & currentuser & "', '" & currentuser & "', " & largetransactionreliefid & ",0,0,0,0,0,0,0,0," & CInt(quarter) & ",'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("RecordFlag"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDTypeT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDNameT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("PanNoRv"))) & "'," & TDSRate & ", " & Val(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ChallanSerial"))) & " )"
 
                 Else
                     strQuery(cntInsAr) = "Insert into DeducteeTransactionsRevised (OrgID, challanid, Transactionid, DeducteeId, SectionCode,Finyear,PaymentAmount,DateTaxDeducted,DateAmountPaid,SurchargeCheck,TDSRateUser,SurchargeRateUser,ECRateUser,SHECRateUser,TDSAmtUser,SurchargeAmtUser,ECAmtUser,SHECAmtUser,TotalAmtUser,FormCode,TotalTaxDeductedorCollected,TotalTaxdeposited,ReasonforNonDeduction,TotalValueofPurchase,Option1,CreatedBy,LastUpdatedBy,Reliefreturn,TDSAmtuserLessPres,SurAmtuserLessPres,EcessAmtUserLessPres,SHECAmtUserLessPres,TDSRateUserLessPres,SurRateUserLessPres,EcessRateUserLessPres,SHECRateUserLessPres,DDQtr,RecordFlag,DDTypeT,DDNameT,PanNoRv,TorgRate,DD_FVU_CH_Sequenceno) values "
-                    strQuery(cntInsAr) &= " ('" & iOrgID & "','" & strChallanID & "','" & sTransactionID & "','" & EscapeSqlLiteral(sDeducteeID) & "','" & EscapeSqlLiteral(sSection) & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateTaxDeducted")), "dd-MMM-yyyy") & "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateAmountPaid")), "dd-MMM-yyyy") & "'," & SurCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser")) & "," & objsur & "," & objedu & "," & objshe & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalAmtUser")) & ",'" & formcode1 & "'," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & " ,'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ReasonforNonDeduction"))) & "' ," & dblPurchaseValue & " ,'" & option1Value & "','" & currentuser & "', '" & currentuser & "', " & largetransactionreliefid & ",0,0,0,0,0,0,0,0," & CInt(quarter) & ",'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("RecordFlag"))) & "' ,'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDTypeT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDNameT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("PanNoRv"))) & "'," & TDSRate & " ," & Val(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ChallanSerial"))) & ")"
+                    strQuery(cntInsAr) &= " ('" & orgId & "','" & strChallanID & "','" & sTransactionID & "','" & EscapeSqlLiteral(sDeducteeID) & "','" & EscapeSqlLiteral(sSection) & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateTaxDeducted")), "dd-MMM-yyyy") & "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateAmountPaid")), "dd-MMM-yyyy") & "'," & SurCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser")) & "," & objsur & "," & objedu & "," & objshe & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalAmtUser")) & ",'" & formcode1 & "'," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & " ,'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ReasonforNonDeduction"))) & "' ," & dblPurchaseValue & " ,'" & option1Value & "','" & currentuser & "', '" & currentuser & "', " & largetransactionreliefid & ",0,0,0,0,0,0,0,0," & CInt(quarter) & ",'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("RecordFlag"))) & "' ,'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDTypeT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDNameT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("PanNoRv"))) & "'," & TDSRate & " ," & Val(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ChallanSerial"))) & ")"
 
 
                 End If
@@ -196,7 +196,7 @@ skp:
 
 
 
-                sSql = "Select Count(*) from DeducteeMasterRevised where orgid='" & iOrgID & "' "
+                sSql = "Select Count(*) from DeducteeMasterRevised where orgid='" & orgId & "' "
                 sSql &= " and DeducteeID='" & EscapeSqlLiteral(sDeducteeID.ToString) & "' and Quarter=" & CInt(quarter) & " "
 
                 Dim iCount As Integer = Val(ClsDLDataManager.GetScalarValue(sSql))
@@ -209,14 +209,14 @@ skp:
                     sSql &= " DateofBirth,Gender,FatherName,EmailId,Designation,Occupation,Recpttype,CreatedBy,CreatedOn,"
                     sSql &= " LastUpdatedBy,LastUpdatedOn,RecState,DeducteeType,RecordFlag,Quarter) "
 
-                    sSql &= " Select '" & iOrgID & "' as Orgid,DeducteeId,DeducteeCode,LastName,FirstName,MiddleName,"
+                    sSql &= " Select '" & orgId & "' as Orgid,DeducteeId,DeducteeCode,LastName,FirstName,MiddleName,"
                     sSql &= " FlatNo,Premises,Road,Area,City,State,PinCode,Pan,DateofJoining,RetirementDate,"
                     sSql &= " DateofBirth,Gender,FatherName,EmailId,Designation,Occupation,Recpttype,"
                     sSql &= " '" & currentuser.ToString & "' as CreatedBy , '01/01/1900' as CreatedOn,"
                     sSql &= " '" & currentuser.ToString & "' as LastUpdatedBy , '01/01/1900' as LastUpdatedOn,"
                     sSql &= " RecState,DeducteeType,'O' as RecordFlag ," & CInt(quarter) & " as Quarter "
 
-                    sSql &= " from DeducteeMaster where orgid='" & iOrgID & "' "
+                    sSql &= " from DeducteeMaster where orgid='" & orgId & "' "
                     sSql &= " and DeducteeID='" & EscapeSqlLiteral(sDeducteeID.ToString) & "' "
 
                     Try
@@ -243,7 +243,7 @@ xx:
                 Dim tbchallan As New DataTable
                 Dim tbtran As New DataTable
                 'Update Sequence Numbers here
-                Dim strchallan As String = " Select Distinct ChallanId from DeducteeTransactionsRevised where Orgid='" & iOrgID.ToString & "' and Finyear = " & CInt(sFinyear) & " and formcode = '" & formcode1 & "' and RecordFlag='A' "
+                Dim strchallan As String = " Select Distinct ChallanId from DeducteeTransactionsRevised where Orgid='" & orgId & "' and Finyear = " & CInt(sFinyear) & " and formcode = '" & formcode1 & "' and RecordFlag='A' "
                 strchallan &= " and DDQtr=" & CInt(quarter) & " "
                 tbchallan = ClsDLDataManager.getTable(strchallan, True, False)
                 If tbchallan.Rows.Count > 0 Then
@@ -253,14 +253,14 @@ xx:
                     Dim seq As Integer = 0
                     For IntI1 = 0 To tbchallan.Rows.Count - 1
                         seq = 0
-                        seq = CInt(ClsDLDataManager.GetScalarValue("Select ISNULL(MAX(DD_FVU_dd_sequenceno),0) from DeducteeTransactionsRevised where  RecordFlag <> 'A' And Orgid='" & iOrgID & "' and Challanid='" & tbchallan.Rows(IntI1).Item(0).ToString & "' "))
-                        Dim strTrantable As String = "Select * from DeducteeTransactionsRevised where orgid='" & iOrgID & "' and finyear=" & sFinyear & " and Challanid='" & tbchallan.Rows(IntI1).Item(0).ToString & "' and formcode='" & formcode1 & "' and RecordFlag='A' "
+                        seq = CInt(ClsDLDataManager.GetScalarValue("Select ISNULL(MAX(DD_FVU_dd_sequenceno),0) from DeducteeTransactionsRevised where  RecordFlag <> 'A' And Orgid='" & orgId & "' and Challanid='" & tbchallan.Rows(IntI1).Item(0).ToString & "' "))
+                        Dim strTrantable As String = "Select * from DeducteeTransactionsRevised where orgid='" & orgId & "' and finyear=" & sFinyear & " and Challanid='" & tbchallan.Rows(IntI1).Item(0).ToString & "' and formcode='" & formcode1 & "' and RecordFlag='A' "
                         tbtran = ClsDLDataManager.getTable(strTrantable, True, False)
                         If tbtran.Rows.Count > 0 Then
                             For IntI2 = 0 To tbtran.Rows.Count - 1
                                 seq = seq + 1
                                 StrUpdate = "Update DeducteeTransactionsRevised Set DD_FVU_dd_sequenceno = " & seq & " "
-                                StrUpdate &= " where Orgid='" & iOrgID.ToString & "' and Challanid='" & tbchallan.Rows(IntI1).Item(0).ToString & "' "
+                                StrUpdate &= " where Orgid='" & orgId & "' and Challanid='" & tbchallan.Rows(IntI1).Item(0).ToString & "' "
                                 StrUpdate &= " and Finyear = " & CInt(sFinyear) & " and formcode = '" & formcode1 & "' "
                                 StrUpdate &= " and Transactionid='" & Convert.ToString(tbtran.Rows(IntI2).Item("Transactionid")) & "'"
                                 ArrayListposting.Add(StrUpdate)
