@@ -5,11 +5,9 @@ Partial Public Class ClsDLTransaction
     Public Function UpdateTransaction(ByVal currentuser As String) As Boolean
 
         Try
-            Dim blnflage As Boolean = False
             ' The update is limited to the row whose transactionid matches, with quotes doubled so
             ' the id can sit inside the literal.
-            blnflage = ClsDLDataManager.UpdateObject(gTableTran, currentuser, " transactionid='" & SqlText(transactionid) & "'", "transactionid", Nothing, 0, "")
-            Return blnflage
+            Return ClsDLDataManager.UpdateObject(gTableTran, currentuser, " transactionid='" & SqlText(transactionid) & "'", "transactionid", Nothing, 0, "")
         Catch ex As Exception
             ' Errors are logged and reported to the caller as False instead of being rethrown.
             clsloggerDAL.getErrorMsg(ex)
