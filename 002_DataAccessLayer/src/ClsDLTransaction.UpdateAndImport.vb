@@ -19,7 +19,7 @@ Partial Public Class ClsDLTransaction
 
         Try
             Dim i As Integer
-            Dim conn As Npgsql.NpgsqlTransaction = Nothing
+            Dim tran As Npgsql.NpgsqlTransaction = Nothing
             ' Each row is saved on its own through a one-row clone, so earlier rows stay saved if
             ' a later one throws.
             For i = 0 To DTTransaction.Rows.Count - 1
@@ -62,7 +62,7 @@ Partial Public Class ClsDLTransaction
                 DTTrans1.AcceptChanges()
 
 
-                ClsDLDataManager.SaveObject(DTTrans1, currentuser, 0, conn, "")
+                ClsDLDataManager.SaveObject(DTTrans1, currentuser, 0, tran, "")
                 DTTrans1.Dispose()
             Next
 
