@@ -90,8 +90,8 @@ Partial Public Class ClsDLTransaction
         Dim i As Integer
         Dim transactionid As String
         Dim DeducteeID As String
-        Dim surchargecheck As String
-        Dim surchargecheck1 As Integer
+        Dim option1Value As String
+        Dim surchargeCheck As Integer
         Dim TDSAmtUserRate As Double
         Dim SurchargeAmtUserRate As Double
         Dim ECAmtUserRate As Double
@@ -238,15 +238,15 @@ Partial Public Class ClsDLTransaction
                     ' ChallanTranSerial link, which is what ties the two rows together.
                     transactionid = System.Guid.NewGuid.ToString()
                     If SurchargeAmtUser > 0 Then
-                        surchargecheck = "1"
-                        surchargecheck1 = 1
+                        option1Value = "1"
+                        surchargeCheck = 1
                     Else
-                        surchargecheck1 = 0
-                        surchargecheck = "1"
+                        surchargeCheck = 0
+                        option1Value = "1"
 
                     End If
 
-                    surchargecheck = ""
+                    option1Value = ""
 
                     ' A zero payment stores zero rates instead of dividing by zero.
                     If Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) = 0 Then
@@ -288,10 +288,10 @@ Partial Public Class ClsDLTransaction
                         ' same value, and all the LessPres columns are zero. CInt(quarter) throws
                         ' on an empty quarter, and the catch turns that into False.
                         str(Strcnt) = "Insert into DeducteeTransactions (OrgID, challanid, Transactionid, DeducteeId, SectionCode,Finyear,PaymentAmount,DateTaxDeducted,DateAmountPaid,SurchargeCheck,TDSRateUser,SurchargeRateUser,ECRateUser,SHECRateUser,TDSAmtUser,SurchargeAmtUser,ECAmtUser,SHECAmtUser,TotalAmtUser,FormCode,AmtTaxDeductedPresRate,TotalTaxDeductedorCollected,TotalTaxdeposited,ReasonforNonDeduction,TotalValueofPurchase,Option1,CreatedBy,LastUpdatedBy,Reliefreturn,TDSAmtuserLessPres,SurAmtuserLessPres,EcessAmtUserLessPres,SHECAmtUserLessPres,TDSRateUserLessPres,SurRateUserLessPres,EcessRateUserLessPres,SHECRateUserLessPres,DDQtr) values "
-                        str(Strcnt) += " ('" & SqlText(Org) & "','" & challanid & "','" & transactionid & "','" & SqlText(DeducteeID) & "','" & SqlText(sectioncode) & "'," & Val(sFinyear) & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted")), "dd-MMM-yyyy") & "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateAmountPaid")), "dd-MMM-yyyy") & "'," & surchargecheck1 & "," & TDSAmtUserRate & "," & SurchargeAmtUserRate & "," & ECAmtUserRate & "," & SHECAmtUserRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmtUser & "," & ECAmtUser & "," & SHECAmtUser & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",'" & SqlText(formcode1) & "'," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,'" & SqlText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction"))) & "' ," & TotalValueofPurchase1 & " ,'" & surchargecheck & "','" & SqlText(currentuser) & "', '" & SqlText(currentuser) & "', " & reli & ",0,0,0,0,0,0,0,0," & CInt(quarter) & ")"
+                        str(Strcnt) += " ('" & SqlText(Org) & "','" & challanid & "','" & transactionid & "','" & SqlText(DeducteeID) & "','" & SqlText(sectioncode) & "'," & Val(sFinyear) & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted")), "dd-MMM-yyyy") & "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateAmountPaid")), "dd-MMM-yyyy") & "'," & surchargeCheck & "," & TDSAmtUserRate & "," & SurchargeAmtUserRate & "," & ECAmtUserRate & "," & SHECAmtUserRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmtUser & "," & ECAmtUser & "," & SHECAmtUser & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",'" & SqlText(formcode1) & "'," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,'" & SqlText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction"))) & "' ," & TotalValueofPurchase1 & " ,'" & option1Value & "','" & SqlText(currentuser) & "', '" & SqlText(currentuser) & "', " & reli & ",0,0,0,0,0,0,0,0," & CInt(quarter) & ")"
                     Else
                         str(Strcnt) = "Insert into DeducteeTransactions (OrgID, challanid, Transactionid, DeducteeId, SectionCode,Finyear,PaymentAmount,DateTaxDeducted,DateAmountPaid,SurchargeCheck,TDSRateUser,SurchargeRateUser,ECRateUser,SHECRateUser,TDSAmtUser,SurchargeAmtUser,ECAmtUser,SHECAmtUser,TotalAmtUser,FormCode,TotalTaxDeductedorCollected,TotalTaxdeposited,ReasonforNonDeduction,TotalValueofPurchase,Option1,CreatedBy,LastUpdatedBy,Reliefreturn,TDSAmtuserLessPres,SurAmtuserLessPres,EcessAmtUserLessPres,SHECAmtUserLessPres,TDSRateUserLessPres,SurRateUserLessPres,EcessRateUserLessPres,SHECRateUserLessPres,DDQtr) values "
-                        str(Strcnt) += " ('" & SqlText(Org) & "','" & challanid & "','" & transactionid & "','" & SqlText(DeducteeID) & "','" & SqlText(sectioncode) & "'," & Val(sFinyear) & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted")), "dd-MMM-yyyy") & "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateAmountPaid")), "dd-MMM-yyyy") & "'," & surchargecheck1 & "," & TDSAmtUserRate & "," & SurchargeAmtUserRate & "," & ECAmtUserRate & "," & SHECAmtUserRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmtUser & "," & ECAmtUser & "," & SHECAmtUser & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",'" & SqlText(formcode1) & "'," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,'" & SqlText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction"))) & "' ," & TotalValueofPurchase1 & " ,'" & surchargecheck & "','" & SqlText(currentuser) & "', '" & SqlText(currentuser) & "', " & reli & ",0,0,0,0,0,0,0,0," & CInt(quarter) & ")"
+                        str(Strcnt) += " ('" & SqlText(Org) & "','" & challanid & "','" & transactionid & "','" & SqlText(DeducteeID) & "','" & SqlText(sectioncode) & "'," & Val(sFinyear) & "," & Val(DTDeductee.Tables(0).Rows(i)("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateTaxDeducted")), "dd-MMM-yyyy") & "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i)("DateAmountPaid")), "dd-MMM-yyyy") & "'," & surchargeCheck & "," & TDSAmtUserRate & "," & SurchargeAmtUserRate & "," & ECAmtUserRate & "," & SHECAmtUserRate & "," & Val(DTDeductee.Tables(0).Rows(i)("TDSAmtUser")) & "," & SurchargeAmtUser & "," & ECAmtUser & "," & SHECAmtUser & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalAmtUser")) & ",'" & SqlText(formcode1) & "'," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i)("TotalTaxDeductedorCollected")) & " ,'" & SqlText(Convert.ToString(DTDeductee.Tables(0).Rows(i)("ReasonforNonDeduction"))) & "' ," & TotalValueofPurchase1 & " ,'" & option1Value & "','" & SqlText(currentuser) & "', '" & SqlText(currentuser) & "', " & reli & ",0,0,0,0,0,0,0,0," & CInt(quarter) & ")"
                     End If
                     Str1(Strcnt) = "Insert into ChallanTranSerial (ChallanID,ChallanSerial,TransactionID) values"
                     Str1(Strcnt) += "('" & challanid & "'," & CInt(Val(DTDeductee.Tables(0).Rows(i)(0))) & ",'" & transactionid & "')"
