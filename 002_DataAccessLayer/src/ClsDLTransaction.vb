@@ -13,7 +13,6 @@ Partial Public Class ClsDLTransaction
     ''' properties change the in-memory row only.
     ''' </summary>
     Private gTableTran As New DataTable
-    Private DTTransaction As New DataTable
 
     ''' <summary>
     ''' Shared fields hold one value for the whole process, not one per instance.
