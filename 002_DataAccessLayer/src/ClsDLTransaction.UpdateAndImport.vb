@@ -113,23 +113,23 @@ Partial Public Class ClsDLTransaction
             ' zero-based row index.
             pbr.Maximum = DTDeductee.Tables(0).Rows.Count - 1
 
-            Dim ophQuery As String = ""
+            Dim monthstring As String = ""
             ' The quarter number selects its three challan months, so quarter 2 matches months 4,
             ' 5 and 6.
             If quarter = "1" Then
-                ophQuery = "(1,2,3)"
+                monthstring = "(1,2,3)"
             ElseIf quarter = "2" Then
-                ophQuery = "(4,5,6)"
+                monthstring = "(4,5,6)"
             ElseIf quarter = "3" Then
-                ophQuery = "(7,8,9)"
+                monthstring = "(7,8,9)"
             ElseIf quarter = "4" Then
-                ophQuery = "(10,11,12)"
+                monthstring = "(10,11,12)"
             End If
 
 
 
 
-            Dim strqry As String = "Select HET.challanid,cs.Serialnumber from headentrytaxdeposit HET inner join ChallanSerial CS on HET.challanid = CS.ChallnID where  HET.Orgid = '" & SqlText(Org) & "' and HET.FinYear = " & Val(sFinyear) & " and HET.FormCode = '" & SqlText(formcode1) & "' and HET.challanmonth in " & ophQuery & ""
+            Dim strqry As String = "Select HET.challanid,cs.Serialnumber from headentrytaxdeposit HET inner join ChallanSerial CS on HET.challanid = CS.ChallnID where  HET.Orgid = '" & SqlText(Org) & "' and HET.FinYear = " & Val(sFinyear) & " and HET.FormCode = '" & SqlText(formcode1) & "' and HET.challanmonth in " & monthstring & ""
             Dim DTChallan As New DataTable
             DTChallan = ClsDLDataManager.getTable(strqry, True, False)
             Dim reli As Integer
