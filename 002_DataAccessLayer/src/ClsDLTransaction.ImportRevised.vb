@@ -22,9 +22,9 @@ Partial Public Class ClsDLTransaction
 
         Dim SurCheck As Integer
 
-        Dim objsur As Double
-        Dim objedu As Double
-        Dim objshe As Double
+        Dim surchargeAmt As Double
+        Dim ecAmt As Double
+        Dim shecAmt As Double
         Dim dblPurchaseValue As Double
 
         Dim sForm As String
@@ -90,21 +90,21 @@ Partial Public Class ClsDLTransaction
                             DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser") = CDbl(DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser")) + CDbl(DTDeductee.Tables(0).Rows(i).Item("SurchargeAmtUser"))
                             DTDeductee.Tables(0).Rows(i).Item("SurchargeAmtUser") = 0
 
-                            objsur = 0
+                            surchargeAmt = 0
                             GoTo skp
                         Case Else
-                            objsur = CDbl(DTDeductee.Tables(0).Rows(i).Item("SurchargeAmtUser"))
+                            surchargeAmt = CDbl(DTDeductee.Tables(0).Rows(i).Item("SurchargeAmtUser"))
 skp:
                     End Select
-                    objedu = CDbl(DTDeductee.Tables(0).Rows(i).Item("ECAmtUser"))
-                    objshe = CDbl(DTDeductee.Tables(0).Rows(i).Item("SHECAmtUser"))
+                    ecAmt = CDbl(DTDeductee.Tables(0).Rows(i).Item("ECAmtUser"))
+                    shecAmt = CDbl(DTDeductee.Tables(0).Rows(i).Item("SHECAmtUser"))
                 Else
                     'Section 195
                     If sSection = "195" Then
                         DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser") = CDbl(DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser"))
-                        objsur = CDbl(DTDeductee.Tables(0).Rows(i).Item("SurchargeAmtUser"))
-                        objedu = CDbl(DTDeductee.Tables(0).Rows(i).Item("ECAmtUser"))
-                        objshe = CDbl(DTDeductee.Tables(0).Rows(i).Item("SHECAmtUser"))
+                        surchargeAmt = CDbl(DTDeductee.Tables(0).Rows(i).Item("SurchargeAmtUser"))
+                        ecAmt = CDbl(DTDeductee.Tables(0).Rows(i).Item("ECAmtUser"))
+                        shecAmt = CDbl(DTDeductee.Tables(0).Rows(i).Item("SHECAmtUser"))
                     Else
 
                         Select Case CInt(sFinyear)
@@ -122,20 +122,20 @@ skp:
                                     DTDeductee.Tables(0).Rows(i).Item("SurchargeAmtUser") = 0
                                     DTDeductee.Tables(0).Rows(i).Item("ECAmtUser") = 0
                                     DTDeductee.Tables(0).Rows(i).Item("SHECAmtUser") = 0
-                                    objsur = 0
-                                    objedu = 0
-                                    objshe = 0
+                                    surchargeAmt = 0
+                                    ecAmt = 0
+                                    shecAmt = 0
 
                                 ElseIf sForm = "27Q" Or sForm = "27EQ" Then
                                     DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser") = CDbl(DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser"))
-                                    objsur = CDbl(DTDeductee.Tables(0).Rows(i).Item("SurchargeAmtUser"))
-                                    objedu = CDbl(DTDeductee.Tables(0).Rows(i).Item("ECAmtUser"))
-                                    objshe = CDbl(DTDeductee.Tables(0).Rows(i).Item("SHECAmtUser"))
+                                    surchargeAmt = CDbl(DTDeductee.Tables(0).Rows(i).Item("SurchargeAmtUser"))
+                                    ecAmt = CDbl(DTDeductee.Tables(0).Rows(i).Item("ECAmtUser"))
+                                    shecAmt = CDbl(DTDeductee.Tables(0).Rows(i).Item("SHECAmtUser"))
                                 End If
                             Case Is <= 2008
-                                objsur = CDbl(DTDeductee.Tables(0).Rows(i).Item("SurchargeAmtUser"))
-                                objedu = CDbl(DTDeductee.Tables(0).Rows(i).Item("ECAmtUser"))
-                                objshe = CDbl(DTDeductee.Tables(0).Rows(i).Item("SHECAmtUser"))
+                                surchargeAmt = CDbl(DTDeductee.Tables(0).Rows(i).Item("SurchargeAmtUser"))
+                                ecAmt = CDbl(DTDeductee.Tables(0).Rows(i).Item("ECAmtUser"))
+                                shecAmt = CDbl(DTDeductee.Tables(0).Rows(i).Item("SHECAmtUser"))
 
                         End Select
                     End If
@@ -146,7 +146,7 @@ skp:
                 sTransactionID = System.Guid.NewGuid.ToString()
 
 
-                If objsur > 0 Then
+                If surchargeAmt > 0 Then
                     option1Value = "1"
                     SurCheck = 1
                 Else
@@ -164,9 +164,9 @@ skp:
                     ' No rate calculating for 92A,92B,92C,94P
                     If sSection <> "92A" And sSection <> "92B" And sSection <> "92C" And sSection <> "94P" Then
                         TDSRate = Format(Val(DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser")) / Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) * 100, "#0.00")
-                        SurchargeRate = Format(Val(objsur) / Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) * 100, "#0.00")
-                        ECRate = Format(Val(objedu) / Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) * 100, "#0.00")
-                        SHECRate = Format(Val(objshe) / Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) * 100, "#0.00")
+                        SurchargeRate = Format(Val(surchargeAmt) / Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) * 100, "#0.00")
+                        ECRate = Format(Val(ecAmt) / Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) * 100, "#0.00")
+                        SHECRate = Format(Val(shecAmt) / Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) * 100, "#0.00")
                     Else
                         TDSRate = 0
                         SurchargeRate = 0
@@ -180,11 +180,11 @@ skp:
                 largetransactionreliefid = largetransactionreliefid + 1
                 If sForm = "27Q" Then
                     strQuery(cntInsAr) = "Insert into DeducteeTransactionsRevised (OrgID, challanid, Transactionid, DeducteeId, SectionCode,Finyear,PaymentAmount,DateTaxDeducted,DateAmountPaid,SurchargeCheck,TDSRateUser,SurchargeRateUser,ECRateUser,SHECRateUser,TDSAmtUser,SurchargeAmtUser,ECAmtUser,SHECAmtUser,TotalAmtUser,FormCode,AmtTaxDeductedPresRate,TotalTaxDeductedorCollected,TotalTaxdeposited,ReasonforNonDeduction,TotalValueofPurchase,Option1,CreatedBy,LastUpdatedBy,Reliefreturn,TDSAmtuserLessPres,SurAmtuserLessPres,EcessAmtUserLessPres,SHECAmtUserLessPres,TDSRateUserLessPres,SurRateUserLessPres,EcessRateUserLessPres,SHECRateUserLessPres,DDQtr,RecordFlag,DDTypeT,DDNameT,PanNoRv,TorgRate,DD_FVU_CH_Sequenceno) values "
-                    strQuery(cntInsAr) &= " ('" & orgId & "','" & strChallanID & "','" & sTransactionID & "','" & EscapeSqlLiteral(sDeducteeID) & "','" & EscapeSqlLiteral(sSection) & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateTaxDeducted")), "dd-MMM-yyyy") & "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateAmountPaid")), "dd-MMM-yyyy") & "'," & SurCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser")) & "," & objsur & "," & objedu & "," & objshe & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalAmtUser")) & ",'" & formcode1 & "'," & Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & " ,'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ReasonforNonDeduction"))) & "' ," & dblPurchaseValue & " ,'" & option1Value & "','" & currentuser & "', '" & currentuser & "', " & largetransactionreliefid & ",0,0,0,0,0,0,0,0," & CInt(quarter) & ",'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("RecordFlag"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDTypeT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDNameT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("PanNoRv"))) & "'," & TDSRate & ", " & Val(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ChallanSerial"))) & " )"
+                    strQuery(cntInsAr) &= " ('" & orgId & "','" & strChallanID & "','" & sTransactionID & "','" & EscapeSqlLiteral(sDeducteeID) & "','" & EscapeSqlLiteral(sSection) & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateTaxDeducted")), "dd-MMM-yyyy") & "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateAmountPaid")), "dd-MMM-yyyy") & "'," & SurCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser")) & "," & surchargeAmt & "," & ecAmt & "," & shecAmt & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalAmtUser")) & ",'" & formcode1 & "'," & Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & " ,'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ReasonforNonDeduction"))) & "' ," & dblPurchaseValue & " ,'" & option1Value & "','" & currentuser & "', '" & currentuser & "', " & largetransactionreliefid & ",0,0,0,0,0,0,0,0," & CInt(quarter) & ",'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("RecordFlag"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDTypeT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDNameT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("PanNoRv"))) & "'," & TDSRate & ", " & Val(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ChallanSerial"))) & " )"
 
                 Else
                     strQuery(cntInsAr) = "Insert into DeducteeTransactionsRevised (OrgID, challanid, Transactionid, DeducteeId, SectionCode,Finyear,PaymentAmount,DateTaxDeducted,DateAmountPaid,SurchargeCheck,TDSRateUser,SurchargeRateUser,ECRateUser,SHECRateUser,TDSAmtUser,SurchargeAmtUser,ECAmtUser,SHECAmtUser,TotalAmtUser,FormCode,TotalTaxDeductedorCollected,TotalTaxdeposited,ReasonforNonDeduction,TotalValueofPurchase,Option1,CreatedBy,LastUpdatedBy,Reliefreturn,TDSAmtuserLessPres,SurAmtuserLessPres,EcessAmtUserLessPres,SHECAmtUserLessPres,TDSRateUserLessPres,SurRateUserLessPres,EcessRateUserLessPres,SHECRateUserLessPres,DDQtr,RecordFlag,DDTypeT,DDNameT,PanNoRv,TorgRate,DD_FVU_CH_Sequenceno) values "
-                    strQuery(cntInsAr) &= " ('" & orgId & "','" & strChallanID & "','" & sTransactionID & "','" & EscapeSqlLiteral(sDeducteeID) & "','" & EscapeSqlLiteral(sSection) & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateTaxDeducted")), "dd-MMM-yyyy") & "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateAmountPaid")), "dd-MMM-yyyy") & "'," & SurCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser")) & "," & objsur & "," & objedu & "," & objshe & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalAmtUser")) & ",'" & formcode1 & "'," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & " ,'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ReasonforNonDeduction"))) & "' ," & dblPurchaseValue & " ,'" & option1Value & "','" & currentuser & "', '" & currentuser & "', " & largetransactionreliefid & ",0,0,0,0,0,0,0,0," & CInt(quarter) & ",'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("RecordFlag"))) & "' ,'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDTypeT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDNameT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("PanNoRv"))) & "'," & TDSRate & " ," & Val(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ChallanSerial"))) & ")"
+                    strQuery(cntInsAr) &= " ('" & orgId & "','" & strChallanID & "','" & sTransactionID & "','" & EscapeSqlLiteral(sDeducteeID) & "','" & EscapeSqlLiteral(sSection) & "'," & sFinyear & "," & Val(DTDeductee.Tables(0).Rows(i).Item("PaymentAmount")) & ",'" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateTaxDeducted")), "dd-MMM-yyyy") & "','" & Format(Convert.ToDateTime(DTDeductee.Tables(0).Rows(i).Item("DateAmountPaid")), "dd-MMM-yyyy") & "'," & SurCheck & "," & TDSRate & "," & SurchargeRate & "," & ECRate & "," & SHECRate & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TDSAmtUser")) & "," & surchargeAmt & "," & ecAmt & "," & shecAmt & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalAmtUser")) & ",'" & formcode1 & "'," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & "," & Val(DTDeductee.Tables(0).Rows(i).Item("TotalTaxDeductedorCollected")) & " ,'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ReasonforNonDeduction"))) & "' ," & dblPurchaseValue & " ,'" & option1Value & "','" & currentuser & "', '" & currentuser & "', " & largetransactionreliefid & ",0,0,0,0,0,0,0,0," & CInt(quarter) & ",'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("RecordFlag"))) & "' ,'" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDTypeT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("DDNameT"))) & "','" & EscapeSqlLiteral(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("PanNoRv"))) & "'," & TDSRate & " ," & Val(Convert.ToString(DTDeductee.Tables(0).Rows(i).Item("ChallanSerial"))) & ")"
 
 
                 End If
