@@ -243,7 +243,7 @@ xx:
                 Dim tbchallan As New DataTable
                 Dim tbtran As New DataTable
                 'Update Sequence Numbers here
-                Dim strchallan As String = " Select Distinct ChallanId from DeducteeTransactionsRevised where Orgid='" & orgId & "' and Finyear = " & CInt(sFinyear) & " and formcode = '" & formcode1 & "' and RecordFlag='A' "
+                Dim strchallan As String = " Select Distinct ChallanId from DeducteeTransactionsRevised where Orgid='" & orgId.ToString & "' and Finyear = " & CInt(sFinyear) & " and formcode = '" & formcode1 & "' and RecordFlag='A' "
                 strchallan &= " and DDQtr=" & CInt(quarter) & " "
                 tbchallan = ClsDLDataManager.getTable(strchallan, True, False)
                 If tbchallan.Rows.Count > 0 Then
@@ -260,7 +260,7 @@ xx:
                             For IntI2 = 0 To tbtran.Rows.Count - 1
                                 seq = seq + 1
                                 StrUpdate = "Update DeducteeTransactionsRevised Set DD_FVU_dd_sequenceno = " & seq & " "
-                                StrUpdate &= " where Orgid='" & orgId & "' and Challanid='" & tbchallan.Rows(IntI1).Item(0).ToString & "' "
+                                StrUpdate &= " where Orgid='" & orgId.ToString & "' and Challanid='" & tbchallan.Rows(IntI1).Item(0).ToString & "' "
                                 StrUpdate &= " and Finyear = " & CInt(sFinyear) & " and formcode = '" & formcode1 & "' "
                                 StrUpdate &= " and Transactionid='" & Convert.ToString(tbtran.Rows(IntI2).Item("Transactionid")) & "'"
                                 ArrayListposting.Add(StrUpdate)

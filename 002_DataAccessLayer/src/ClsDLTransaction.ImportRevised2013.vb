@@ -322,7 +322,7 @@ Partial Public Class ClsDLTransaction
                         strsql2 += " from DeducteeMaster where orgid=@p1 "
                         strsql2 += " and DeducteeID=@p2 "
                         Try
-                            ClsDLDataManager.executequery(strsql2, True, currentuser, orgId, deducteeId)
+                            ClsDLDataManager.executequery(strsql2, True, currentuser.ToString(), orgId, deducteeId)
                         Catch ex As Exception
                             ' Rows without their deductee master would point at nothing, so the import stops before any row is saved.
                             Throw
@@ -349,7 +349,7 @@ Partial Public Class ClsDLTransaction
                 Dim DTTran As New DataTable
 
                 Dim challancol As ArrayList
-                challanQuery = " Select Distinct ChallanId from DeducteeTransactionsRevised where Orgid='" & orgId & "' and Finyear = " & CInt(sFinyear) & " and formcode = '" & formcode1 & "' and RecordFlag='A'  and DDQtr=" & CInt(quarter) & " "
+                challanQuery = " Select Distinct ChallanId from DeducteeTransactionsRevised where Orgid='" & orgId.ToString() & "' and Finyear = " & CInt(sFinyear) & " and formcode = '" & formcode1 & "' and RecordFlag='A'  and DDQtr=" & CInt(quarter) & " "
 
                 DTHeadentry = ClsDLDataManager.getTable(challanQuery, True, False)
                 If DTHeadentry.Rows.Count > 0 Then
@@ -367,7 +367,7 @@ Partial Public Class ClsDLTransaction
                             For innercount As Integer = 0 To DTTran.Rows.Count - 1
                                 intmax = intmax + 1
                                 strUpdate = "Update DeducteeTransactionsRevised Set DD_FVU_dd_sequenceno = " & intmax & " "
-                                strUpdate += " where Orgid='" + orgId + "' and Challanid='" + DTHeadentry.Rows(challancount)(0).ToString() + "' "
+                                strUpdate += " where Orgid='" + orgId.ToString() + "' and Challanid='" + DTHeadentry.Rows(challancount)(0).ToString() + "' "
                                 strUpdate += " and Finyear = " + CInt(sFinyear).ToString() + " and formcode = '" + formcode1 + "' "
                                 strUpdate += " and Transactionid='" + System.Convert.ToString(DTTran.Rows(innercount)("Transactionid")) + "'"
                                 challancol.Add(strUpdate)
