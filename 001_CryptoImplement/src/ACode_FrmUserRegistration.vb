@@ -195,7 +195,7 @@ Public Class ACode_FrmUserRegistration
                         ' There is no WHERE clause, so every row is updated. This relies on
                         ' InsertRecords keeping the table to one row.
                         .CommandText = "UPDATE UserRegistrationInfo SET CDKey=?,FName = ?,LName = ?,Designation = ?,CompName = ?,Address1 = ?,Address2 = ?,City = ?,PinCode = ?,State = ?,Country = ?,Telephone = ?,Fax = ?,EMail = ?"
-                        ' OleDb binds "?" markers by position, not by name, so the AddWithValue
+                        ' The "?" markers bind by position, not by name, so the AddWithValue
                         ' order must match the column order in CommandText.
                         .Parameters.AddWithValue("@CDKey", sCDKey)
                         .Parameters.AddWithValue("@FName", Trim(txtFName.Text))
