@@ -53,12 +53,10 @@ namespace LicenseModule
             try
             {
                 File.SetAttributes(sFilename, FileAttributes.Normal);
-                XmlDocument oXml = new XmlDocument();
-                string strUserInfXML = "";
-                string strFileNameXml = sFilename;
+                string attributeValue = "";
                 DecryptData(sFilename);
-                oXml = new XmlDocument();
-                oXml.Load(strFileNameXml);
+                XmlDocument oXml = new XmlDocument();
+                oXml.Load(sFilename);
                 EncryptData(sFilename);
                 XmlNodeList nodeList = oXml.SelectNodes(nodeStarting);
                 foreach (XmlNode node in nodeList)
@@ -77,7 +75,7 @@ namespace LicenseModule
                         {
                             if (node.Attributes[nodename].Name == nodename)
                             {
-                                strUserInfXML = node.Attributes[nodename].InnerXml.ToString().Trim();
+                                attributeValue = node.Attributes[nodename].InnerXml.Trim();
                                 break;
                             }
                         }
@@ -88,7 +86,7 @@ namespace LicenseModule
                         {
                             if (node.Attributes[nodename].Name == nodename)
                             {
-                                strUserInfXML = node.Attributes[nodename].InnerXml.ToString().Trim();
+                                attributeValue = node.Attributes[nodename].InnerXml.Trim();
                                 break;
                             }
                         }
@@ -99,7 +97,7 @@ namespace LicenseModule
                     TakeBackupofProductInfo(strProductInfoPath);
                 }
                 oXml.Save(sFilename);
-                return strUserInfXML;
+                return attributeValue;
             }
             catch (Exception ex)
             {                
