@@ -115,14 +115,13 @@ namespace LicenseModule
             XmlDocument doc = new XmlDocument();
             XmlDocumentFragment oFragment = doc.CreateDocumentFragment();
             oFragment.InnerXml = strXML;
-            XmlNode root = doc.DocumentElement;
             doc.AppendChild(oFragment);
             if (strRqrd == "name")
             {
                 XmlNodeList nl = doc.SelectNodes("//root/state");
                 string strData = "";
                 foreach (XmlNode n in nl)
-                    strData += n.Attributes["name"].Value.ToString().Trim() + ",";
+                    strData += n.Attributes["name"].Value.Trim() + ",";
                 strData = strData.Substring(0, strData.Length - 1);
                 return strData.Split(',');
             }
@@ -131,7 +130,7 @@ namespace LicenseModule
                 XmlNodeList nl = doc.SelectNodes("//root/state");
                 foreach (XmlNode n in nl)
                     if (n.Attributes["name"].Value == strRqrd)
-                        return n.Attributes["cities"].InnerText.ToString().Split(',');
+                        return n.Attributes["cities"].InnerText.Split(',');
                 return null;
             }
         }
