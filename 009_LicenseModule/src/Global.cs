@@ -141,15 +141,14 @@ namespace LicenseModule
         /// <param name="strOriginalFileName"></param>
         public static void TakeBackupofProductInfo(string strOriginalFileName)
         {
-            string strOriginalFilePath = strOriginalFileName;
             string strOriginalFilePath_Bkp = strOriginalFileName.Replace(".xml", ".bkp");
             try
             {
-                if (File.Exists(strOriginalFilePath) == true)
+                if (File.Exists(strOriginalFileName) == true)
                 {
                     if (File.Exists(strOriginalFilePath_Bkp) == true)
                         File.SetAttributes(strOriginalFilePath_Bkp, FileAttributes.Normal);
-                    File.Copy(strOriginalFilePath, strOriginalFilePath_Bkp,true);
+                    File.Copy(strOriginalFileName, strOriginalFilePath_Bkp,true);
 
                 }
             }
@@ -169,16 +168,15 @@ namespace LicenseModule
         /// <returns></returns>
         public static bool OverWriteProductInfoIfCroupted(string strOriginalFileName)
         {
-            string strOriginalFilePath = strOriginalFileName;
             string strOriginalFilePath_Bkp = strOriginalFileName.Replace(".xml", ".bkp");
             try
             {
                 if (File.Exists(strOriginalFilePath_Bkp) == true)
                 {
-                    if (File.Exists(strOriginalFilePath) == true)
-                        File.SetAttributes(strOriginalFilePath, FileAttributes.Normal);
-                    File.Copy(strOriginalFilePath_Bkp, strOriginalFilePath,true);                    
-                    DecryptData(strOriginalFilePath);
+                    if (File.Exists(strOriginalFileName) == true)
+                        File.SetAttributes(strOriginalFileName, FileAttributes.Normal);
+                    File.Copy(strOriginalFilePath_Bkp, strOriginalFileName,true);                    
+                    DecryptData(strOriginalFileName);
                     System.Threading.Thread.Sleep(500);
                     return true;
                 }
