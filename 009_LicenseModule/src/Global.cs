@@ -201,7 +201,7 @@ namespace LicenseModule
         {
             try
             {
-                System.Net.IPHostEntry objIP = System.Net.Dns.GetHostEntry("www.google.com");               
+                Dns.GetHostEntry("www.google.com");
                 return true;
             }
             catch
@@ -298,9 +298,7 @@ namespace LicenseModule
             try
             {
                 File.SetAttributes(sFilename, FileAttributes.Normal);
-                XmlDocument oXml;
-                string strFileNameXml = sFilename;
-                oXml = new XmlDocument();
+                XmlDocument oXml = new XmlDocument();
                 DecryptData(sFilename);                
                 oXml.Load(sFilename);
                 XmlNodeList nodeList = oXml.SelectNodes(sMainNode);
@@ -422,8 +420,7 @@ namespace LicenseModule
         {
             try
             {
-                string machinename = Dns.GetHostName();               
-                return machinename;
+                return Dns.GetHostName();
             }
             catch (Exception ex)
             {
@@ -449,8 +446,7 @@ namespace LicenseModule
             int charCount = utf8Decode.GetCharCount(todecode_byte, 0, todecode_byte.Length);
             char[] decoded_char = new char[charCount + 1];
             utf8Decode.GetChars(todecode_byte, 0, todecode_byte.Length, decoded_char, 0);
-            string result = new String(decoded_char);
-            return result;
+            return new String(decoded_char);
         }
 
         /// <summary>
