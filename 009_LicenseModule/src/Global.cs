@@ -457,7 +457,7 @@ namespace LicenseModule
         /// <returns></returns>
         public string Decrypt(string stringToDecrypt, string sEncryptionKey)
         {
-            int length = Convert.ToInt32(stringToDecrypt.Length);
+            int length = stringToDecrypt.Length;
             byte[] inputByteArray = new Byte[0];
             Array.Resize(ref inputByteArray, length);
             try
@@ -482,18 +482,18 @@ namespace LicenseModule
         /// <summary>
         /// Encrypt
         /// </summary>
-        /// <param name="stringToDecrypt"></param>
+        /// <param name="stringToEncrypt"></param>
         /// <param name="sEncryptionKey"></param>
         /// <returns></returns>
-        public string Encrypt(string stringToDecrypt, string sEncryptionKey)
+        public string Encrypt(string stringToEncrypt, string sEncryptionKey)
         {
             try
             {
-                byte[] inputByteArray = System.Text.Encoding.UTF8.GetBytes(stringToDecrypt);
+                byte[] inputByteArray = System.Text.Encoding.UTF8.GetBytes(stringToEncrypt);
                 DESCryptoServiceProvider des = new DESCryptoServiceProvider();
-                byte[] buffer2 = System.Text.Encoding.UTF8.GetBytes(sEncryptionKey);
+                byte[] keyBytes = System.Text.Encoding.UTF8.GetBytes(sEncryptionKey);
                 System.IO.MemoryStream ms = new System.IO.MemoryStream();
-                CryptoStream cs = new CryptoStream(ms, des.CreateEncryptor(buffer2, IV), CryptoStreamMode.Write);
+                CryptoStream cs = new CryptoStream(ms, des.CreateEncryptor(keyBytes, IV), CryptoStreamMode.Write);
                 cs.Write(inputByteArray, 0, inputByteArray.Length);
                 cs.FlushFinalBlock();
                 return Convert.ToBase64String(ms.ToArray());
