@@ -517,17 +517,16 @@ namespace LicenseModule
             RestoreProductInfo();
             try
             {
-                string XMLFilePath1 = string.Empty;
-                XMLFilePath1 = File.ReadAllText(XMLFilePath);
-                if (XMLFilePath1.Contains("UsersAttribute"))
+                string fileText = File.ReadAllText(XMLFilePath);
+                if (fileText.Contains("UsersAttribute"))
                 {
                     EncryptData(XMLFilePath);
-                    XMLFilePath1 = File.ReadAllText(XMLFilePath);
+                    fileText = File.ReadAllText(XMLFilePath);
                 }
-                XMLFilePath1 = XMLFilePath1.Substring(7, XMLFilePath1.Length - 14);
+                fileText = fileText.Substring(7, fileText.Length - 14);
                 System.Text.UTF8Encoding encoder = new System.Text.UTF8Encoding();
                 System.Text.Decoder utf8Decode = encoder.GetDecoder();
-                byte[] todecode_byte = Convert.FromBase64String(XMLFilePath1);
+                byte[] todecode_byte = Convert.FromBase64String(fileText);
                 int charCount = utf8Decode.GetCharCount(todecode_byte, 0, todecode_byte.Length);
                 char[] decoded_char = new char[charCount + 1];
                 utf8Decode.GetChars(todecode_byte, 0, todecode_byte.Length, decoded_char, 0);
@@ -570,9 +569,9 @@ namespace LicenseModule
 
                 byte[] bytes = new byte[strFileTemp.Length + 1];
                 bytes = System.Text.Encoding.UTF8.GetBytes(strFileTemp);
-                string XMLFilePath1 = Convert.ToBase64String(bytes);                    
+                string encodedText = Convert.ToBase64String(bytes);
                 File.SetAttributes(XMLFilePath, FileAttributes.Normal);
-                File.WriteAllText(XMLFilePath, "G$H01L2"+ XMLFilePath1 + "X#45YR0");
+                File.WriteAllText(XMLFilePath, "G$H01L2"+ encodedText + "X#45YR0");
                 return true;
             }
             catch (Exception ex)
