@@ -585,7 +585,8 @@ namespace LicenseModule
         }
 
         /// <summary>
-        /// UFO Write friendly error Log
+        /// Appends sText to ActivationErrLog.txt in TempPath; given a stack trace st, the line number
+        /// found in it and the time go before the text.
         /// </summary>
         /// <param name="sText"></param>
         /// <param name="st"></param>
@@ -596,11 +597,10 @@ namespace LicenseModule
                 if (st.Trim() != "")
                 {
 
-                    string[] strFinalst;
-                    strFinalst = st.Split(new string[] { System.Environment.NewLine }, StringSplitOptions.None);
-                    st = strFinalst[2].ToString().Substring(7, strFinalst[2].ToString().Length - 7);
+                    string[] stackLines = st.Split(new string[] { System.Environment.NewLine }, StringSplitOptions.None);
+                    st = stackLines[2].Substring(7, stackLines[2].Length - 7);
                     sText = Regex.Match(st, @"vb:line+\s+(?<line>\d+)",
-                    RegexOptions.IgnoreCase).Value.ToString().Replace("vb:line ", "") + "#  " + System.DateTime.Now.ToString() + "#  " + sText;
+                    RegexOptions.IgnoreCase).Value.Replace("vb:line ", "") + "#  " + System.DateTime.Now.ToString() + "#  " + sText;
                     
                 }
                 if (File.Exists(Global.TempPath + "\\ActivationErrLog.txt") == false)
