@@ -168,7 +168,7 @@ namespace LicenseModule
         }
         #endregion
 
-        #region Public Mehods;
+        #region Public Methods
 
         /// <summary>
         /// This method will manually check all the license activation information needed for the application;
