@@ -200,7 +200,7 @@ Public Class ScrollText
         For Each myLabel As Lines In TextToScroll
             ' Label i shows piece i, reread every tick. Trim drops the leftover LF. With more labels
             ' than pieces, the labels after the last piece start again at the first.
-            myLabel.Label.Text = _Text.Split(vbCrLf)(Line).ToString.Trim
+            myLabel.Label.Text = _Text.Split(vbCrLf)(Line).Trim
             If Line >= UBound(_Text.Split(vbCrLf)) Then
                 Line = 0
             Else
