@@ -150,22 +150,22 @@ Public Class Dig_Sig
             fout = New FileStream(OutFile, FileMode.Create)
             ' A null version character keeps the input's PDF version.
             Dim stamper As PdfStamper = PdfStamper.CreateSignature(reader, fout, ControlChars.NullChar)
-            Dim appearance__1 As PdfSignatureAppearance = stamper.SignatureAppearance
+            Dim appearance As PdfSignatureAppearance = stamper.SignatureAppearance
             ' The four assignments below replace every constructor value.
             rect = New iTextSharp.text.Rectangle(50, 50, 85, 80)
             rect.Top = 12
             rect.Left = 400
             rect.Right = 500
             rect.Bottom = 35
-            appearance__1.Acro6Layers = False
-            appearance__1.SignDate = DateTime.Now
+            appearance.Acro6Layers = False
+            appearance.SignDate = DateTime.Now
             ' The signature goes on page 1, and a Nothing field name lets iText pick one.
-            appearance__1.SetVisibleSignature(rect, 1, Nothing)
-            appearance__1.Render = iTextSharp.text.pdf.PdfSignatureAppearance.SignatureRender.Description
+            appearance.SetVisibleSignature(rect, 1, Nothing)
+            appearance.Render = iTextSharp.text.pdf.PdfSignatureAppearance.SignatureRender.Description
 
             ' No CRL, OCSP or timestamp is used. A size of 0 lets iText estimate the signature
             ' space.
-            MakeSignature.SignDetached(appearance__1, pk, chain, Nothing, Nothing, Nothing, 0, CryptoStandard.CMS)
+            MakeSignature.SignDetached(appearance, pk, chain, Nothing, Nothing, Nothing, 0, CryptoStandard.CMS)
 
             Return True
         Catch ex As Exception
