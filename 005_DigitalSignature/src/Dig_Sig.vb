@@ -137,12 +137,9 @@ Public Class Dig_Sig
             Dim BccX509CertChain(0) As Org.BouncyCastle.X509.X509Certificate
 
             BccX509CertChain(0) = BccX509CertParser.ReadCertificate(StoreCert.RawData)
-            Dim chain As Org.BouncyCastle.X509.X509Certificate() = BccX509CertChain
 
             'Get the hash algorithm
-            Dim objsha As String
-            objsha = "SHA-256"
-            Dim pk As IExternalSignature = New X509Certificate2Signature(StoreCert, objsha)
+            Dim pk As IExternalSignature = New X509Certificate2Signature(StoreCert, "SHA-256")
 
             'Create the signature appearance
             Dim rect As iTextSharp.text.Rectangle
@@ -165,7 +162,7 @@ Public Class Dig_Sig
 
             ' No CRL, OCSP or timestamp is used. A size of 0 lets iText estimate the signature
             ' space.
-            MakeSignature.SignDetached(appearance, pk, chain, Nothing, Nothing, Nothing, 0, CryptoStandard.CMS)
+            MakeSignature.SignDetached(appearance, pk, BccX509CertChain, Nothing, Nothing, Nothing, 0, CryptoStandard.CMS)
 
             Return True
         Catch ex As Exception
