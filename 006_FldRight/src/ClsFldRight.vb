@@ -20,9 +20,7 @@ Public Class ClsFldRight
         Dim cc As AuthorizationRuleCollection
         cc = f.GetAccessRules(True, True, GetType(System.Security.Principal.NTAccount))
 
-        Dim sCurrentUser As String
         For Each a As FileSystemAccessRule In cc
-            sCurrentUser = a.IdentityReference.Value
             If a.FileSystemRights <> System.Security.AccessControl.FileSystemRights.FullControl Then
                 Dim acl As FileSecurity = IO.File.GetAccessControl(sFilePath)
                 'give full access to the file for the given user account
@@ -35,9 +33,7 @@ Public Class ClsFldRight
     End Sub
 
     Public Shared Sub FullAdministratorFld_Permision(ByVal sDirPath As String, ByVal sUserAccount As String, Optional ByVal RemoveExistingPermissions As Boolean = False)
-        Dim username As String = sDirPath
-        Dim password As String = sUserAccount & "\Administrator"
-        Dim objDirInfo As New DirectoryInfo(username)
+        Dim objDirInfo As New DirectoryInfo(sDirPath)
         ' Create a new instance of the DirectorySecurity class
         Dim objSec As New DirectorySecurity()
 
