@@ -15,13 +15,13 @@ Public Class ClsFldRight
         '3. Get security info about file object
         '4. If user permission issue is found, grant Full control to user
 
-        Dim f As New FileSecurity
-        f = IO.File.GetAccessControl(sFilePath)
-        Dim cc As AuthorizationRuleCollection
-        cc = f.GetAccessRules(True, True, GetType(System.Security.Principal.NTAccount))
+        Dim security As New FileSecurity
+        security = IO.File.GetAccessControl(sFilePath)
+        Dim rules As AuthorizationRuleCollection
+        rules = security.GetAccessRules(True, True, GetType(System.Security.Principal.NTAccount))
 
-        For Each a As FileSystemAccessRule In cc
-            If a.FileSystemRights <> System.Security.AccessControl.FileSystemRights.FullControl Then
+        For Each rule As FileSystemAccessRule In rules
+            If rule.FileSystemRights <> System.Security.AccessControl.FileSystemRights.FullControl Then
                 Dim acl As FileSecurity = IO.File.GetAccessControl(sFilePath)
                 'give full access to the file for the given user account
                 Dim fsrule As New FileSystemAccessRule(sUserAccount, System.Security.AccessControl.FileSystemRights.FullControl, System.Security.AccessControl.AccessControlType.Allow)
@@ -97,24 +97,24 @@ Public Class ClsFldRight
     Public Shared Sub SharedFolder(ByVal sFldPath As String, ByVal sFldDesc As String, _
                                ByVal sFldName As String, Optional ByVal sPass As String = Nothing, Optional ByVal MaxAllowed As String = Nothing)
         ' Obtain in-parameters for the method
-        Dim mc2 As New ManagementClass("win32_share")
-        Dim inParams2 As ManagementBaseObject = mc2.GetMethodParameters("Create")
+        Dim shareClass As New ManagementClass("win32_share")
+        Dim inParams As ManagementBaseObject = shareClass.GetMethodParameters("Create")
         ' Create a value for the in-parameters
-        inParams2("Description") = sFldDesc
-        inParams2("Name") = sFldName
-        inParams2("Path") = sFldPath
-        inParams2("Type") = 0
-        inParams2("MaximumAllowed") = MaxAllowed
-        inParams2("Password") = sPass
-        inParams2("Access") = Nothing
+        inParams("Description") = sFldDesc
+        inParams("Name") = sFldName
+        inParams("Path") = sFldPath
+        inParams("Type") = 0
+        inParams("MaximumAllowed") = MaxAllowed
+        inParams("Password") = sPass
+        inParams("Access") = Nothing
         ' Execute the method and obtain the return values.
-        Dim outParams2 As ManagementBaseObject = mc2.InvokeMethod("Create", inParams2, Nothing)
-        If CInt(outParams2("ReturnValue")) <> 0 Then Throw New ManagementException("Win32_Share.Create returned " & outParams2("ReturnValue").ToString())
+        Dim outParams As ManagementBaseObject = shareClass.InvokeMethod("Create", inParams, Nothing)
+        If CInt(outParams("ReturnValue")) <> 0 Then Throw New ManagementException("Win32_Share.Create returned " & outParams("ReturnValue").ToString())
 
     End Sub
 
     Public Shared Sub SetEveryone_FullControl_Win7(ByVal sDirPath As String, ByVal sfldName As String, ByVal sFldDescription As String)
-        Dim ac As ManagementClass
+        Dim shareClass As ManagementClass
 
 
 
@@ -122,13 +122,13 @@ Public Class ClsFldRight
         'http://msdn.microsoft.com/en-us/library/system.security.accesscontrol.filesystemrights.aspx
         'http://msdn.microsoft.com/en-us/library/cc246521.aspx
         Dim sid As New SecurityIdentifier(WellKnownSidType.WorldSid, Nothing)
-        Dim temp As Byte() = New Byte(sid.BinaryLength - 1) {}
-        sid.GetBinaryForm(temp, 0)
+        Dim sidBytes As Byte() = New Byte(sid.BinaryLength - 1) {}
+        sid.GetBinaryForm(sidBytes, 0)
 
         ' Win32_Trustee
         Dim EveryoneTrustee As ManagementObject = New ManagementClass(New ManagementPath("Win32_Trustee"), Nothing)
         EveryoneTrustee("Name") = "Everyone"
-        EveryoneTrustee("SID") = temp
+        EveryoneTrustee("SID") = sidBytes
 
         ' Win32_Ace
         '
@@ -149,12 +149,12 @@ Public Class ClsFldRight
         EveryonesSD("DACL") = New Object() {EveryoneAce}
 
 
-        ac = New ManagementClass("Win32_Share")
+        shareClass = New ManagementClass("Win32_Share")
         Dim sEscapedName As String = If(sfldName, String.Empty).Replace("\", "\\").Replace("'", "\'")
-        Dim mo2 As ManagementObject = New ManagementObject(ac.Path.ToString() + ".Name='" + sEscapedName + "'")
+        Dim share As ManagementObject = New ManagementObject(shareClass.Path.ToString() + ".Name='" + sEscapedName + "'")
 
 
-        Dim oReturn As Object = mo2.InvokeMethod("SetShareInfo", New Object() {Int32.MaxValue, sFldDescription, EveryonesSD})
+        Dim oReturn As Object = share.InvokeMethod("SetShareInfo", New Object() {Int32.MaxValue, sFldDescription, EveryonesSD})
         If CInt(oReturn) <> 0 Then Throw New ManagementException("Win32_Share.SetShareInfo returned " & oReturn.ToString())
 
 
