@@ -133,7 +133,7 @@ Public Class ClsFldRight
         ' Win32_Ace
         '
         Dim EveryoneAce As ManagementObject = New ManagementClass(New ManagementPath("Win32_Ace"), Nothing)
-        EveryoneAce("AccessMask") = 2032127
+        EveryoneAce("AccessMask") = CInt(FileSystemRights.FullControl)
         ' FileSystemRights.FullControl = 0x001F01FF, 2032127
         '
         EveryoneAce("AceFlags") = AceFlags.ContainerInherit Or AceFlags.ObjectInherit
@@ -145,7 +145,7 @@ Public Class ClsFldRight
         ' Win32_SecurityDescriptor
 
         Dim EveryonesSD As ManagementObject = New ManagementClass(New ManagementPath("Win32_SecurityDescriptor"), Nothing)
-        EveryonesSD("ControlFlags") = 4 ' SE_DACL_PRESENT = 4
+        EveryonesSD("ControlFlags") = CInt(ControlFlags.DiscretionaryAclPresent) ' SE_DACL_PRESENT = 4
         EveryonesSD("DACL") = New Object() {EveryoneAce}
 
 
