@@ -9,7 +9,7 @@ Public Class ClsSystemInfo
                 objProID As New ManagementObjectSearcher(New SelectQuery("Win32_processor")), _
                 objMotherboard As New ManagementObjectSearcher(New SelectQuery("Win32_BaseBoard"))
 
-        Private objMgmt As ManagementObject, objMB As ManagementObject, _
+        Private objMgmt As ManagementObject, objProcessor As ManagementObject, _
                 sProcessorId, sProcessorName, sMotherBoardID,
                 sMotherBoardName, sManufacturer, sModel, sSystemtype, _
                 sRAM, sOperatingSystem, sOSVersion, sComputerName, _
@@ -54,10 +54,10 @@ Public Class ClsSystemInfo
             Next
 
             'Söker igenom Processor Information
-            For Each objMB In objProID.Get()
+            For Each objProcessor In objProID.Get()
 
-                sProcessorId = Convert.ToString(objMB("processorId"))
-                sProcessorName = objMB("name").ToString
+                sProcessorId = Convert.ToString(objProcessor("processorId"))
+                sProcessorName = objProcessor("name").ToString
 
 
             Next
