@@ -3,10 +3,10 @@ Imports System.Xml
 ' GetInfoNodeOtherInfoXML and UpdateUserOtherXML come from 009's LicenseModule.Global (project-level import).
 Partial Module ModGlobal
 
-    ' The state last chosen on the registration panel (frmEvalutation.9.vb).
+    ' The state last chosen on the registration panel (frmEvalutation.MediaCopyAndButtons.vb).
     Public Callst As String = ""
 
-    ' frmEvalutation.6.vb calls it as ModGlobal.UpdateUserOtherXML: the same 009 method as the other calls.
+    ' frmEvalutation.OnlineActivation.vb calls it as ModGlobal.UpdateUserOtherXML: the same 009 method as the other calls.
     Public Sub UpdateUserOtherXML(ByVal sFilename As String, ByVal sMainNode As String, ByVal nodename As String, ByVal values As String)
         LicenseModule.Global.UpdateUserOtherXML(sFilename, sMainNode, nodename, values)
     End Sub
