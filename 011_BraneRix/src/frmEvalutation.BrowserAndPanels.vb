@@ -32,11 +32,11 @@ Partial Public Class frmEvalutation
         Try
             ' Quotes are stripped before CDate. A value that does not parse as a date throws,
             ' which is swallowed, so the box keeps its previous text.
-            txtAnniver.Value = CDate(GetInfoNodeOtherInfoXML(strUserInformationPath, "//UserRegistrationInfo", "Anniversary").ToString().Replace("""", ""))
+            txtAnniver.Value = CDate(GetInfoNodeOtherInfoXML(strUserInformationPath, "//UserRegistrationInfo", "Anniversary").Replace("""", ""))
         Catch ex As Exception
         End Try
         Try
-            txtBirthDay.Value = CDate(GetInfoNodeOtherInfoXML(strUserInformationPath, "//UserRegistrationInfo", "BirthDate").ToString().Replace("""", ""))
+            txtBirthDay.Value = CDate(GetInfoNodeOtherInfoXML(strUserInformationPath, "//UserRegistrationInfo", "BirthDate").Replace("""", ""))
         Catch ex As Exception
         End Try
         txtOrg.Text = GetInfoNodeOtherInfoXML(strUserInformationPath, "//UserRegistrationInfo", "CompanyName")
@@ -76,10 +76,10 @@ Partial Public Class frmEvalutation
             updatedversion = updatedversion.Replace(" As on", " as on")
             lbUserUpdatedUpto.Text = updatedversion
         End If
-        If e.Url.AbsoluteUri.ToLower.ToString.Contains("exit.htm") Then
+        If e.Url.AbsoluteUri.ToLower.Contains("exit.htm") Then
             Dim objMsgExit As New frmMsgExit
             objMsgExit.ShowDialog()
-        ElseIf e.Url.AbsoluteUri.ToLower.ToString.Contains("fillableforms.aspx") Then 'If get action fillableforms then open this form
+        ElseIf e.Url.AbsoluteUri.ToLower.Contains("fillableforms.aspx") Then 'If get action fillableforms then open this form
             Dim ITRFFormsProcess() As Process
             ITRFFormsProcess = Process.GetProcessesByName("ITRF_Forms2010")
             ' Both branches end with the tool started; a running instance is killed first so a
@@ -94,7 +94,7 @@ Partial Public Class frmEvalutation
                     Process.Start(ApplicationDirectoryPath & "\bin\ITRF_Forms2010.exe")
                 End If
             End If
-        ElseIf e.Url.AbsoluteUri.ToLower.ToString.Contains("whatsnew.aspx") Then
+        ElseIf e.Url.AbsoluteUri.ToLower.Contains("whatsnew.aspx") Then
             Dim PopupinfoProgress() As Process
             PopupinfoProgress = Process.GetProcessesByName("PopupinfoTOL")
             If PopupinfoProgress.Length = 0 Then
@@ -103,10 +103,10 @@ Partial Public Class frmEvalutation
                     Process.Start(ApplicationDirectoryPath & "\PopupinfoTOL.exe")
                 End If
             End If
-        ElseIf e.Url.AbsoluteUri.ToLower.ToString.Contains("notvaliduser.aspx") Then
+        ElseIf e.Url.AbsoluteUri.ToLower.Contains("notvaliduser.aspx") Then
             ' Rewrites the page name and appends a fixed query, e.g. ".../notvaliduser.aspx"
             ' becomes ".../start.aspx?valid=Y&multi=Y".
-            NavigateNewUrl(e.Url.AbsoluteUri.ToLower.ToString.Replace("notvaliduser.aspx", "start.aspx") & "?valid=Y&multi=Y", False)
+            NavigateNewUrl(e.Url.AbsoluteUri.ToLower.Replace("notvaliduser.aspx", "start.aspx") & "?valid=Y&multi=Y", False)
         End If
         ' Repeated here so the label is set even when the live-update file is absent. In that case
         ' it shows whatever updatedversion already held.
@@ -129,28 +129,28 @@ Partial Public Class frmEvalutation
         Dim ver As Version = System.Reflection.Assembly.GetExecutingAssembly().GetName().Version
         Me.Text = sApplicationName & " [Version : " & ver.ToString & "]"
         ' Cancelled so the exit page never loads; the confirmation dialog takes its place.
-        If e.Url.AbsoluteUri.ToLower.ToString.Contains("exit.htm") Then
+        If e.Url.AbsoluteUri.ToLower.Contains("exit.htm") Then
             Dim objMsgExit As New frmMsgExit
             objMsgExit.ShowDialog()
             e.Cancel = True
-        ElseIf e.Url.AbsoluteUri.ToLower.ToString.Contains("upgradecd.htm") Then
-            Dim serialnumber As String = ""
+        ElseIf e.Url.AbsoluteUri.ToLower.Contains("upgradecd.htm") Then
+            Dim driveName As String = ""
             e.Cancel = True
             ' An empty result shows the PictureBox1 message; a drive without the upgrade file
             ' shows the PictureBox2 message.
-            serialnumber = GetDriveName()
+            driveName = GetDriveName()
             Dim alert_msg As New frmMsgShow
-            If serialnumber = "" Then
+            If driveName = "" Then
                 alert_msg.PictureBox2.Visible = False
                 alert_msg.PictureBox1.Visible = True
                 alert_msg.ShowDialog()
                 alert_msg.Close()
                 Application.DoEvents()
             End If
-            If (Not serialnumber = "") Then
+            If (Not driveName = "") Then
                 ' The file name is appended directly, so the returned drive name must already end
                 ' with a separator, e.g. "E:\".
-                If Not IO.File.Exists(serialnumber & "TOLUPGRADEQTYNEW.EXE") Then
+                If Not IO.File.Exists(driveName & "TOLUPGRADEQTYNEW.EXE") Then
                     alert_msg.PictureBox1.Visible = False
                     alert_msg.PictureBox2.Visible = True
                     alert_msg.ShowDialog()
@@ -160,18 +160,18 @@ Partial Public Class frmEvalutation
                     Dim TOLUPGRADEQTYNEWProgress() As Process
                     TOLUPGRADEQTYNEWProgress = Process.GetProcessesByName("TOLUPGRADEQTYNEW")
                     If TOLUPGRADEQTYNEWProgress.Length = 0 Then
-                        If IO.File.Exists(serialnumber & "TOLUPGRADEQTYNEW.exe") Then
-                            Process.Start(serialnumber & "TOLUPGRADEQTYNEW.exe")
+                        If IO.File.Exists(driveName & "TOLUPGRADEQTYNEW.exe") Then
+                            Process.Start(driveName & "TOLUPGRADEQTYNEW.exe")
                         End If
                     End If
                 End If
             End If
             ' The navigation was cancelled, so this reloads the page already shown.
             DTLWebBrowser.Refresh()
-        ElseIf e.Url.AbsoluteUri.ToLower.ToString.Contains("registrationdetails.aspx") Then
+        ElseIf e.Url.AbsoluteUri.ToLower.Contains("registrationdetails.aspx") Then
             e.Cancel = True
             ShowPnlReg(PNL_RegistrationDetails)
-        ElseIf e.Url.AbsoluteUri.ToLower.ToString.Contains("subscriptiondetails.aspx") Then
+        ElseIf e.Url.AbsoluteUri.ToLower.Contains("subscriptiondetails.aspx") Then
             e.Cancel = True
             PictureBox27.Visible = False
             UpdateRgstrnDetailsOnWeb = True
@@ -180,13 +180,13 @@ Partial Public Class frmEvalutation
             btnBack.Tag = "DTLWebBrowser"
             ShowPenalbyName("PnlEvaluate2")
             btnBack.Focus()
-        ElseIf e.Url.AbsoluteUri.ToLower.ToString.Contains("activateplan.htm") Then
+        ElseIf e.Url.AbsoluteUri.ToLower.Contains("activateplan.htm") Then
             e.Cancel = True
             ShowPnlReg(PNL_RegistrationDetails)
-        ElseIf e.Url.AbsoluteUri.ToLower.ToString.Contains("navcancl.htm") Or e.Url.AbsoluteUri.ToLower.ToString.Contains("gotoapplication") Then
+        ElseIf e.Url.AbsoluteUri.ToLower.Contains("navcancl.htm") Or e.Url.AbsoluteUri.ToLower.Contains("gotoapplication") Then
             NavigateNewUrl("&valid=Y&multi=Y", True)
             e.Cancel = True
-        ElseIf e.Url.AbsoluteUri.ToLower.ToString.Contains("fillableforms.aspx") Then 'If get action fillableforms then open this form
+        ElseIf e.Url.AbsoluteUri.ToLower.Contains("fillableforms.aspx") Then 'If get action fillableforms then open this form
             Dim ITRFFormsProcess() As Process
             ITRFFormsProcess = Process.GetProcessesByName("ITRF_Forms2010")
             If ITRFFormsProcess.Length = 0 Then
@@ -200,7 +200,7 @@ Partial Public Class frmEvalutation
                 End If
             End If
             e.Cancel = True
-        ElseIf e.Url.AbsoluteUri.ToLower.ToString.Contains("liveupdate.aspx") Then
+        ElseIf e.Url.AbsoluteUri.ToLower.Contains("liveupdate.aspx") Then
             Dim TOLLiveupdateProgress() As Process
             TOLLiveupdateProgress = Process.GetProcessesByName("TOLLiveupdate")
             If TOLLiveupdateProgress.Length = 0 Then
@@ -360,7 +360,7 @@ Partial Public Class frmEvalutation
                 txtCDKey3.Focus()
             End If
         End If
-        If e.KeyValue = 13 Then
+        If e.KeyValue = Keys.Enter Then
 
         End If
     End Sub
