@@ -40,10 +40,10 @@ Partial Public Class frmEvalutation
                     CheckUserobjLogin.EmailID = TextUserEmail.Text
                     CheckUserobjLogin.Password = Textpswrd.Text
                     Dim foundNode As System.Xml.XmlElement = CheckUserAuth.Login(CheckUserobjLogin)
-                    Dim wrongEmailId As String = foundNode.InnerXml.ToString
+                    Dim loginReply As String = foundNode.InnerXml
                     ' Only the substring "<Response>0</Response>" counts as a failed login. Any
                     ' other reply is passed on as user data.
-                    If wrongEmailId.Contains("<Response>0</Response>") = True Then
+                    If loginReply.Contains("<Response>0</Response>") = True Then
                         Me.Cursor = Cursors.Default
                         LblWrong.Text = "Wrong EmailID or Password."
                         LblWrong.Visible = True
@@ -66,18 +66,16 @@ Partial Public Class frmEvalutation
         End Try
     End Sub
 
-    Public Sub FillUserInformationFromNet(ByVal strXMLString As System.Xml.XmlElement)
+    Public Sub FillUserInformationFromNet(ByVal userRecord As System.Xml.XmlElement)
         Try
-            Dim sReader As New XmlNodeReader(strXMLString)
+            Dim sReader As New XmlNodeReader(userRecord)
             Dim dsActData As New Data.DataSet
             dsActData.ReadXml(sReader, XmlReadMode.Auto)
-            Dim SWNAME As Boolean = False
             ' Every field is read from row 0, so the form shows the first row whatever the row
             ' count. With no rows the loop body never runs, and the panel still switches.
             For index As Integer = 0 To dsActData.Tables(0).Rows.Count - 1
-                Dim BirthDate As String
-                Dim dob As DateTime
-                Dim sbirthdate As String = ""
+                Dim webDate As String
+                Dim parsedDate As DateTime
                 WriteLog("Setting User Information into application", Environment.StackTrace)
                 txteMail.Text = dsActData.Tables(0).Rows(0)("EmailID").ToString
                 txteMail.Enabled = False
@@ -101,27 +99,27 @@ Partial Public Class frmEvalutation
                 txtCountry.Text = dsActData.Tables(0).Rows(0)("Country").ToString
                 txtBussnessPh.Text = dsActData.Tables(0).Rows(0)("PhoneNo").ToString
                 txtMobile.Text = dsActData.Tables(0).Rows(0)("MobileNo").ToString
-                BirthDate = dsActData.Tables(0).Rows(0)("DOB").ToString
+                webDate = dsActData.Tables(0).Rows(0)("DOB").ToString
                 Try
-                    If BirthDate.ToString.Trim = "" Then
+                    If webDate.Trim = "" Then
                     Else
                         ' DOB is read as M/D/YYYY: the month comes before the first slash, the day
                         ' sits between the slashes, and the four characters after the last slash
                         ' are the year. "7/14/1985" gives year 1985, month 7, day 14. A bad format
                         ' is logged, and the anniversary date is still read.
                         Try
-                            dob = New DateTime(BirthDate.Substring(BirthDate.LastIndexOf("/") + 1, 4), BirthDate.Substring(0, BirthDate.IndexOf("/")), BirthDate.Substring(BirthDate.IndexOf("/") + 1, (BirthDate.LastIndexOf("/") - (BirthDate.IndexOf("/") + 1))))
-                            txtBirthDay.Value = dob
+                            parsedDate = New DateTime(webDate.Substring(webDate.LastIndexOf("/") + 1, 4), webDate.Substring(0, webDate.IndexOf("/")), webDate.Substring(webDate.IndexOf("/") + 1, (webDate.LastIndexOf("/") - (webDate.IndexOf("/") + 1))))
+                            txtBirthDay.Value = parsedDate
                         Catch ex As Exception
                             WriteLog(ex.Message.ToString, Environment.StackTrace)
                         End Try
                     End If
-2:                  BirthDate = dsActData.Tables(0).Rows(0)("AnniversaryDate").ToString
-                    If BirthDate.ToString.Trim = "" Then
+                    webDate = dsActData.Tables(0).Rows(0)("AnniversaryDate").ToString
+                    If webDate.Trim = "" Then
                         ' A blank anniversary date leaves the anniversary picker as it is.
                     Else
-                        dob = New DateTime(BirthDate.Substring(BirthDate.LastIndexOf("/") + 1, 4), BirthDate.Substring(0, BirthDate.IndexOf("/")), BirthDate.Substring(BirthDate.IndexOf("/") + 1, (BirthDate.LastIndexOf("/") - (BirthDate.IndexOf("/") + 1))))
-                        txtAnniver.Value = dob
+                        parsedDate = New DateTime(webDate.Substring(webDate.LastIndexOf("/") + 1, 4), webDate.Substring(0, webDate.IndexOf("/")), webDate.Substring(webDate.IndexOf("/") + 1, (webDate.LastIndexOf("/") - (webDate.IndexOf("/") + 1))))
+                        txtAnniver.Value = parsedDate
                     End If
                 Catch ex As Exception
                 End Try
@@ -158,18 +156,17 @@ Partial Public Class frmEvalutation
                     End If
                 Catch ex As Exception
                 End Try
-3:              CheckBox1.Checked = CBool(dsActData.Tables(0).Rows(0)("IsSubscribe").ToString)
+                CheckBox1.Checked = CBool(dsActData.Tables(0).Rows(0)("IsSubscribe").ToString)
                 ' A blank first name, or one of "0", shows the computer name in the greeting.
                 If txtFrstName.Text.Trim = "" Or txtFrstName.Text.Trim = "0" Then
                     Lblguest1.Text = myComputerName
                 Else
-                    Lblguest1.Text = CombSalut.Text.ToString & ". " & txtFrstName.Text & " " & txtLastName.Text
+                    Lblguest1.Text = CombSalut.Text & ". " & txtFrstName.Text & " " & txtLastName.Text
                 End If
                 ' All four greeting labels show the same text.
                 Lblguest2.Text = Lblguest1.Text
                 Lblguest3.Text = Lblguest1.Text
                 Lblguest4.Text = Lblguest1.Text
-                SWNAME = True
             Next
             ShowPenalbyName("PnlEvaluate2")
         Catch ex As Exception
@@ -458,7 +455,7 @@ Check1b:
 
     Private Sub Textpswrd_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Textpswrd.KeyDown
         ' Enter in the password box runs the same sign-in as the button.
-        If e.KeyValue = 13 Then
+        If e.KeyValue = Keys.Enter Then
             PictureBox25_Click(sender, e)
         End If
     End Sub
