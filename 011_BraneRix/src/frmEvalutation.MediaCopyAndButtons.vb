@@ -62,26 +62,26 @@ Partial Public Class frmEvalutation
         ' written even when its source folder did not exist.
         ForceDeleteFolder(ApplicationDirectoryPath & "\ValrelixIndex")
         WriteLog("ValrelixIndex deleted properly.", Environment.StackTrace)
-        If System.IO.Directory.Exists(GetDriveName.ToString() & "\program files\Valrelix\OnlineDVD\bin") = True Then
-            CopyDataToHDD(GetDriveName.ToString() & "\program files\Valrelix\OnlineDVD\bin", ApplicationDirectoryPath.ToLower())
+        If System.IO.Directory.Exists(GetDriveName() & "\program files\Valrelix\OnlineDVD\bin") = True Then
+            CopyDataToHDD(GetDriveName() & "\program files\Valrelix\OnlineDVD\bin", ApplicationDirectoryPath.ToLower())
         End If
         WriteLog("Bin folder Transferred peroperly.", Environment.StackTrace)
-        If System.IO.Directory.Exists(GetDriveName.ToString() & "\program files\Valrelix\OnlineDVD\images") = True Then
+        If System.IO.Directory.Exists(GetDriveName() & "\program files\Valrelix\OnlineDVD\images") = True Then
             ' The sibling folder comes from the lower-cased install path, so "C:\App\Bin" becomes
             ' "c:\app\images".
-            CopyDataToHDD(GetDriveName.ToString() & "\program files\Valrelix\OnlineDVD\images", ApplicationDirectoryPath.ToLower().Replace("\bin", "\images"))
+            CopyDataToHDD(GetDriveName() & "\program files\Valrelix\OnlineDVD\images", ApplicationDirectoryPath.ToLower().Replace("\bin", "\images"))
         End If
         WriteLog("Image folder Transferred properly.", Environment.StackTrace)
-        If System.IO.Directory.Exists(GetDriveName.ToString() & "\program files\Valrelix\OnlineDVD\xml") = True Then
-            CopyDataToHDD(GetDriveName.ToString() & "\program files\Valrelix\OnlineDVD\xml", ApplicationDirectoryPath.ToLower().Replace("\bin", "\xml"))
+        If System.IO.Directory.Exists(GetDriveName() & "\program files\Valrelix\OnlineDVD\xml") = True Then
+            CopyDataToHDD(GetDriveName() & "\program files\Valrelix\OnlineDVD\xml", ApplicationDirectoryPath.ToLower().Replace("\bin", "\xml"))
         End If
         WriteLog("XML folder Transferred properly.", Environment.StackTrace)
-        If System.IO.Directory.Exists(GetDriveName.ToString() & "\program files\Valrelix\OnlineDVD\css") = True Then
-            CopyDataToHDD(GetDriveName.ToString() & "\program files\Valrelix\OnlineDVD\css", ApplicationDirectoryPath.ToLower().Replace("\bin", "\css"))
+        If System.IO.Directory.Exists(GetDriveName() & "\program files\Valrelix\OnlineDVD\css") = True Then
+            CopyDataToHDD(GetDriveName() & "\program files\Valrelix\OnlineDVD\css", ApplicationDirectoryPath.ToLower().Replace("\bin", "\css"))
         End If
         WriteLog("CSS folder Transferred properly.", Environment.StackTrace)
-        If System.IO.Directory.Exists(GetDriveName.ToString() & "\program files\Valrelix\OnlineDVD\js") = True Then
-            CopyDataToHDD(GetDriveName.ToString() & "\program files\Valrelix\OnlineDVD\js", ApplicationDirectoryPath.ToLower().Replace("\bin", "\js"))
+        If System.IO.Directory.Exists(GetDriveName() & "\program files\Valrelix\OnlineDVD\js") = True Then
+            CopyDataToHDD(GetDriveName() & "\program files\Valrelix\OnlineDVD\js", ApplicationDirectoryPath.ToLower().Replace("\bin", "\js"))
         End If
         WriteLog("JS folder Transferred properly.", Environment.StackTrace)
 
@@ -89,36 +89,36 @@ Partial Public Class frmEvalutation
 
     Private Sub CopyData2Sys()
 
-        If System.IO.Directory.Exists(GetDriveName.ToString() & "ValrelixIndex") = True Then
-            CopyDataToHDD(GetDriveName.ToString() & "ValrelixIndex", ApplicationDirectoryPath & "\ValrelixIndex")
+        If System.IO.Directory.Exists(GetDriveName() & "ValrelixIndex") = True Then
+            CopyDataToHDD(GetDriveName() & "ValrelixIndex", ApplicationDirectoryPath & "\ValrelixIndex")
         End If
         WriteLog("ValrelixIndex folder Transferred", Environment.StackTrace)
-        If System.IO.Directory.Exists(GetDriveName.ToString() & "\program files\Valrelix\OnlineDVD\Temp") = True Then
-            CopyDataToHDD(GetDriveName.ToString() & "\program files\Valrelix\OnlineDVD\Temp", ApplicationDirectoryPath & "\Temp")
+        If System.IO.Directory.Exists(GetDriveName() & "\program files\Valrelix\OnlineDVD\Temp") = True Then
+            CopyDataToHDD(GetDriveName() & "\program files\Valrelix\OnlineDVD\Temp", ApplicationDirectoryPath & "\Temp")
         End If
         WriteLog("Temp folder Transferred", Environment.StackTrace)
-        If (System.IO.File.Exists(GetDriveName.ToString() & "\Temp.zip")) Then
-            System.IO.File.Copy(GetDriveName.ToString() & "\Temp.zip", ApplicationDirectoryPath & "\Temp.zip", True)
+        If (System.IO.File.Exists(GetDriveName() & "\Temp.zip")) Then
+            System.IO.File.Copy(GetDriveName() & "\Temp.zip", ApplicationDirectoryPath & "\Temp.zip", True)
             ' The copy keeps the source's attributes. Clearing them lets the extractor and later
             ' runs rewrite or remove the zip. Copy overwrites any existing Temp.zip.
             System.IO.File.SetAttributes(ApplicationDirectoryPath & "\Temp.zip", IO.FileAttributes.Normal)
             Me.extract.Start()
             WriteLog("Temp folder Transferred", Environment.StackTrace)
         End If
-        If System.IO.Directory.Exists(GetDriveName.ToString() & "\program files\Valrelix\OnlineDVD\ValrelixDataStoreOnlineDVD\DBFiles") = True Then
+        If System.IO.Directory.Exists(GetDriveName() & "\program files\Valrelix\OnlineDVD\ValrelixDataStoreOnlineDVD\DBFiles") = True Then
             ' Substring(0, 3) keeps only the drive root of the install path, so "C:\App\bin" sends
             ' the files to "C:\ValrelixDataStoreOnlineDVD\DBFiles". The install path needs at
             ' least three characters.
-            CopyDataToHDD(GetDriveName.ToString() & "\program files\Valrelix\OnlineDVD\ValrelixDataStoreOnlineDVD\DBFiles", ApplicationDirectoryPath.Substring(0, 3).ToString() & "ValrelixDataStoreOnlineDVD\DBFiles")
+            CopyDataToHDD(GetDriveName() & "\program files\Valrelix\OnlineDVD\ValrelixDataStoreOnlineDVD\DBFiles", ApplicationDirectoryPath.Substring(0, 3) & "ValrelixDataStoreOnlineDVD\DBFiles")
         End If
         WriteLog("DBFiles folder Transferred", Environment.StackTrace)
-        If System.IO.Directory.Exists(GetDriveName.ToString() & "\program files\Valrelix\OnlineDVD\js") = True Then
-            CopyDataToHDD(GetDriveName.ToString() & "\program files\Valrelix\OnlineDVD\js", ApplicationDirectoryPath & "\js")
+        If System.IO.Directory.Exists(GetDriveName() & "\program files\Valrelix\OnlineDVD\js") = True Then
+            CopyDataToHDD(GetDriveName() & "\program files\Valrelix\OnlineDVD\js", ApplicationDirectoryPath & "\js")
         End If
         WriteLog("JS folder Transferred", Environment.StackTrace)
 
-        If System.IO.Directory.Exists(GetDriveName.ToString() & "Files") = True Then
-            CopyDataToHDD(GetDriveName.ToString() & "Files", ApplicationDirectoryPath.Substring(0, 3) & "ValrelixDataStoreOnlineDVD\Files")
+        If System.IO.Directory.Exists(GetDriveName() & "Files") = True Then
+            CopyDataToHDD(GetDriveName() & "Files", ApplicationDirectoryPath.Substring(0, 3) & "ValrelixDataStoreOnlineDVD\Files")
         End If
         WriteLog("Files folder Transferred", Environment.StackTrace)
 ReCheck:
@@ -172,11 +172,11 @@ ReCheck:
         End Try
 
     End Sub
-    Public Sub SetBtnBg(ByVal strBtnImg As PictureBox)
+    Public Sub SetBtnBg(ByVal button As PictureBox)
         ' Every button shares the same Image instance taken from btnbg.
-        strBtnImg.Image = btnbg.Image
-        strBtnImg.SizeMode = PictureBoxSizeMode.StretchImage
-        strBtnImg.Refresh()
+        button.Image = btnbg.Image
+        button.SizeMode = PictureBoxSizeMode.StretchImage
+        button.Refresh()
     End Sub
     Private Sub btnClick2ActivateProduct_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClick2ActivateProduct.LostFocus, btnClickActivateOnline.LostFocus, Pict_DTL.LostFocus, Pict_CL.LostFocus, Pict_ST.LostFocus, Pict_All.LostFocus, btnActivateOnline1.LostFocus, btnActivateOffline1.LostFocus, btnProceed2.LostFocus, PictureBox11.LostFocus, PictureBox17.LostFocus, PictureBox24.LostFocus, PictureBox25.LostFocus, PictureBox4.LostFocus, PictureBox30.LostFocus, btnPrintFax.LostFocus, btnEmail.LostFocus, btnValrelix.LostFocus, btnBack.LostFocus, PictureBox6.LostFocus
         ' The pressed look is shown by clearing the image on press, leave and focus loss and
