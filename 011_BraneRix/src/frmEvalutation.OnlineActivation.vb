@@ -278,7 +278,7 @@ Partial Public Class frmEvalutation
                 sData = File.ReadAllText(ModGlobal.ApplicationDirectoryPath & "\Print.htm")
                 ' Today's date is always written as dd-MM-yyyy, whatever the system's short date
                 ' format.
-                sData = sData.Replace("<!Date>", CDate(CDate(Date.Now).ToShortDateString).ToString("dd-MM-yyyy"))
+                sData = sData.Replace("<!Date>", CDate(Date.Now.ToShortDateString).ToString("dd-MM-yyyy"))
                 ' String.Replace matches case exactly. Template tokens must therefore be spelled
                 ' as here, e.g. "!zipcode" and "!Desiganation". Only "<!Date>" and "<!AppTitle>"
                 ' include the angle brackets.
@@ -353,19 +353,18 @@ Partial Public Class frmEvalutation
         If System.IO.File.Exists(ModGlobal.ApplicationDirectoryPath & "\newfileText.xml") = True Then
             Timer1.Interval = 80
         End If
-        Dim i As Integer = 0
         If lblNews.Text = "" Then NextNews()
         Dim oldstring As String = lblNews.Text
 
-        Dim st As String
+        Dim firstChar As String
         If oldstring <> "" Then
             lblNews.Visible = True
             PictureBox5.Visible = True
             System.Windows.Forms.Application.DoEvents()
-            ' Len(oldstring) - (Len(oldstring) - 1) is always 1, so st is the first character.
-            st = Mid(oldstring, 1, Len(oldstring) - (Len(oldstring) - 1))
-            Dim s As String = Mid(oldstring, 2, Len(oldstring))
-            oldstring = s & st
+            ' Len(oldstring) - (Len(oldstring) - 1) is always 1, so firstChar is the first character.
+            firstChar = Mid(oldstring, 1, Len(oldstring) - (Len(oldstring) - 1))
+            Dim rest As String = Mid(oldstring, 2, Len(oldstring))
+            oldstring = rest & firstChar
             lblNews.Text = Mid(oldstring, 1, Len(oldstring) - 1)
             lblNews.Visible = True
             lblNews.Refresh()
