@@ -33,9 +33,9 @@ Partial Public Class frmEvalutation
                     If Me.lblNews.Text = "" AndAlso ModGlobal.NewsCounter < ModGlobal.NewsUpdates.GetLength(0) Then
                         Me.lblNews.Text = ModGlobal.NewsUpdates(ModGlobal.NewsCounter, 0)
                         ' One tooltip per form serves every title.
-                        Static strp As New System.Windows.Forms.ToolTip
-                        strp.ShowAlways = True
-                        strp.SetToolTip(Me.lblNews, "Click to read this News from Web")
+                        Static newsToolTip As New System.Windows.Forms.ToolTip
+                        newsToolTip.ShowAlways = True
+                        newsToolTip.SetToolTip(Me.lblNews, "Click to read this News from Web")
                         Me.Timer1.Enabled = True
                         ModGlobal.NewsCounter = ModGlobal.NewsCounter + 1
                     End If
@@ -409,7 +409,7 @@ Partial Public Class frmEvalutation
         Return 365
     End Function
 #End Region
-    Public Sub AddToolTip(ByVal strObject As Object, ByVal strTitleTxt As String, ByVal strMsgTxt As String, ByVal strIconType As String)
+    Public Sub AddToolTip(ByVal target As Object, ByVal strTitleTxt As String, ByVal strMsgTxt As String, ByVal strIconType As String)
         Dim howToolTip As New ToolTip
         howToolTip.IsBalloon = True
         howToolTip.Active = True
@@ -427,9 +427,9 @@ Partial Public Class frmEvalutation
             howToolTip.ToolTipIcon = ToolTipIcon.None
         End If
         howToolTip.ToolTipTitle = strTitleTxt
-        howToolTip.SetToolTip(strObject, strMsgTxt)
-        ' strObject must be a Control. The balloon is shown for 1000 ms.
-        howToolTip.Show(strMsgTxt, DirectCast(strObject, IWin32Window), 1000)
+        howToolTip.SetToolTip(target, strMsgTxt)
+        ' target must be a Control. The balloon is shown for 1000 ms.
+        howToolTip.Show(strMsgTxt, DirectCast(target, IWin32Window), 1000)
     End Sub
     Private Sub PictureBox24_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PictureBox24.Click
         Me.Close()
