@@ -205,10 +205,10 @@ Partial Public Class frmEvalutation
                     ' 3 is read as "03/05/…" and shown again as "05/03/…". The read must stay
                     ' between the two assignments.
                     txtBirthDay.CustomFormat = "MM/dd/yyyy"
-                    CheckUserDtls.DOB = txtBirthDay.Text.ToString().Replace("""", "")
+                    CheckUserDtls.DOB = txtBirthDay.Text.Replace("""", "")
                     txtBirthDay.CustomFormat = "dd/MM/yyyy"
                     txtAnniver.CustomFormat = "MM/dd/yyyy"
-                    CheckUserDtls.AnniversaryDate = txtAnniver.Text.ToString().Replace("""", "")
+                    CheckUserDtls.AnniversaryDate = txtAnniver.Text.Replace("""", "")
                     txtAnniver.CustomFormat = "dd/MM/yyyy"
 
                     CheckUserDtls.FlatDoorNo = txtFloor.Text
@@ -300,10 +300,10 @@ Partial Public Class frmEvalutation
                     CheckUserDtls.EmailID = txteMail.Text
                     CheckUserDtls.Designation = txtDesign.Text
                     txtBirthDay.CustomFormat = "MM/dd/yyyy"
-                    CheckUserDtls.DOB = txtBirthDay.Text.ToString().Replace("""", "")
+                    CheckUserDtls.DOB = txtBirthDay.Text.Replace("""", "")
                     txtBirthDay.CustomFormat = "dd/MM/yyyy"
                     txtAnniver.CustomFormat = "MM/dd/yyyy"
-                    CheckUserDtls.AnniversaryDate = txtAnniver.Text.ToString().Replace("""", "")
+                    CheckUserDtls.AnniversaryDate = txtAnniver.Text.Replace("""", "")
                     txtAnniver.CustomFormat = "dd/MM/yyyy"
 
                     CheckUserDtls.FlatDoorNo = txtFloor.Text
