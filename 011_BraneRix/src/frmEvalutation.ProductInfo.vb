@@ -187,15 +187,15 @@ Partial Public Class frmEvalutation
             ' so the panels should share that width. With a working width of 1366 and a panel
             ' width of 801 the result is 565 / 2 = 282.5, which is stored as 282 because VB rounds
             ' halves to even when assigning to Integer.
-            Dim screenWidth As Integer = (Screen.PrimaryScreen.WorkingArea.Width - PnlEvaluate3.Width) / 2
+            Dim panelLeft As Integer = (Screen.PrimaryScreen.WorkingArea.Width - PnlEvaluate3.Width) / 2
 
-            pnlevaluate0.Left = screenWidth
-            PNL_RegistrationDetails.Left = screenWidth
-            pnlwebuser.Left = screenWidth
-            PnlEvaluate1.Left = screenWidth
-            PnlEvaluate2.Left = screenWidth
-            PnlEvaluate3.Left = screenWidth
-            PnlEvaluate4.Left = screenWidth
+            pnlevaluate0.Left = panelLeft
+            PNL_RegistrationDetails.Left = panelLeft
+            pnlwebuser.Left = panelLeft
+            PnlEvaluate1.Left = panelLeft
+            PnlEvaluate2.Left = panelLeft
+            PnlEvaluate3.Left = panelLeft
+            PnlEvaluate4.Left = panelLeft
 
 
             pnlevaluate0.Top = 50
