@@ -10,7 +10,7 @@ Public Class frmMsgExit
     ''' Bound to btnMsgOk2 on purpose: both images share one position and size, and after the hover
     ''' swap the top one gets the pointer.
     ''' </summary>
-    Private Sub btnMsgOk1_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMsgOk2.MouseLeave
+    Private Sub btnMsgOk2_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMsgOk2.MouseLeave
         btnMsgOk1.BringToFront()
     End Sub
 
@@ -43,7 +43,7 @@ Public Class frmMsgExit
     Private Sub btnMsgCancel1_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMsgCancel1.MouseHover
         btnMsgCancel2.BringToFront()
     End Sub
-    Private Sub btnMsgCancel1_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMsgCancel2.MouseLeave
+    Private Sub btnMsgCancel2_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMsgCancel2.MouseLeave
         btnMsgCancel1.BringToFront()
     End Sub
 
