@@ -28,9 +28,7 @@ Public Class frmOptionForm
             Me.Hide()
             DoRegistration()
         ElseIf rd2.Checked = True Then
-            Dim SiteName As String
-            SiteName = "http://www.valrelix.example/BookShop/DispCatBooksJournal.aspx?cid=4"
-            System.Diagnostics.Process.Start(SiteName)
+            System.Diagnostics.Process.Start("http://www.valrelix.example/BookShop/DispCatBooksJournal.aspx?cid=4")
             ' Opening the shop also closes the running product.
             GlobalVar.DeleteMainProjExe()
         ElseIf rd1.Checked = True Then
@@ -48,30 +46,30 @@ Public Class frmOptionForm
     End Sub
 
     ''' <summary>
-    ''' 1 is DialogResult.OK. While the key form returns OK, both forms are shown again; any other
+    ''' While the key form returns OK, both forms are shown again; any other
     ''' result from it closes this form and the running product.
     ''' </summary>
     Public Sub DoRegistration()
         Dim FrmuserObj As New ACode_FrmUserRegistration
-        Dim FrmuserHideBtnObj As New ACode_FrmKeyRegistration_A1
+        Dim FrmKeyObj As New ACode_FrmKeyRegistration_A1
 L:
         FrmuserObj = New ACode_FrmUserRegistration
         FrmuserObj.ShowDialog()
-        Dim rValue As String = CStr(CInt(FrmuserObj.DialogResult))
+        Dim rValue As DialogResult = FrmuserObj.DialogResult
         FrmuserObj.Close()
         FrmuserObj.Dispose()
-        If rValue <> "1" Then
+        If rValue <> DialogResult.OK Then
             Me.Close()
         End If
-        FrmuserHideBtnObj = New ACode_FrmKeyRegistration_A1
-        FrmuserHideBtnObj.ShowDialog()
-        rValue = CStr(CInt(FrmuserHideBtnObj.DialogResult))
-        FrmuserHideBtnObj.Close()
-        FrmuserHideBtnObj.Dispose()
-        If rValue <> "1" Then
+        FrmKeyObj = New ACode_FrmKeyRegistration_A1
+        FrmKeyObj.ShowDialog()
+        rValue = FrmKeyObj.DialogResult
+        FrmKeyObj.Close()
+        FrmKeyObj.Dispose()
+        If rValue <> DialogResult.OK Then
             Me.Close()
         End If
-        If rValue = "1" Then
+        If rValue = DialogResult.OK Then
             GoTo L
         Else
             GlobalVar.DeleteMainProjExe()
